@@ -1,0 +1,20 @@
+Option Strict Off
+Option Explicit On
+
+Public Interface IFileDialogShowOpen
+	
+	Property DialogTitle() As String
+	
+	''' <summary>
+	''' Filename is read/write, so it can seed the dialog and also return the choice.
+	''' </summary>
+	Property Filename() As String
+	
+	Property InitDir() As String
+
+	Property Filter() As String
+
+	Function ShowOpen() As Boolean
+	Sub Dispose()
+
+End Interface

@@ -1,0 +1,56 @@
+Partial Class frmAgreement
+    Inherits ObnoFen.clsFormBase
+
+    Friend WithEvents tb As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents frmAgreement_Fill_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents tc As System.Windows.Forms.TabControl
+    Friend WithEvents tabGeneral As System.Windows.Forms.TabPage
+    Friend WithEvents chkActive As System.Windows.Forms.CheckBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents dteLastServiced As ctlDateEditor
+    Friend WithEvents dteLastPaid As ctlDateEditor
+    Friend WithEvents dteLastInvoiced As ctlDateEditor
+    Friend WithEvents dteExpireDate As ctlDateEditor
+    Friend WithEvents dteRenewDate As ctlDateEditor
+    Friend WithEvents dteContractDate As ctlDateEditor
+    Friend WithEvents tbContractAmt As ctlFloatingText
+    Friend WithEvents cbPeriod As ctlADOFillCombo
+    Friend WithEvents cbTech As ctlADOFillCombo
+    Friend WithEvents cbSalesman As ctlADOFillCombo
+    Friend WithEvents cbDepartment As ctlADOFillCombo
+    Friend WithEvents tbType As System.Windows.Forms.TextBox
+    Friend WithEvents tabSchedule As System.Windows.Forms.TabPage
+    Friend WithEvents tabEstimate As System.Windows.Forms.TabPage
+    Friend WithEvents tabInvoice As System.Windows.Forms.TabPage
+    Friend WithEvents tabUsage As System.Windows.Forms.TabPage
+    Friend WithEvents tabDocuments As System.Windows.Forms.TabPage
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents tbCustomer As AutoFillCustomer
+    Friend WithEvents ctlLocationAddress As ctlAddressFrame
+    Friend WithEvents lblLocation As System.Windows.Forms.Label
+    Friend WithEvents ctlBillAddress As ctlAddressFrame
+    Friend WithEvents cbLocation As ctlADOFillCombo
+    Friend WithEvents cbAgreement As ctlADOFillCombo
+    Friend WithEvents lblCustomer As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents _frmAgreement_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmAgreement_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmAgreement_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmAgreement_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents tbNotes As SpellCheckNotes
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents fgEstimate As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents fgInvoice As C1.Win.C1FlexGrid.C1FlexGrid
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmCustomerEntry
+    Inherits clsFormBase
+
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents tbLocAdd2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents tbLocAdd1 As System.Windows.Forms.TextBox
+    Friend WithEvents gridContacts As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents btnDeleteLocation As System.Windows.Forms.Button
+    Friend WithEvents btnAddLocation As System.Windows.Forms.Button
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents tbSalesRef As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents tbBranch As System.Windows.Forms.TextBox
+    Friend WithEvents chkDisableEmail As System.Windows.Forms.CheckBox
+    Friend WithEvents lblTaxCode As System.Windows.Forms.Label
+    Friend WithEvents cbTaxCode As ctlADOFillCombo
+    Friend WithEvents tbTripCharge As ctlFloatingText
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents lblLaborRate As System.Windows.Forms.Label
+    Friend WithEvents cbLaborRate As ctlADOFillCombo
+    Friend WithEvents tabAdditional As System.Windows.Forms.TabPage
+    Friend WithEvents tabSortCodes As System.Windows.Forms.TabPage
+    Friend WithEvents tabDocuments As System.Windows.Forms.TabPage
+    Friend WithEvents tabNotes As System.Windows.Forms.TabPage
+    Friend WithEvents lblSalesperson As System.Windows.Forms.Label
+    Friend WithEvents cbSalesperson As ctlADOFillCombo
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents tbLocNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents tbZone As System.Windows.Forms.TextBox
+    Friend WithEvents chkLocActive As System.Windows.Forms.CheckBox
+    Friend WithEvents cbCustom16 As ctlADOFillCombo
+    Friend WithEvents lblCustom16 As System.Windows.Forms.Label
+    Friend WithEvents cbCustom15 As ctlADOFillCombo
+    Friend WithEvents lblCustom15 As System.Windows.Forms.Label
+    Friend WithEvents cbCustom14 As ctlADOFillCombo
+    Friend WithEvents lblCustom14 As System.Windows.Forms.Label
+    Friend WithEvents cbCustom13 As ctlADOFillCombo
+    Friend WithEvents lblCustom13 As System.Windows.Forms.Label
+    Friend WithEvents cbCustom12 As ctlADOFillCombo
+    Friend WithEvents lblCustom12 As System.Windows.Forms.Label
+    Friend WithEvents cbCustom11 As ctlADOFillCombo
+    Friend WithEvents lblCustom11 As System.Windows.Forms.Label
+    Friend WithEvents cbCustom10 As ctlADOFillCombo
+    Friend WithEvents lblCustom10 As System.Windows.Forms.Label
+    Friend WithEvents cbCustom9 As ctlADOFillCombo
+    Friend WithEvents lblCustom9 As System.Windows.Forms.Label
+    Friend WithEvents cbCustom8 As ctlADOFillCombo
+    Friend WithEvents lblCustom8 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,65 @@
+Partial Class frmInventoryEntry
+    Inherits ObnoFen.clsFormBase
+
+    Friend WithEvents tb As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents frmInventoryEntry_Fill_Panel As System.Windows.Forms.Panel
+    Friend WithEvents _frmInventoryEntry_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmInventoryEntry_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmInventoryEntry_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmInventoryEntry_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents tabInvenEntry As System.Windows.Forms.TabControl
+    Friend WithEvents tpManufacturer As System.Windows.Forms.TabPage
+    Friend WithEvents tpQuanLoc As System.Windows.Forms.TabPage
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents tpAssembly As System.Windows.Forms.TabPage
+    Friend WithEvents tpFlatRate As System.Windows.Forms.TabPage
+    Friend WithEvents tpNotes As System.Windows.Forms.TabPage
+    Friend WithEvents tpQuanInStock As System.Windows.Forms.TabPage
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents chkInactive As System.Windows.Forms.CheckBox
+    Friend WithEvents cbPartType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtDescription As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents linkCategory As System.Windows.Forms.Label
+    Friend WithEvents tpGeneral As System.Windows.Forms.TabPage
+    Friend WithEvents tpAlternateParts As System.Windows.Forms.TabPage
+    Friend WithEvents cbCategory As ObnoFen.ctlADOFillCombo
+    Friend WithEvents cbSubCategory As ObnoFen.ctlADOFillCombo
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents linkMarkupCode As System.Windows.Forms.Label
+    Friend WithEvents txtCostUnits As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cbMarkupCode As ObnoFen.ctlADOFillCombo
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cbPostToEquip As System.Windows.Forms.ComboBox
+    Friend WithEvents cbPostToHistory As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtPriceA As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtLastPurchase As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtAverageCost As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtPriceB As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents linkHistoryCode As System.Windows.Forms.Label
+    Friend WithEvents txtBasePrice As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtPriceC As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cbHistoryCode As ObnoFen.ctlADOFillCombo
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents cbIncomeAccount As ObnoFen.ctlADOFillCombo
+    Friend WithEvents txtBuySellRatio As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cbPriceBook As ObnoFen.ctlADOFillCombo
+    Friend WithEvents linkPriceBook As System.Windows.Forms.Label
+    Friend WithEvents cbInventoryAccount As ObnoFen.ctlADOFillCombo
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtResaleUnits As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents cbCostAccount As ObnoFen.ctlADOFillCombo
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,55 @@
+Partial Public Class frmSalesInvoicing
+    Inherits clsFormBase
+
+    Friend WithEvents tb As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _frmSalesInvoicing_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmSalesInvoicing_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmSalesInvoicing_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmSalesInvoicing_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents lblCustomer As System.Windows.Forms.Label
+    Friend WithEvents lblInvoice As System.Windows.Forms.Label
+    Friend WithEvents lblLocation As System.Windows.Forms.Label
+    Friend WithEvents cbLocation As ObnoFen.ctlADOFillCombo
+    Friend WithEvents lblBillTo As System.Windows.Forms.Label
+    Friend WithEvents cbBillTo As ObnoFen.ctlADOFillCombo
+    Friend WithEvents ctlBillAddress As ObnoFen.ctlAddressFrame
+    Friend WithEvents lblShipTo As System.Windows.Forms.Label
+    Friend WithEvents tbShipCSZ As System.Windows.Forms.TextBox
+    Friend WithEvents tbShipAddr2 As System.Windows.Forms.TextBox
+    Friend WithEvents tbShipAddr1 As System.Windows.Forms.TextBox
+    Friend WithEvents tbShipName As System.Windows.Forms.TextBox
+    Friend WithEvents lblSalesPerson As System.Windows.Forms.Label
+    Friend WithEvents cbSalesPerson As ObnoFen.ctlADOFillCombo
+    Friend WithEvents lblSortCode As System.Windows.Forms.Label
+    Friend WithEvents cbSortCode As ObnoFen.ctlADOFillCombo
+    Friend WithEvents lblPO As System.Windows.Forms.Label
+    Friend WithEvents tbPO As System.Windows.Forms.TextBox
+    Friend WithEvents lblTerms As System.Windows.Forms.Label
+    Friend WithEvents cbTerms As ObnoFen.ctlADOFillCombo
+    Friend WithEvents lblDate As System.Windows.Forms.Label
+    Friend WithEvents dteDate As ObnoFen.ctlDateEditor
+    Friend WithEvents lblPriceCode As System.Windows.Forms.Label
+    Friend WithEvents cbPriceCode As ObnoFen.ctlADOFillCombo
+    Friend WithEvents lblJob As System.Windows.Forms.Label
+    Friend WithEvents tbJob As ObnoFen.ctlAutoFillText
+    Friend WithEvents lblAgreement As System.Windows.Forms.Label
+    Friend WithEvents cbAgreement As ObnoFen.ctlADOFillCombo
+    Friend WithEvents lblTaxCode As System.Windows.Forms.Label
+    Friend WithEvents cbTaxCode As ObnoFen.ctlADOFillCombo
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblDept As System.Windows.Forms.Label
+    Friend WithEvents cbDepartment As ObnoFen.ctlADOFillCombo
+    Friend WithEvents lblAgrType As System.Windows.Forms.Label
+    Friend WithEvents lblAgrTypeLabel As System.Windows.Forms.Label
+    Friend WithEvents lblDispatch As System.Windows.Forms.Label
+    Friend WithEvents lblDispatchLabel As System.Windows.Forms.Label
+    Friend WithEvents lblClerk As System.Windows.Forms.Label
+    Friend WithEvents cbClerk As ObnoFen.ctlADOFillCombo
+    Friend WithEvents lblSalesRef As System.Windows.Forms.Label
+    Friend WithEvents lblSalesRefLabel As System.Windows.Forms.Label
+    Friend WithEvents lblInvoiceForm As System.Windows.Forms.Label
+    Friend WithEvents cbForm As ObnoFen.ctlADOFillCombo
+    Friend WithEvents tc As System.Windows.Forms.TabControl
+    Friend WithEvents tabInvoice As System.Windows.Forms.TabPage
+    Friend WithEvents tabTechs As System.Windows.Forms.TabPage
+End Class

@@ -1,0 +1,126 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmSortCodes
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents btnHelp As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtSortCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtDescription As System.Windows.Forms.TextBox
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSortCodes))
+        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.btnOK = New System.Windows.Forms.Button()
+        Me.btnHelp = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtSortCode = New System.Windows.Forms.TextBox()
+        Me.txtDescription = New System.Windows.Forms.TextBox()
+        Me.SuspendLayout()
+        '
+        'btnCancel
+        '
+        Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnCancel.Location = New System.Drawing.Point(288, 56)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(64, 24)
+        Me.btnCancel.TabIndex = 7
+        Me.btnCancel.Text = "Cancel"
+        '
+        'btnOK
+        '
+        Me.btnOK.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnOK.Location = New System.Drawing.Point(216, 56)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(64, 24)
+        Me.btnOK.TabIndex = 6
+        Me.btnOK.Text = "OK"
+        '
+        'btnHelp
+        '
+        Me.btnHelp.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnHelp.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnHelp.Location = New System.Drawing.Point(8, 56)
+        Me.btnHelp.Name = "btnHelp"
+        Me.btnHelp.Size = New System.Drawing.Size(64, 24)
+        Me.btnHelp.TabIndex = 5
+        Me.btnHelp.TabStop = False
+        Me.btnHelp.Text = "Help"
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(8, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(56, 23)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "Sort Code"
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(72, 8)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(100, 23)
+        Me.Label2.TabIndex = 3
+        Me.Label2.Text = "Description"
+        '
+        'txtSortCode
+        '
+        Me.txtSortCode.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtSortCode.Location = New System.Drawing.Point(8, 24)
+        Me.txtSortCode.MaxLength = 3
+        Me.txtSortCode.Name = "txtSortCode"
+        Me.txtSortCode.Size = New System.Drawing.Size(56, 20)
+        Me.txtSortCode.TabIndex = 2
+        '
+        'txtDescription
+        '
+        Me.txtDescription.Location = New System.Drawing.Point(72, 24)
+        Me.txtDescription.MaxLength = 40
+        Me.txtDescription.Name = "txtDescription"
+        Me.txtDescription.Size = New System.Drawing.Size(280, 20)
+        Me.txtDescription.TabIndex = 4
+        '
+        'frmSortCodes
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(362, 88)
+        Me.Controls.Add(Me.txtDescription)
+        Me.Controls.Add(Me.txtSortCode)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.btnHelp)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnOK)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmSortCodes"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "frmSortCodes"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class

@@ -1,0 +1,40 @@
+namespace SolveTia.MWIdTechRetail
+{
+    
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="http://schemas.merchantwarehouse.com/merchantware/40/CreditIDTechEnhanced/")]
+    public class VoidPreAuthorizationRequestBody : object {
+        [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
+        public string merchantName;
+
+        [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=1)]
+        public string merchantSiteId;
+        
+        [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
+        public string merchantKey;
+        
+        [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=3)]
+        public string token;
+        
+        [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=4)]
+        public string registerNumber;
+        
+        [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=5)]
+        public string merchantTransactionId;
+        
+        public VoidPreAuthorizationRequestBody() {
+        }
+        
+        public VoidPreAuthorizationRequestBody(string merchantName, string merchantSiteId, string merchantKey, string token, string registerNumber, string merchantTransactionId) {
+            this.merchantName = merchantName;
+            this.merchantSiteId = merchantSiteId;
+            this.merchantKey = merchantKey;
+            this.token = token;
+            this.registerNumber = registerNumber;
+            this.merchantTransactionId = merchantTransactionId;
+        }
+    }
+}
