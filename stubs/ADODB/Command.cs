@@ -3,6 +3,8 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Linq;
+using MySqlConnector;
 
 namespace ADODB
 {
@@ -24,7 +26,35 @@ namespace ADODB
         public Recordset Execute() { object ra; return Execute(out ra, null, -1); }
         public Recordset Execute(out object RecordsAffected) { return Execute(out RecordsAffected, null, -1); }
         public Recordset Execute(out object RecordsAffected, ref object Parameters, int Options = -1) { return Execute(out RecordsAffected, Parameters, Options); }
-        public Recordset Execute(out object RecordsAffected, object Parameters, int Options) { throw new NotImplementedException(); }
+        public Recordset Execute(out object RecordsAffected, object Parameters, int Options)
+        {
+            if (Parameters is Array values)
+                for (int i = 0; i < values.Length && i < this.Parameters.Count; i++) this.Parameters[i].Value = values.GetValue(i);
+            var sets = Run(out int affected);
+            RecordsAffected = affected;
+            var rs = new Recordset();
+            rs.Attach(Recordset.Resolve(ActiveConnection), CommandText, sets, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly);
+            return rs;
+        }
+
+        /// <summary>A stored procedure runs as Procedures has it; text takes its parameters for the ? marks.</summary>
+        internal List<Rowset> Run(out int affected)
+        {
+            var c = Recordset.Resolve(ActiveConnection);
+            c.RequireOpen();
+            if (CommandType == CommandTypeEnum.adCmdStoredProc) return Procedures.Run(c, CommandText, Parameters.List, out affected);
+            string text = CommandType == CommandTypeEnum.adCmdTable ? "SELECT * FROM [" + CommandText + "]" : CommandText;
+            var args = new List<MySqlParameter>();
+            if (Parameters.Count > 0)
+                text = string.Concat(Sql.Lex(text).Select(t =>
+                {
+                    if (t.Kind != Sql.K.Op || t.Text != "?") return t.Kind == Sql.K.Ident ? "[" + t.Text.Replace("]", "]]") + "]" : t.Text;
+                    string name = "@p" + args.Count;
+                    args.Add(new MySqlParameter(name, (object)Parameters[args.Count].Value ?? DBNull.Value));
+                    return name;
+                }));
+            return c.Run(text, args, false, out affected);
+        }
     }
 
     /// <summary>The interop's coclass name for Command.</summary>
