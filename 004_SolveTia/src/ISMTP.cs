@@ -103,5 +103,8 @@ namespace SolveTia
         /// Send Read Receipt to Email Address specified
         /// </summary>
         string ReadReceiptAddress { get; set; }
+
+        /// <summary>Logs off and frees the mail session.</summary>
+        void Dispose();
     }
 }

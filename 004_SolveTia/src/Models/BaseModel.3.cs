@@ -3347,6 +3347,8 @@ namespace SolveTia.Models
 			/// shifts.
 			/// </summary>
 			ViewSRTSalesSummary_InvoiceCount,
+			/// <summary>No schema member: a filter built from a field name alone.</summary>
+			Unknown,
 		}
 	}
 }

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.ComponentModel;
 
 namespace SolveTia.Models
@@ -11,11 +12,47 @@ namespace SolveTia.Models
         #endregion
 
 
-        public enum OperationStateEnum { Add, Edit, Other, Attaching, DataDownloading }
         /// <summary>
         /// Defaults to Add, the enum's zero value; setting it raises no PropertyChanged.
         /// </summary>
         public OperationStateEnum OperationState{ get; set;}
+
+        /// <summary>Physical tables of the model names that differ from them.</summary>
+        private static readonly Dictionary<string, string> s_DBTables = new Dictionary<string, string>
+        {
+            { "Agreement", "ServAgr" }, { "ChartOfAccount", "COA" }, { "CreditRating", "CreditRatings" },
+            { "CustomerLocation", "Location" }, { "CustomerLocationLaborRate", "CustLaborRate" }, { "Department", "SlDept" },
+            { "DispatchStatusCode", "StatCode" }, { "Equipment", "Equip" }, { "Invoice", "Sales" }, { "InvoiceSort", "SlSort" },
+            { "TaxCode", "TaxCodes" }, { "User", "Users" }, { "VendorLocation", "VendorLocations" }, { "Warehouse", "Warehous" }
+        };
+
+        /// <summary>Columns whose model name differs; X_Active names the table's inactive flag.</summary>
+        private static readonly Dictionary<string, string> s_DBColumns = new Dictionary<string, string>
+        {
+            { "Agreement_Active", "SAInactive" }, { "Agreement_Agreement", "AgrmtNo" }, { "Agreement_AgreementType", "AgrmtType" },
+            { "Agreement_OriginalContractDate", "OrigContr" }, { "Agreement_ExpirationDate", "ExpireDate" },
+            { "Agreement_RenewalDate", "RenewDate" }, { "Agreement_ContractAmount", "ContrAmt" }, { "Agreement_ContractPeriod", "ContrPer" },
+            { "Customer_Active", "CustomerInactive" }, { "CustomerLocation_Active", "LocationInactive" },
+            { "Employee_ID", "EmpNo" }, { "Employee_IsUnassignedTech", "Unassign" }, { "Task_Active", "TaskInactive" },
+            { "Vendor_Active", "VendorInactive" }, { "VendorLocation_Active", "LocInactive" }, { "InvoiceSort_Active", "SortCodeInactive" }
+        };
+
+        /// <summary>
+        /// The database name of a schema member: a table member gives its table, Table_Column its
+        /// column (views: the rest of the name with "_" as spaces). A bool filter on an X_Active
+        /// member is inverted by the caller, since the column holds "inactive".
+        /// </summary>
+        public static string DBNameFromSchemaValue(SchemaValueEnum value)
+        {
+            string name = value.ToString();
+            string mapped;
+            int i = name.IndexOf('_');
+            if (i < 0) return s_DBTables.TryGetValue(name, out mapped) ? mapped : name;
+            if (s_DBColumns.TryGetValue(name, out mapped)) return mapped;
+            string column = name.Substring(i + 1);
+            if (name.StartsWith("View")) return column.Replace('_', ' ');
+            return column == "Active" ? "Inactive" : column;
+        }
 
         protected void NotifyPropertyChanged(String name)
         {
