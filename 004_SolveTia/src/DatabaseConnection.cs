@@ -1,67 +1,28 @@
-using System;
 using ADODB;
 
 namespace SolveTia
 {
     /// <summary>
-    /// The open company database: an ADODB connection (BaseConnection) with the helpers the
-    /// program uses. Execute returns the result as a SolveTia Recordset.
+    /// The open company database: an ADODB connection with the helpers the program uses. It is
+    /// the connection itself (BaseConnection returns it), so it can be handed wherever ADO takes
+    /// an active connection. Execute returns the result as a SolveTia Recordset.
     /// </summary>
-    public class DatabaseConnection : IDisposable
+    public class DatabaseConnection : Connection
     {
-        private Connection m_Conn = new Connection();
-
         public Connection BaseConnection()
         {
-            return m_Conn;
+            return this;
         }
 
-        public string ConnectionString { get { return m_Conn.ConnectionString; } set { m_Conn.ConnectionString = value; } }
-        public int ConnectionTimeout { get { return m_Conn.ConnectionTimeout; } set { m_Conn.ConnectionTimeout = value; } }
-        public int CommandTimeout { get { return m_Conn.CommandTimeout; } set { m_Conn.CommandTimeout = value; } }
-        public string DefaultDatabase { get { return m_Conn.DefaultDatabase; } set { m_Conn.DefaultDatabase = value; } }
-        public int State { get { return m_Conn.State; } }
-
-        public void Open(string connectionString)
+        public new Recordset Execute(string sql)
         {
-            m_Conn.Open(connectionString);
+            return new Recordset(base.Execute(sql));
         }
 
-        public void Close()
-        {
-            m_Conn.Close();
-        }
-
-        public void Dispose()
-        {
-            if (m_Conn.State != (int)ObjectStateEnum.adStateClosed) m_Conn.Close();
-        }
-
-        public Recordset Execute(string sql)
-        {
-            object recordsAffected;
-            return new Recordset(m_Conn.Execute(sql, out recordsAffected, -1));
-        }
-
-        public ADODB.Recordset OpenSchema(SchemaEnum schema)
-        {
-            return m_Conn.OpenSchema(schema);
-        }
-
-        /// <summary>Starts a transaction; the name and timeout of the callers are not needed by ADO.</summary>
+        /// <summary>Starts a transaction; the name and timeout the callers pass are not needed by ADO.</summary>
         public void BeginTrans(string name = "", int timeout = -1)
         {
-            m_Conn.BeginTrans();
-        }
-
-        public void CommitTrans()
-        {
-            m_Conn.CommitTrans();
-        }
-
-        public void RollbackTrans()
-        {
-            m_Conn.RollbackTrans();
+            base.BeginTrans();
         }
 
         /// <summary>The text with each single quote doubled, to stand inside a quoted SQL literal.</summary>

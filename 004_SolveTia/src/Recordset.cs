@@ -81,15 +81,16 @@ namespace SolveTia
         public void AddNew() { BaseRecordset.AddNew(); }
         public void AddNew(object FieldList, object Values) { BaseRecordset.AddNew(FieldList, Values); }
 
-        /// <summary>Starts changing the current row; ADO needs no call for it, so nothing is done.</summary>
-        public void Edit() { }
+        public void Edit() { BaseRecordset.Edit(); }
 
         public void Update() { BaseRecordset.Update(); }
         public void Update(object Fields, object Values) { BaseRecordset.Update(Fields, Values); }
         public void UpdateBatch() { BaseRecordset.UpdateBatch(); }
         public void CancelUpdate() { BaseRecordset.CancelUpdate(); }
-        public void CancelBatch() { BaseRecordset.CancelBatch(); }
-        public void Cancel() { BaseRecordset.Cancel(); }
+        /// <summary>Undoes the pending changes; rows are written one at a time, so it is CancelUpdate.</summary>
+        public void CancelBatch() { BaseRecordset.CancelUpdate(); }
+        /// <summary>Cancels a pending asynchronous operation; none runs, so nothing is done.</summary>
+        public void Cancel() { }
         public void Delete() { BaseRecordset.Delete(); }
         public void Close() { BaseRecordset.Close(); }
         public void MoveFirst() { BaseRecordset.MoveFirst(); }

@@ -1,6 +1,6 @@
 using System;
 using System.Windows.Data;
-using SolveTia.Models.InventoryItemModel;
+using static SolveTia.Models.InventoryItemModel;
 
 namespace SolveTia.Converters
 {
