@@ -1,0 +1,39 @@
+using System;
+using SolveTia.Exceptions;
+
+namespace SolveTia.Models
+{
+    [Serializable]
+    public class AgreementTaskPartModel : BaseModel
+    {
+        private string _Agreement;
+        public string Agreement { get { return _Agreement; } set { _Agreement = value; NotifyPropertyChanged("Agreement"); } }
+        private string _CustNo;
+        public string CustNo { get { return _CustNo; } set { _CustNo = value; NotifyPropertyChanged("CustNo"); } }
+        private string _LocNo;
+        public string LocNo { get { return _LocNo; } set { _LocNo = value; NotifyPropertyChanged("LocNo"); } }
+        private string _MasterTask;
+        public string MasterTask { get { return _MasterTask; } set { _MasterTask = value; NotifyPropertyChanged("MasterTask"); } }
+        private string _OriginalAgreement;
+        public string OriginalAgreement { get { return _OriginalAgreement; } set { _OriginalAgreement = value; NotifyPropertyChanged("OriginalAgreement"); } }
+        private string _OriginalCustNo;
+        public string OriginalCustNo { get { return _OriginalCustNo; } set { _OriginalCustNo = value; NotifyPropertyChanged("OriginalCustNo"); } }
+        private string _OriginalLocNo;
+        public string OriginalLocNo { get { return _OriginalLocNo; } set { _OriginalLocNo = value; NotifyPropertyChanged("OriginalLocNo"); } }
+        private string _OriginalMasterTask;
+        public string OriginalMasterTask { get { return _OriginalMasterTask; } set { _OriginalMasterTask = value; NotifyPropertyChanged("OriginalMasterTask"); } }
+        private string _OriginalPart;
+        public string OriginalPart { get { return _OriginalPart; } set { _OriginalPart = value; NotifyPropertyChanged("OriginalPart"); } }
+        private string _Part;
+        public string Part { get { return _Part; } set { _Part = value; NotifyPropertyChanged("Part"); } }
+        private decimal _Quantity;
+        public decimal Quantity { get { return _Quantity; } set { _Quantity = value; NotifyPropertyChanged("Quantity"); } }
+
+        public void Validate()
+        {
+            if (!string.IsNullOrEmpty(Agreement) && Agreement.Length > 7) throw new ESCTruncationException("Agreement can only have up to 7 characters");
+            if (!string.IsNullOrEmpty(CustNo) && CustNo.Length > 7) throw new ESCTruncationException("CustNo can only have up to 7 characters");
+            if (!string.IsNullOrEmpty(LocNo) && LocNo.Length > 5) throw new ESCTruncationException("LocNo can only have up to 5 characters");
+        }
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+
+namespace SolveTia.Models
+{
+    [Serializable]
+    public class CreditRatingModel : BaseModel
+    {
+        private bool _Active;
+        public bool Active { get { return _Active; } set { _Active = value; NotifyPropertyChanged("Active"); } }
+        private int _Color;
+        public int Color { get { return _Color; } set { _Color = value; NotifyPropertyChanged("Color"); } }
+        private string _Name;
+        public string Name { get { return _Name; } set { _Name = value; NotifyPropertyChanged("Name"); } }
+        private string _OriginalName;
+        public string OriginalName { get { return _OriginalName; } set { _OriginalName = value; NotifyPropertyChanged("OriginalName"); } }
+        private bool _RestrictDispatch;
+        public bool RestrictDispatch { get { return _RestrictDispatch; } set { _RestrictDispatch = value; NotifyPropertyChanged("RestrictDispatch"); } }
+
+        public void Validate()
+        {
+            // The schema gives no lengths for these columns; Write checks each value against its column.
+        }
+    }
+}

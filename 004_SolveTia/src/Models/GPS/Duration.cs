@@ -1,0 +1,9 @@
+using System;
+
+namespace SolveTia.Models.GPS
+{
+    public class Duration
+    {
+        public int value { get; set; }
+    }
+}

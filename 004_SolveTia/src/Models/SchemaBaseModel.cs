@@ -1,0 +1,10 @@
+using System;
+
+namespace SolveTia.Models
+{
+    [Serializable]
+    public class SchemaBaseModel : BaseModel
+    {
+        public static bool Changed { get; set; }
+    }
+}

@@ -1,0 +1,22 @@
+using System;
+
+namespace SolveTia.Models
+{
+    [Serializable]
+    public class WarehouseModel : BaseModel
+    {
+        private bool _Active;
+        public bool Active { get { return _Active; } set { _Active = value; NotifyPropertyChanged("Active"); } }
+        private string _Description;
+        public string Description { get { return _Description; } set { _Description = value; NotifyPropertyChanged("Description"); } }
+        private string _Name;
+        public string Name { get { return _Name; } set { _Name = value; NotifyPropertyChanged("Name"); } }
+        private string _OriginalName;
+        public string OriginalName { get { return _OriginalName; } set { _OriginalName = value; NotifyPropertyChanged("OriginalName"); } }
+
+        public void Validate()
+        {
+            // The schema gives no lengths for these columns; Write checks each value against its column.
+        }
+    }
+}
