@@ -132,8 +132,14 @@ namespace ADODB
                 var sets = Server.TryRun(this, tsql, out affected);
                 if (sets != null) return sets;
                 string sql = Sql.Translate(tsql, this, rowIds);
-                if (Sql.IsDdl(sql)) Schema.Clear();
-                return Query(sql, args, out affected);
+                var result = Query(sql, args, out affected);
+                if (Sql.IsDdl(sql))
+                {
+                    Server.SchemaChanged();
+                    var m = Regex.Match(sql, @"^\s*CREATE\s+(?:TABLE|VIEW)\s+(?:`((?:[^`]|``)+)`|(\w+))", RegexOptions.IgnoreCase);
+                    if (m.Success) Schema.Remember(m.Groups[1].Success ? m.Groups[1].Value.Replace("``", "`") : m.Groups[2].Value);
+                }
+                return result;
             }
             catch (MySqlException ex) { throw Err.From(ex, this); }
         }

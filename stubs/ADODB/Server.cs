@@ -22,6 +22,9 @@ namespace ADODB
         public static void Register(Connection c) { lock (open) open[c.Db.ServerThread] = c; }
         public static void Unregister(Connection c) { lock (open) if (c.Db != null) open.Remove(c.Db.ServerThread); }
 
+        /// <summary>After DDL every connection of this process reads the catalogue anew.</summary>
+        public static void SchemaChanged() { lock (open) foreach (var c in open.Values) c.Schema.Clear(); }
+
         const RegexOptions I = RegexOptions.IgnoreCase | RegexOptions.Singleline;
 
         /// <summary>Carries out an emulated command; null when the text is for the translator.</summary>

@@ -174,8 +174,10 @@ namespace ADODB
                 string name = t[i].Text.ToUpperInvariant();
                 if (name == "LEN")
                 {
-                    t[i].Text = "CHAR_LENGTH(RTRIM";
+                    t[i].Text = "CHAR_LENGTH";
                     t.Insert(close, new Tok(K.Op, ")"));
+                    t.Insert(open + 1, new Tok(K.Op, "("));
+                    t.Insert(open + 1, new Tok(K.Word, "RTRIM"));
                 }
                 else if (name == "CHARINDEX") t[i].Text = "LOCATE";
                 else if (name == "ISNULL") t[i].Text = "IFNULL";
@@ -270,13 +272,14 @@ namespace ADODB
                           && (j >= t.Count || !(t[j].Kind == K.Op && "*/%".Contains(t[j].Text)));
                 if (prims.Count > 1 && bound && prims.Any(p => IsText(p, c, tables)))
                 {
-                    result.Add(new Tok(K.Word, "CONCAT("));
+                    result.Add(new Tok(K.Word, "CONCAT"));
+                    result.Add(new Tok(K.Op, "("));
                     for (int p = 0; p < prims.Count; p++)
                     {
                         if (p > 0) result.Add(new Tok(K.Op, ", "));
                         bool date = prims[p].Count == 1 && IsColumn(prims[p]) && c.Schema.IsDate(prims[p][0].Text, tables)
                                  || prims[p].Count == 3 && IsColumn(prims[p]) && c.Schema.IsDate(prims[p][2].Text, tables);
-                        if (date) result.Add(new Tok(K.Word, "DATE("));
+                        if (date) { result.Add(new Tok(K.Word, "DATE")); result.Add(new Tok(K.Op, "(")); }
                         result.AddRange(prims[p]);
                         if (date) result.Add(new Tok(K.Op, ")"));
                     }
