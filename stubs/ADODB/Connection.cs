@@ -42,6 +42,7 @@ namespace ADODB
 
         public void Open(string ConnectionString = "", string UserID = "", string Password = "", int Options = -1)
         {
+            Close();
             if (!string.IsNullOrEmpty(ConnectionString)) this.ConnectionString = ConnectionString;
             var b = Map(this.ConnectionString, out ProgramName);
             if (!string.IsNullOrEmpty(UserID)) { b.UserID = UserID; b.Password = Password ?? ""; }
@@ -193,7 +194,8 @@ namespace ADODB
         {
             RequireOpen();
             var rs = new Recordset();
-            rs.Attach(this, "", new List<Rowset> { this.Schema.Rowset(Schema) }, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly);
+            try { rs.Attach(this, "", new List<Rowset> { this.Schema.Rowset(Schema) }, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly); }
+            catch (MySqlException ex) { throw Err.From(ex, this); }
             return rs;
         }
     }

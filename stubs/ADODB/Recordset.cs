@@ -57,8 +57,8 @@ namespace ADODB
         public CursorTypeEnum CursorType { get; set; } = CursorTypeEnum.adOpenForwardOnly;
         public LockTypeEnum LockType { get; set; } = LockTypeEnum.adLockReadOnly;
         public int State { get { return open ? (int)ObjectStateEnum.adStateOpen : (int)ObjectStateEnum.adStateClosed; } }
-        public override bool EOF { get { RequireOpen(); return view.Count == 0 || pos >= view.Count; } }
-        public bool BOF { get { RequireOpen(); return view.Count == 0 || pos < 0; } }
+        public override bool EOF { get { RequireOpen(); return mode != EditModeEnum.adEditAdd && (view.Count == 0 || pos >= view.Count); } }
+        public bool BOF { get { RequireOpen(); return mode != EditModeEnum.adEditAdd && (view.Count == 0 || pos < 0); } }
         public int RecordCount { get { RequireOpen(); return view.Count; } }
         public EditModeEnum EditMode { get { return mode; } }
         public override Fields Fields { get { RequireOpen(); return fields; } }

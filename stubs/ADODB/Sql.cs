@@ -409,11 +409,13 @@ namespace ADODB
             var sets = t.GetRange(set + 1, from - set - 1);
             depth = 0;
             bool itemStart = true;
-            foreach (var x in sets)
+            for (int i = 0; i < sets.Count; i++)
             {
+                var x = sets[i];
                 if (itemStart && x.Kind != K.Space)
                 {
-                    if (target.Count == 1 && (x.Kind == K.Word || x.Kind == K.Ident)) { r.Add(target[0]); r.Add(new Tok(K.Op, ".")); }
+                    bool qualified = i + 1 < sets.Count && O(sets[i + 1], ".");
+                    if (target.Count == 1 && !qualified && (x.Kind == K.Word || x.Kind == K.Ident)) { r.Add(target[0]); r.Add(new Tok(K.Op, ".")); }
                     itemStart = false;
                 }
                 if (O(x, "(")) depth++;
