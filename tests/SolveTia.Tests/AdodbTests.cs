@@ -2,9 +2,13 @@ using System;
 using System.IO;
 using System.Runtime.InteropServices;
 using ADODB;
+using SolveTia.Exceptions;
 using SolveTia.Models;
 using SolveTia.SQLControllers;
 using Xunit;
+
+// The controllers share one static connection (SQLControllerBase.Conn), so test classes take turns.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 namespace SolveTia.Tests
 {
@@ -178,7 +182,7 @@ namespace SolveTia.Tests
             AddItem("B", "Valve", 20, 2, DateTime.Today, true);
             m_Conn.Execute("CREATE TABLE dbo.[Cat] ([Code] VARCHAR(10) NOT NULL, [Desc] VARCHAR(50) NULL)");
             m_Conn.Execute("INSERT INTO [Cat] ([Code], [Desc]) VALUES ('A', 'Big pump')");
-            m_Conn.Execute("UPDATE [Item] SET [Desc] = Cat.[Desc], [Qty] = [Qty] + 1 FROM [Item] INNER JOIN [Cat] ON Item.Code = Cat.Code WHERE Cat.[Desc] <> ''");
+            m_Conn.Execute("UPDATE [Item] SET Item.[Desc] = Cat.[Desc], [Qty] = [Qty] + 1 FROM [Item] INNER JOIN [Cat] ON Item.Code = Cat.Code WHERE Cat.[Desc] <> ''");
             Assert.Equal("Big pump", Scalar("SELECT [Desc] FROM [Item] WHERE [Code] = 'A'"));
             Assert.Equal(2, Scalar("SELECT [Qty] FROM [Item] WHERE [Code] = 'A'"));
             Assert.Equal("Valve", Scalar("SELECT [Desc] FROM [Item] WHERE [Code] = 'B'"));
@@ -209,6 +213,24 @@ namespace SolveTia.Tests
             m_Conn.Execute("UPDATE [Item] SET [Hold] = -1 WHERE [Code] = 'A'");
             Assert.Equal((short)-1, Scalar("SELECT [Hold] FROM [Item] WHERE [Code] = 'A'"));
             m_Conn.Execute("ALTER TABLE [Item] DROP COLUMN [Hold]");
+        }
+
+        [Fact]
+        public void StoredProceduresRunThroughCommandsWithParameters()
+        {
+            m_Conn.Execute("CREATE TABLE dbo.[Signature] ([ID] VARCHAR(36) NOT NULL, [SignatureData] TEXT NULL, [ContractTitle] TEXT NULL, [Contract] TEXT NULL)");
+            m_Conn.Execute("CREATE TABLE dbo.[FinLedger] ([EntryID] VARCHAR(36) NOT NULL, [RelatedTransID] VARCHAR(36) NULL, [Amount] DOUBLE PRECISION NULL, [Active] SMALLINT NULL, [Voided] SMALLINT NULL)");
+            SQLControllerBase.Conn = m_Conn;
+            SignatureController.Add(new SignatureModel { ID = "S1", SignatureData = "data", ContractTitle = "Terms" });
+            SignatureController.Modify(new SignatureModel { ID = "S1", SignatureData = "data2", ContractTitle = "Terms", Contract = "Text" });
+            SignatureModel loaded = SignatureController.Load("S1");
+            Assert.Equal("data2", loaded.SignatureData);
+            Assert.Equal("Text", loaded.Contract);
+            SignatureController.Delete("S1");
+            Assert.Throws<ESCRecordNotFoundException>(() => SignatureController.Load("S1"));
+
+            m_Conn.Execute("INSERT INTO [FinLedger] ([EntryID], [RelatedTransID], [Amount], [Active], [Voided]) VALUES ('E1', 'M1', -250.5, -1, 0), ('E2', 'M1', 100, -1, -1)");
+            Assert.Equal(-250.5m, AgreementReserveController.ReserveBalance("M1"));
         }
 
         [Fact]
