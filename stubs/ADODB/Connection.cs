@@ -133,7 +133,13 @@ namespace ADODB
                 var sets = Server.TryRun(this, tsql, out affected);
                 if (sets != null) return sets;
                 string sql = Sql.Translate(tsql, this, rowIds);
-                var result = Query(sql, args, out affected);
+                List<Rowset> result;
+                try { result = Query(sql, args, out affected); }
+                catch (MySqlException ex) when (ex.Number == 1071 && Sql.PrefixIndex(ref sql, this))
+                {
+                    // SQL Server allows 900 bytes of key; MariaDB 3072 bytes of 4-byte characters.
+                    result = Query(sql, args, out affected);
+                }
                 if (Sql.IsDdl(sql))
                 {
                     Server.SchemaChanged();

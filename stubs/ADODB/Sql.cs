@@ -447,6 +447,21 @@ namespace ADODB
             t.Insert(close, new Tok(K.Word, ", `" + Rowset.RowId + "` BIGINT NOT NULL AUTO_INCREMENT INVISIBLE UNIQUE"));
         }
 
+        /// <summary>A non-unique index too long for MariaDB's key limit indexes the leading part of
+        /// each text column instead (unique ones MariaDB keeps whole by a hash).</summary>
+        public static bool PrefixIndex(ref string sql, Connection c)
+        {
+            var m = Regex.Match(sql, @"^(\s*CREATE\s+INDEX\s+\S+\s+ON\s+`?([^`\s(]+)`?\s*)\((.*)\)\s*$", RegexOptions.IgnoreCase | RegexOptions.Singleline);
+            if (!m.Success || !c.Schema.Tables.TryGetValue(m.Groups[2].Value, out var table)) return false;
+            var cols = m.Groups[3].Value.Split(',').Select(x => x.Trim().Trim('`')).ToList();
+            Func<string, bool> text = n => table.Cols.Any(x => x.Name.Equals(n, StringComparison.OrdinalIgnoreCase) && x.DataType.Contains("char"));
+            int texts = cols.Count(text);
+            if (texts == 0) return false;
+            int prefix = (3072 - 8 * (cols.Count - texts)) / (4 * texts);
+            sql = m.Groups[1].Value + "(" + string.Join(", ", cols.Select(n => "`" + n + "`" + (text(n) ? "(" + prefix + ")" : ""))) + ")";
+            return true;
+        }
+
         /// <summary>A plain one-table SELECT opened for update also reads the hidden row id.</summary>
         static void RowId(List<Tok> t, Connection c)
         {
