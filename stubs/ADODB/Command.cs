@@ -91,7 +91,4 @@ namespace ADODB
         }
         public IEnumerator GetEnumerator() { return List.GetEnumerator(); }
     }
-
-    /// <summary>The parameter type the code names but never uses (ViewStructure.vb).</summary>
-    public class Stream { }
 }
