@@ -134,9 +134,9 @@ namespace ADODB
 
         static List<Rowset> ChangeJobName(Connection c, Func<string, int, object> arg, List<Parameter> ps, out int affected)
         {
-            // Jobs holds the name itself; other tables name the job in a Job or JobName column.
-            var r = Q(c, "UPDATE Jobs SET Name = @a1 WHERE Name = @a0", out affected, arg("OldName", 0), arg("NewName", 1));
-            return Rename(c, new[] { "Job", "JobName" }, arg("OldName", 0), arg("NewName", 1), out affected);
+            // Jobs holds the name itself; other tables name the job in a Job, JobName or JobNumber column.
+            Q(c, "UPDATE Jobs SET Name = @a1 WHERE Name = @a0", out affected, arg("OldName", 0), arg("NewName", 1));
+            return Rename(c, new[] { "Job", "JobName", "JobNumber" }, arg("OldName", 0), arg("NewName", 1), out affected);
         }
 
         static List<Rowset> Rename(Connection c, string[] columns, object from, object to, out int affected)
