@@ -183,7 +183,10 @@ namespace ADODB
                     foreach (var row in One(c, "SELECT " + list + " FROM " + q)[0].Rows)
                         w.WriteLine("INSERT INTO `" + name.Replace("`", "``") + "` (" + list + ") VALUES (" + string.Join(", ", row.Select(Literal)) + ")");
                 }
-                foreach (var v in views) w.WriteLine(OneLine(Regex.Replace(Convert.ToString(One(c, "SHOW CREATE VIEW " + v)[0].Rows[0][1]), @"DEFINER=\S+\s+", "")));
+                // A view's text names its tables with the database; the set may be restored under another name.
+                foreach (var v in views)
+                    w.WriteLine(OneLine(Regex.Replace(Convert.ToString(One(c, "SHOW CREATE VIEW " + v)[0].Rows[0][1]), @"DEFINER=\S+\s+", ""))
+                        .Replace("`" + db.Replace("`", "``") + "`.", ""));
                 w.WriteLine("SET FOREIGN_KEY_CHECKS = 1");
             }
         }
@@ -238,11 +241,22 @@ namespace ADODB
             try
             {
                 int set = 0;
+                var views = new List<string>();
                 foreach (var line in File.ReadLines(file))
                 {
                     if (line.StartsWith(SetMark)) { set++; continue; }
-                    if (set == fileIndex && line.Trim().Length > 0) c.Query(line, null, out _);
                     if (set > fileIndex) break;
+                    if (set != fileIndex || line.Trim().Length == 0) continue;
+                    if (Regex.IsMatch(line, @"^CREATE\b.*?\bVIEW\b", I)) views.Add(line); else c.Query(line, null, out _);
+                }
+                // A view may read another view: each round creates those whose sources exist.
+                while (views.Count > 0)
+                {
+                    MySqlException last = null;
+                    int before = views.Count;
+                    foreach (var v in views.ToList())
+                        try { c.Query(v, null, out _); views.Remove(v); } catch (MySqlException ex) { last = ex; }
+                    if (views.Count == before) throw last;
                 }
             }
             finally

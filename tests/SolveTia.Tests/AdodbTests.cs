@@ -237,6 +237,7 @@ namespace SolveTia.Tests
         public void BackupIsListedAndRestoredByDatabaseController()
         {
             AddItem("A", "Pump", 10, 1, new DateTime(2024, 5, 6), true);
+            m_Conn.Execute("CREATE VIEW dbo.ViewItemNames AS SELECT [Code], [Desc] FROM [Item]");
             string file = Path.Combine(Path.GetTempPath(), m_Db.Name + ".bak");
             m_Conn.Execute("BACKUP DATABASE " + m_Db.Name + " TO DISK = '" + file + "' WITH INIT");
             m_Conn.Execute("DELETE FROM [Item]");
@@ -244,6 +245,8 @@ namespace SolveTia.Tests
             Assert.Equal(m_Db.Name, Assert.Single(sets).DatabaseName);
             DatabaseController.RestoreDatabase(m_Conn, m_Db.Name, file, 1);
             Assert.Equal("Pump", Scalar("SELECT [Desc] FROM [Item] WHERE [Added] = '5/6/2024'"));
+            Assert.Equal("Pump", Scalar("SELECT [Desc] FROM ViewItemNames"));
+            m_Conn.Execute("DROP VIEW dbo.[ViewItemNames]");
             File.Delete(file);
         }
     }
