@@ -2,7 +2,7 @@
 
 namespace SolveTia.MWIdTechRetail {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
-    [System.ServiceModel.ServiceContractAttribute(Namespace="http://schemas.merchantwarehouse.com/merchantware/40/CreditIDTechEnhanced/", ConfigurationName="MWIdTechRetail.CreditIDTechEnhancedSoap")]
+    [System.ServiceModel.ServiceContractAttribute(Namespace="http://schemas.merchantwarehouse.com/merchantware/40/CreditIDTechEnhanced/", ConfigurationName="SolveTia.MWIdTechRetail.CreditIDTechEnhancedSoap")]
     public interface CreditIDTechEnhancedSoap {
         
         // CODEGEN: Generating message contract since the wrapper name (ApplyTipRequest) of message ApplyTipRequest does not match the default value (ApplyTip)

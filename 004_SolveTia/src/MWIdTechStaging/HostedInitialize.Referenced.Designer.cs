@@ -2,7 +2,7 @@
 
 namespace SolveTia.MWIdTechStaging {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
-    [System.ServiceModel.ServiceContractAttribute(Namespace="http://schemas.merchantwarehouse.com/merchantware/40/CreditIDTechEnhanced/", ConfigurationName="MWIdTechStaging.CreditIDTechEnhancedSoap")]
+    [System.ServiceModel.ServiceContractAttribute(Namespace="http://schemas.merchantwarehouse.com/merchantware/40/CreditIDTechEnhanced/", ConfigurationName="SolveTia.MWIdTechStaging.CreditIDTechEnhancedSoap")]
     public interface CreditIDTechEnhancedSoap {
         
         // CODEGEN: Generating message contract since the wrapper name (ApplyTipRequest) of message ApplyTipRequest does not match the default value (ApplyTip)

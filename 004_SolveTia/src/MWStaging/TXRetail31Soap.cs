@@ -2,7 +2,7 @@ namespace SolveTia.MWStaging {
     using System;
 
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
-    [System.ServiceModel.ServiceContractAttribute(Namespace="http://merchantwarehouse.com/MerchantWARE/Client3_1/TransactionRetail", ConfigurationName="MWStaging.TXRetail31Soap")]
+    [System.ServiceModel.ServiceContractAttribute(Namespace="http://merchantwarehouse.com/MerchantWARE/Client3_1/TransactionRetail", ConfigurationName="SolveTia.MWStaging.TXRetail31Soap")]
     public interface TXRetail31Soap {
 
         [System.ServiceModel.OperationContractAttribute(Action="http://merchantwarehouse.com/MerchantWARE/Client3_1/TransactionRetail/ApplyTip", ReplyAction="*")]

@@ -14,7 +14,7 @@ namespace SolveTia.Properties {
         [global::System.Configuration.ApplicationScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         [global::System.Configuration.SpecialSettingAttribute(global::System.Configuration.SpecialSetting.WebServiceUrl)]
-        [global::System.Configuration.DefaultSettingValueAttribute("https://taxservices.example/TeldaNex130001.asmx")]
+        [global::System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:18765/TeldaNex130001.asmx")]
         public string SolveTia_TeldaNex_TeldaNex130001 {
             get {
                 return ((string)(this["SolveTia_TeldaNex_TeldaNex130001"]));
