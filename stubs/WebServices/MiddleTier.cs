@@ -18,8 +18,7 @@ namespace WebServices
             XElement req = request.Elements().First();
             string waitFor = SoapServer.Param(req, "WaitFor").Split('|')[0].Trim();
             XElement envelope = req.Elements().FirstOrDefault(x => x.Name.LocalName == "Envelope");
-            XElement posted = new XElement("envelope", envelope == null ? null :
-                envelope.Elements().Where(x => x.Name.LocalName != "escmsg").Select(x => new XAttribute(x.Name.LocalName, x.Value)));
+            XElement posted = new XElement("envelope", envelope == null ? null : envelope.Attributes());
             return new XElement(ns + "TransactionResponse",
                 new XElement(ns + "TransactionResult",
                     new XElement(ns + "Xml", new XElement(waitFor.Length > 0 ? waitFor : "Response").ToString()),
