@@ -16,7 +16,17 @@ namespace SolveTia.Tests
             File.WriteAllText(TaxTable, "Social Security\t1\tGROSS * Percentage\tPercentage=0.062;Limit=168600\n" +
                                         "State Unemployment\t2\tGROSS * Percentage\tPercentage=0.027;Limit=9000\n");
             server = new SoapServer(SoapServer.DefaultPrefix, TaxTable);
-            server.Start();
+            // Another test run on this machine may hold the port for a while: wait for it.
+            for (int tries = 0; ; tries++)
+            {
+                try { server.Start(); break; }
+                catch (Exception e) when (tries < 60 && (e is System.Net.HttpListenerException || e is System.Net.Sockets.SocketException))
+                {
+                    server.Dispose();
+                    server = new SoapServer(SoapServer.DefaultPrefix, TaxTable);
+                    System.Threading.Thread.Sleep(1000);
+                }
+            }
         }
 
         public void Dispose()
