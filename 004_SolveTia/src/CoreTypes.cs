@@ -2,6 +2,8 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Runtime.Serialization.Formatters.Binary;
+using System.Xml;
+using System.Xml.Serialization;
 using SolveTia.Models;
 
 namespace SolveTia
@@ -46,6 +48,28 @@ namespace SolveTia
                 ms.Position = 0;
                 return (T)formatter.Deserialize(ms);
             }
+        }
+    }
+
+    /// <summary>ADO names the VB program reads through this library.</summary>
+    public class ADODB_DotNet
+    {
+        public enum ObjectStateEnum
+        {
+            adStateClosed = ADODB.ObjectStateEnum.adStateClosed
+        }
+    }
+
+    /// <summary>Objects as XML text.</summary>
+    public class SerializeObject
+    {
+        /// <summary>The object as XML with no declaration and no xsi/xsd namespaces.</summary>
+        public static string SerializeXML<T>(T source)
+        {
+            var sb = new System.Text.StringBuilder();
+            using (XmlWriter writer = XmlWriter.Create(sb, clsSerializer.GetXmlWriterSettings()))
+                new XmlSerializer(typeof(T)).Serialize(writer, source, clsSerializer.GetXmlSerializerNamespaces());
+            return sb.ToString();
         }
     }
 }
