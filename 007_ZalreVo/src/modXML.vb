@@ -31,7 +31,7 @@ Module modXML
             If String.IsNullOrEmpty(Value) Then Return ""
         ElseIf Value.GetType Is GetType(System.Double) Then
             If Value = 0 Then Return ""
-        ElseIf Value.GetType Is GetType(System.Integer) Then
+        ElseIf Value.GetType Is GetType(Integer) Then
             If Value = 0 Then Return ""
         ElseIf Value.GetType Is GetType(System.DateTime) Then
             Value = CStr(Value)
