@@ -18,8 +18,8 @@ namespace SolveTia.Models
         public string Memo { get { return _Memo; } set { _Memo = value; NotifyPropertyChanged("Memo"); } }
         private string _RecalledTransID;
         public string RecalledTransID { get { return _RecalledTransID; } set { _RecalledTransID = value; NotifyPropertyChanged("RecalledTransID"); } }
-        private object _SelectedItems;
-        public object SelectedItems { get { return _SelectedItems; } set { _SelectedItems = value; NotifyPropertyChanged("SelectedItems"); } }
+        private List<DepositItemModel> _SelectedItems = new List<DepositItemModel>();
+        public List<DepositItemModel> SelectedItems { get { return _SelectedItems; } set { _SelectedItems = value; NotifyPropertyChanged("SelectedItems"); } }
         private decimal _Total;
         public decimal Total { get { return _Total; } set { _Total = value; NotifyPropertyChanged("Total"); } }
         private decimal _TotalCash;

@@ -15,8 +15,10 @@ namespace SolveTia.Models
         public string RepairType { get { return _RepairType; } set { _RepairType = value; NotifyPropertyChanged("RepairType"); } }
         private decimal _Tax;
         public decimal Tax { get { return _Tax; } set { _Tax = value; NotifyPropertyChanged("Tax"); } }
-        private object _Total;
-        public object Total { get { return _Total; } set { _Total = value; NotifyPropertyChanged("Total"); } }
+        /// <summary>
+        /// The plain sum of the five parts.
+        /// </summary>
+        public decimal Total { get { return Material + Labor + Tax + Trip + MaterialAdder; } }
         private decimal _Trip;
         public decimal Trip { get { return _Trip; } set { _Trip = value; NotifyPropertyChanged("Trip"); } }
     }

@@ -20,8 +20,8 @@ namespace SolveTia.Models
         public decimal NetAmount { get { return _NetAmount; } set { _NetAmount = value; NotifyPropertyChanged("NetAmount"); } }
         private int _PayPeriods;
         public int PayPeriods { get { return _PayPeriods; } set { _PayPeriods = value; NotifyPropertyChanged("PayPeriods"); } }
-        private object _PayPeriodType;
-        public object PayPeriodType { get { return _PayPeriodType; } set { _PayPeriodType = value; NotifyPropertyChanged("PayPeriodType"); } }
+        private PayrollEarningModel.PRPayPeriodType _PayPeriodType;
+        public PayrollEarningModel.PRPayPeriodType PayPeriodType { get { return _PayPeriodType; } set { _PayPeriodType = value; NotifyPropertyChanged("PayPeriodType"); } }
         private List<PayrollTaxModel> _Taxes = new List<PayrollTaxModel>();
         public List<PayrollTaxModel> Taxes { get { return _Taxes; } set { _Taxes = value; NotifyPropertyChanged("Taxes"); } }
         private decimal _TotalHours;

@@ -164,8 +164,8 @@ namespace SolveTia.Models
         public decimal SalaryPercentage { get { return _SalaryPercentage; } set { _SalaryPercentage = value; NotifyPropertyChanged("SalaryPercentage"); } }
         private bool _ThirdPartySickPay;
         public bool ThirdPartySickPay { get { return _ThirdPartySickPay; } set { _ThirdPartySickPay = value; NotifyPropertyChanged("ThirdPartySickPay"); } }
-        private object _TimeEntryIDList;
-        public object TimeEntryIDList { get { return _TimeEntryIDList; } set { _TimeEntryIDList = value; NotifyPropertyChanged("TimeEntryIDList"); } }
+        private List<string> _TimeEntryIDList = new List<string>();
+        public List<string> TimeEntryIDList { get { return _TimeEntryIDList; } set { _TimeEntryIDList = value; NotifyPropertyChanged("TimeEntryIDList"); } }
         private string _VendorID;
         public string VendorID { get { return _VendorID; } set { _VendorID = value; NotifyPropertyChanged("VendorID"); } }
     }

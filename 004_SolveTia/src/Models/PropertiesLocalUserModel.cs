@@ -125,8 +125,8 @@ namespace SolveTia.Models
         public decimal MapBottomLngDbl { get { return _MapBottomLngDbl; } set { _MapBottomLngDbl = value; NotifyPropertyChanged("MapBottomLngDbl"); } }
         private int _MapHeight;
         public int MapHeight { get { return _MapHeight; } set { _MapHeight = value; NotifyPropertyChanged("MapHeight"); } }
-        private object _MappingSolution;
-        public object MappingSolution { get { return _MappingSolution; } set { _MappingSolution = value; NotifyPropertyChanged("MappingSolution"); } }
+        private PropertiesLocalUserModel.MappingEnum _MappingSolution;
+        public PropertiesLocalUserModel.MappingEnum MappingSolution { get { return _MappingSolution; } set { _MappingSolution = value; NotifyPropertyChanged("MappingSolution"); } }
         private bool _MapPinned;
         public bool MapPinned { get { return _MapPinned; } set { _MapPinned = value; NotifyPropertyChanged("MapPinned"); } }
         private int _MapSizeInt;

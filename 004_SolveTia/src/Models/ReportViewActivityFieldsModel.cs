@@ -9,6 +9,14 @@ namespace SolveTia.Models
         private List<ReportViewActivityFieldModel> _Fields = new List<ReportViewActivityFieldModel>();
         public List<ReportViewActivityFieldModel> Fields { get { return _Fields; } set { _Fields = value; NotifyPropertyChanged("Fields"); } }
 
-        // METHOD Value(object) → string
+        /// <summary>
+        /// The value of the field of the given parameter type; empty when the set has none.
+        /// </summary>
+        public string Value(object param)
+        {
+            foreach (ReportViewActivityFieldModel field in Fields)
+                if (field.ParamType.Equals(param)) return field.Value;
+            return "";
+        }
     }
 }

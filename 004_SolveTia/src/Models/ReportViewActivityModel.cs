@@ -107,9 +107,17 @@ namespace SolveTia.Models
         public ReportViewActivityModel.ResourceIconEnum ResourceIcon { get { return _ResourceIcon; } set { _ResourceIcon = value; NotifyPropertyChanged("ResourceIcon"); } }
         private bool _SeparatorAfter;
         public bool SeparatorAfter { get { return _SeparatorAfter; } set { _SeparatorAfter = value; NotifyPropertyChanged("SeparatorAfter"); } }
-        private int _ValueCount;
-        public int ValueCount { get { return _ValueCount; } set { _ValueCount = value; NotifyPropertyChanged("ValueCount"); } }
+        /// <summary>
+        /// The number of value sets the activity was launched with.
+        /// </summary>
+        public int ValueCount { get { return LaunchValues.Count; } }
 
-        // METHOD Value(ReportViewActivityFieldModel.ParamEnum) → object
+        /// <summary>
+        /// The value of the given parameter in the first value set; empty when it wasn't passed.
+        /// </summary>
+        public object Value(ReportViewActivityFieldModel.ParamEnum param)
+        {
+            return LaunchValues.Count == 0 ? "" : LaunchValues[0].Value(param);
+        }
     }
 }

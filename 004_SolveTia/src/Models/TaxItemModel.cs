@@ -24,6 +24,13 @@ namespace SolveTia.Models
         private string _Vendor;
         public string Vendor { get { return _Vendor; } set { _Vendor = value; NotifyPropertyChanged("Vendor"); } }
 
-        // METHOD IsEmpty() → bool
+        /// <summary>
+        /// A slot with no name, description, account or vendor and a zero rate holds no tax.
+        /// </summary>
+        public bool IsEmpty()
+        {
+            return string.IsNullOrEmpty(Name) && string.IsNullOrEmpty(Description) && string.IsNullOrEmpty(Account)
+                && string.IsNullOrEmpty(Vendor) && Rate == 0;
+        }
     }
 }

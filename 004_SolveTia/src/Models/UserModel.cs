@@ -21,9 +21,25 @@ namespace SolveTia.Models
         private string _User;
         public string User { get { return _User; } set { _User = value; NotifyPropertyChanged("User"); } }
 
-        // METHOD AddPrivilege(string) → void
+        /// <summary>
+        /// Adds the privilege as a new row for the next Modify; one the user already holds is left.
+        /// </summary>
+        public void AddPrivilege(string privilege)
+        {
+            if (HasPrivilege(privilege)) return;
+            Privileges.Add(new UserPrivilegeModel { User = User, Privilege = privilege, OperationState = OperationStateEnum.Add });
+        }
 
-        // METHOD HasPrivilege(string) → bool
+        /// <summary>
+        /// True when the user holds the privilege and it isn't marked for deletion.
+        /// </summary>
+        public bool HasPrivilege(string privilege)
+        {
+            foreach (UserPrivilegeModel item in Privileges)
+                if (string.Equals(item.Privilege, privilege, StringComparison.OrdinalIgnoreCase) && item.OperationState != OperationStateEnum.Delete)
+                    return true;
+            return false;
+        }
 
         public void Validate()
         {

@@ -14,6 +14,12 @@ namespace SolveTia.Models
         private string _Number;
         public string Number { get { return _Number; } set { _Number = value; NotifyPropertyChanged("Number"); } }
 
-        // METHOD IsEmpty() → bool
+        /// <summary>
+        /// A contact slot with no name, number, extension or e-mail is unused.
+        /// </summary>
+        public bool IsEmpty()
+        {
+            return string.IsNullOrEmpty(Name) && string.IsNullOrEmpty(Number) && string.IsNullOrEmpty(Extension) && string.IsNullOrEmpty(Email);
+        }
     }
 }

@@ -12,7 +12,7 @@ namespace SolveTia.Models
         public string FullName { get { return _FullName; } set { _FullName = value; NotifyPropertyChanged("FullName"); } }
         private List<VendorLocationModel> _Locations = new List<VendorLocationModel>();
         public List<VendorLocationModel> Locations { get { return _Locations; } set { _Locations = value; NotifyPropertyChanged("Locations"); } }
-        private object _Vendor;
-        public object Vendor { get { return _Vendor; } set { _Vendor = value; NotifyPropertyChanged("Vendor"); } }
+        private string _Vendor;
+        public string Vendor { get { return _Vendor; } set { _Vendor = value; NotifyPropertyChanged("Vendor"); } }
     }
 }

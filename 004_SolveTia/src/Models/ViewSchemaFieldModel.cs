@@ -17,6 +17,8 @@ namespace SolveTia.Models
         public string Description { get { return _Description; } set { _Description = value; NotifyPropertyChanged("Description"); } }
         private ReportViewFilterModel.FieldTypeEnum _FieldType;
         public ReportViewFilterModel.FieldTypeEnum FieldType { get { return _FieldType; } set { _FieldType = value; NotifyPropertyChanged("FieldType"); } }
+        private bool _IsSelected;
+        public bool IsSelected { get { return _IsSelected; } set { _IsSelected = value; NotifyPropertyChanged("IsSelected"); } }
         private string _Name;
         public string Name { get { return _Name; } set { _Name = value; NotifyPropertyChanged("Name"); } }
         private string _Table;

@@ -19,6 +19,10 @@ namespace SolveTia.ViewModels
         public PageViewModel()
         {
         }
+
+        public virtual void Initialize()
+        {
+        }
         #region Commands
 
         /// <summary>
