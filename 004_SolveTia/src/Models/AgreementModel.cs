@@ -16,15 +16,18 @@ namespace SolveTia.Models
             Period5Year
         }
 
+        /// <summary>
+        /// The same order as the desktop agreement's week-beginning setting.
+        /// </summary>
         public enum ScheduleWeekBeginningEnum
         {
-            Friday,
-            Monday,
-            Saturday,
             Sunday,
-            Thursday,
+            Monday,
             Tuesday,
-            Wednesday
+            Wednesday,
+            Thursday,
+            Friday,
+            Saturday
         }
 
         public enum UsagePeriodTypeEnum

@@ -27,29 +27,34 @@ namespace SolveTia.Models
             SubstitutePaymentsInLieuOfDividendsOrInterest
         }
 
+        /// <summary>
+        /// The stored account categories, numbered as the desktop ledger stores them.
+        /// </summary>
         public enum CategoryEnum
         {
-            eAccountCatAccountsPayable,
-            eAccountCatAccountsReceivable,
-            eAccountCatCash,
-            eAccountCatCostOfSales,
-            eAccountCatError,
-            eAccountCatFixedAssets,
-            eAccountCatInventory,
-            eAccountCatLongTermLiab,
-            eAccountCatOtherAssets,
-            eAccountCatOtherCurrentAssets,
-            eAccountCatOtherCurrentLiab,
-            eAccountCatOtherExpenses,
-            eAccountCatOtherIncome,
-            eAccountCatOverhead,
-            eAccountCatOwnerEquity,
-            eAccountCatSalesIncome
+            eAccountCatError = -1,
+            eAccountCatCash = 1,
+            eAccountCatAccountsReceivable = 2,
+            eAccountCatInventory = 3,
+            eAccountCatOtherCurrentAssets = 4,
+            eAccountCatFixedAssets = 5,
+            eAccountCatOtherAssets = 6,
+            eAccountCatAccountsPayable = 7,
+            eAccountCatOtherCurrentLiab = 8,
+            eAccountCatLongTermLiab = 9,
+            eAccountCatOwnerEquity = 10,
+            eAccountCatSalesIncome = 11,
+            eAccountCatOtherIncome = 12,
+            eAccountCatCostOfSales = 13,
+            eAccountCatOverhead = 14,
+            eAccountCatOtherExpenses = 15
         }
 
         public enum OverheadMethodEnum
         {
-            eOverheadMethodPercent
+            eOverheadMethodNone = 0,
+            eOverheadMethodIncome = 100,
+            eOverheadMethodPercent = 200
         }
 
         private JournalModel.AccountGroup _AccountGroup;

@@ -16,11 +16,9 @@ namespace SolveTia.Models
 
         public enum OverheadMethodEnum
         {
-        }
-
-        public enum RouteFromEnum
-        {
-            Company
+            eOverheadMethodNone = 0,
+            eOverheadMethodIncome = 100,
+            eOverheadMethodPercent = 200
         }
 
         public enum SexEnum

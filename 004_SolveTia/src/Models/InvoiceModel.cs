@@ -7,16 +7,19 @@ namespace SolveTia.Models
     [Serializable]
     public class InvoiceModel : BaseModel
     {
+        /// <summary>
+        /// Numbered as the InvType codes the desktop program compares.
+        /// </summary>
         public enum InvoiceTypeEnum
         {
-            CallBack,
-            CreditMemo,
-            CreditPOS,
-            InterCompanyBilling,
-            NoCharge,
-            Normal,
-            POS,
-            Quote
+            Normal = 0,
+            POS = 1,
+            Quote = 2,
+            CreditMemo = 3,
+            CreditPOS = 4,
+            NoCharge = 5,
+            CallBack = 6,
+            InterCompanyBilling = 7
         }
 
         public enum QuoteStatusEnum

@@ -12,55 +12,81 @@ namespace SolveTia.Models
             Liability
         }
 
+        /// <summary>
+        /// The ledger's stored codes.
+        /// </summary>
         public enum AccrualTypeEnum
         {
-            eAccountsPayable,
-            eLiability,
-            eNone,
-            eSalesTaxPayable
+            eNone = 0,
+            eAccountsPayable = 100,
+            eSalesTaxPayable = 200,
+            eLiability = 250,
+            eAccountsReceivable = 300
         }
 
         public enum CheckTieTypeEnum
         {
-            eCheckCustomer,
-            eCheckEmployee,
-            eCheckNormal,
-            eCheckVendor
+            eCheckNormal = 0,
+            eCheckCustomer = 100,
+            eCheckEmployee = 200,
+            eCheckVendor = 300
         }
 
+        /// <summary>
+        /// eClearedNo is the open (not cleared) state.
+        /// </summary>
         public enum ClearedEnum
         {
-            eClearedCleared,
-            eClearedElectronically,
-            eClearedNo,
-            eClearedOpen
+            eClearedOpen = 0,
+            eClearedNo = 0,
+            eClearedMarked = 50,
+            eClearedCleared = 100,
+            eClearedElectronically = 200
         }
 
+        /// <summary>
+        /// eCostLabor is the labor cost type.
+        /// </summary>
         public enum CostTypeEnum
         {
-            eCostLabor,
-            eTypeNone
+            eTypeNone = 0,
+            eTypeMaterial = 100,
+            eTypeEquipment = 150,
+            eTypeLabor = 200,
+            eCostLabor = 200,
+            eTypeSubcontractor = 300,
+            eTypePermits = 400,
+            eTypeOther = 500
         }
 
+        /// <summary>
+        /// The ledger's stored Source codes; the opening balance journal is 0.
+        /// </summary>
         public enum GLSourceEnum
         {
-            eSourceBudget,
-            eSourceEstimates,
-            eSourceJournal,
-            eSourceOpeninigBalanceJournal,
-            eSourcePayables,
-            eSourceReceivables,
-            eSourceSales
+            eSourceOpeninigBalanceJournal = 0,
+            eSourceBudget = 50,
+            eSourceEstimates = 100,
+            eSourceJournal = 200,
+            eSourcePayables = 300,
+            eSourceSales = 400,
+            eSourceReceivables = 500,
+            eSourceInventory = 600,
+            eSourcePayroll = 700,
+            eSourceChecking = 800
         }
 
+        /// <summary>
+        /// The ledger's stored TransType codes.
+        /// </summary>
         public enum TransTypeEnum
         {
-            Check,
-            Deposit,
-            Journal,
-            Payables_Bill,
-            Receivables_Header_Debit,
-            Receivables_Payment
+            Journal = 0,
+            Payables_Bill = 300,
+            Receivables_Payment = 500,
+            Receivables_Header_Debit = 502,
+            Check = 800,
+            Deposit = 805
         }
 
         private string _AccountID;

@@ -15,16 +15,19 @@ namespace SolveTia.Models
             Quantity
         }
 
+        /// <summary>
+        /// The stored PRPayItem.ItemType codes: wages 100, additions and deductions 200-400, taxes 500-700.
+        /// </summary>
         public enum PRItemType
         {
-            Addition,
-            CompanyContribution,
-            Deduction,
-            FederalTax,
-            None,
-            OtherTax,
-            StateTax,
-            Wage
+            None = 0,
+            Wage = 100,
+            Addition = 200,
+            Deduction = 300,
+            CompanyContribution = 400,
+            FederalTax = 500,
+            StateTax = 600,
+            OtherTax = 700
         }
 
         public enum PRLimitType

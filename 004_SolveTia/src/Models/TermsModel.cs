@@ -7,8 +7,8 @@ namespace SolveTia.Models
     {
         public enum TypeEnum
         {
-            DateDriven,
-            Standard
+            Standard = 0,
+            DateDriven = 1
         }
 
         private decimal _Discount;
