@@ -21,6 +21,11 @@ namespace SolveTia.Models
             eOverheadMethodPercent = 200
         }
 
+        public enum RouteFromEnum
+        {
+            Company
+        }
+
         public enum SexEnum
         {
         }
