@@ -33,7 +33,8 @@ namespace SolveTia.Models
             { "Agreement_OriginalContractDate", "OrigContr" }, { "Agreement_ExpirationDate", "ExpireDate" },
             { "Agreement_RenewalDate", "RenewDate" }, { "Agreement_ContractAmount", "ContrAmt" }, { "Agreement_ContractPeriod", "ContrPer" },
             { "Customer_Active", "CustomerInactive" }, { "CustomerLocation_Active", "LocationInactive" },
-            { "Employee_ID", "EmpNo" }, { "Employee_IsUnassignedTech", "Unassign" }, { "Task_Active", "TaskInactive" },
+            { "Employee_ID", "EmpNo" }, { "EmployeePay_ID", "EmpNo" }, { "EmployeeRaise_ID", "EmpNo" }, { "PRDirectDeposit_ID", "EmpNo" },
+            { "Employee_IsUnassignedTech", "Unassign" }, { "Task_Active", "TaskInactive" },
             { "Vendor_Active", "VendorInactive" }, { "VendorLocation_Active", "LocInactive" }, { "InvoiceSort_Active", "SortCodeInactive" }
         };
 

@@ -10,8 +10,13 @@ namespace SolveTia.Models
         {
         }
 
+        /// <summary>
+        /// Stored as the desktop reports read it: 0 single, 1 married.
+        /// </summary>
         public enum MaritalStatusEnum
         {
+            Single = 0,
+            Married = 1
         }
 
         public enum OverheadMethodEnum
@@ -34,7 +39,7 @@ namespace SolveTia.Models
         public string AccountKey { get { return _AccountKey; } set { _AccountKey = value; NotifyPropertyChanged("AccountKey"); } }
         private bool _Active;
         public bool Active { get { return _Active; } set { _Active = value; NotifyPropertyChanged("Active"); } }
-        private AddressModel _Address;
+        private AddressModel _Address = new AddressModel();
         public AddressModel Address { get { return _Address; } set { _Address = value; NotifyPropertyChanged("Address"); } }
         private string _AltPhone;
         public string AltPhone { get { return _AltPhone; } set { _AltPhone = value; NotifyPropertyChanged("AltPhone"); } }

@@ -5,7 +5,7 @@ namespace SolveTia.Models
     [Serializable]
     public class GeoLocationModel : BaseModel
     {
-        private AddressModel _Address;
+        private AddressModel _Address = new AddressModel();
         public AddressModel Address { get { return _Address; } set { _Address = value; NotifyPropertyChanged("Address"); } }
         private string _LaborRateID;
         public string LaborRateID { get { return _LaborRateID; } set { _LaborRateID = value; NotifyPropertyChanged("LaborRateID"); } }

@@ -14,7 +14,7 @@ namespace SolveTia.Models
         public string ID { get { return _ID; } set { _ID = value; NotifyPropertyChanged("ID"); } }
         private List<MemorizedTransactionLineItemModel> _Items = new List<MemorizedTransactionLineItemModel>();
         public List<MemorizedTransactionLineItemModel> Items { get { return _Items; } set { _Items = value; NotifyPropertyChanged("Items"); } }
-        private RecurrenceModel _RecurObject;
+        private RecurrenceModel _RecurObject = new RecurrenceModel();
         public RecurrenceModel RecurObject { get { return _RecurObject; } set { _RecurObject = value; NotifyPropertyChanged("RecurObject"); } }
         private bool _Scheduled;
         public bool Scheduled { get { return _Scheduled; } set { _Scheduled = value; NotifyPropertyChanged("Scheduled"); } }

@@ -8,7 +8,7 @@ namespace SolveTia.Models
     {
         private bool _Active;
         public bool Active { get { return _Active; } set { _Active = value; NotifyPropertyChanged("Active"); } }
-        private AddressModel _Address;
+        private AddressModel _Address = new AddressModel();
         public AddressModel Address { get { return _Address; } set { _Address = value; NotifyPropertyChanged("Address"); } }
         private string _ContactEmail1;
         public string ContactEmail1 { get { return _ContactEmail1; } set { _ContactEmail1 = value; NotifyPropertyChanged("ContactEmail1"); } }

@@ -6,7 +6,7 @@ namespace SolveTia.Models
     [Serializable]
     public class VendorModel : BaseModel
     {
-        private AddressModel _Address;
+        private AddressModel _Address = new AddressModel();
         public AddressModel Address { get { return _Address; } set { _Address = value; NotifyPropertyChanged("Address"); } }
         private string _FullName;
         public string FullName { get { return _FullName; } set { _FullName = value; NotifyPropertyChanged("FullName"); } }
