@@ -6,24 +6,30 @@ namespace SolveTia.Models
     [Serializable]
     public class InventoryItemModel : BaseModel
     {
+        /// <summary>
+        /// Numbered as the desktop program stores item types.
+        /// </summary>
         public enum ItemTypeEnum
         {
-            Billing,
-            History,
-            Inventory,
-            None
+            Inventory = 0,
+            History = 100,
+            Billing = 200,
+            None = 300
         }
 
         public enum PartTypeEnum
         {
-            Assembly,
-            None,
-            Serial,
-            Stock
+            None = 0,
+            Stock = 100,
+            Serial = 200,
+            Assembly = 300
         }
 
         public enum SpiffMethodEnum
         {
+            None = 0,
+            FlatAmount = 100,
+            PercentOfPrice = 200
         }
 
         private bool _Active;
