@@ -64,7 +64,7 @@ namespace SolveTia.SQLControllers
             if (IncludeHistory)
             {
                 if (sbrec.Length != 0) sbrec.Append(" OR");
-                sbrec.Append(" RecordType = " + ((int)HistoryItemModel.RecordTypeEnum.History).ToString());
+                sbrec.Append(" RecordType = " + ((int)HistoryItemModel.RecordTypeEnum.HistoryRecord).ToString());
             }
                         
             StringBuilder sbquery = new StringBuilder();
