@@ -15,16 +15,19 @@ namespace SolveTia.Models
             Quantity
         }
 
+        /// <summary>
+        /// The stored PRPayItem.ItemType codes: wages 100, additions and deductions 200-400, taxes 500-700.
+        /// </summary>
         public enum PRItemType
         {
-            Addition,
-            CompanyContribution,
-            Deduction,
-            FederalTax,
-            None,
-            OtherTax,
-            StateTax,
-            Wage
+            None = 0,
+            Wage = 100,
+            Addition = 200,
+            Deduction = 300,
+            CompanyContribution = 400,
+            FederalTax = 500,
+            StateTax = 600,
+            OtherTax = 700
         }
 
         public enum PRLimitType
@@ -164,8 +167,8 @@ namespace SolveTia.Models
         public decimal SalaryPercentage { get { return _SalaryPercentage; } set { _SalaryPercentage = value; NotifyPropertyChanged("SalaryPercentage"); } }
         private bool _ThirdPartySickPay;
         public bool ThirdPartySickPay { get { return _ThirdPartySickPay; } set { _ThirdPartySickPay = value; NotifyPropertyChanged("ThirdPartySickPay"); } }
-        private object _TimeEntryIDList;
-        public object TimeEntryIDList { get { return _TimeEntryIDList; } set { _TimeEntryIDList = value; NotifyPropertyChanged("TimeEntryIDList"); } }
+        private List<string> _TimeEntryIDList = new List<string>();
+        public List<string> TimeEntryIDList { get { return _TimeEntryIDList; } set { _TimeEntryIDList = value; NotifyPropertyChanged("TimeEntryIDList"); } }
         private string _VendorID;
         public string VendorID { get { return _VendorID; } set { _VendorID = value; NotifyPropertyChanged("VendorID"); } }
     }
