@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using WebServices;
 using Xunit;
 
@@ -75,21 +76,26 @@ namespace SolveTia.Tests
             Assert.Equal("DECLINED Card declined", t.ErrorDescription);
         }
 
-        [Fact]
-        public void TaxFormulaLookupReturnsTheRateOfTheTable()
+        // Under Mono, a process with no entry assembly (this test host) loses its WCF client
+        // endpoints once SolveTia's Settings are read, so the TeldaNex calls run in a domain of their own.
+        static string InOwnDomain(CrossAppDomainDelegate work)
         {
-            // Under Mono, a process with no entry assembly (this test host) loses its WCF client
-            // endpoints once SolveTia's Settings are read, so the lookup runs in a domain of its own.
-            AppDomain domain = AppDomain.CreateDomain("TaxFormula", null, AppDomain.CurrentDomain.SetupInformation);
+            AppDomain domain = AppDomain.CreateDomain("TeldaNex", null, AppDomain.CurrentDomain.SetupInformation);
             try
             {
-                domain.DoCallBack(LookUpStateUnemploymentRate);
-                Assert.Equal("Success Percentage=0.027 type 2", domain.GetData("result"));
+                domain.DoCallBack(work);
+                return (string)domain.GetData("result");
             }
             finally
             {
                 AppDomain.Unload(domain);
             }
+        }
+
+        [Fact]
+        public void TaxFormulaLookupReturnsTheRateOfTheTable()
+        {
+            Assert.Equal("Success Percentage=0.027 type 2", InOwnDomain(LookUpStateUnemploymentRate));
         }
 
         static void LookUpStateUnemploymentRate()
@@ -98,6 +104,19 @@ namespace SolveTia.Tests
             TeldaNex.TaxFormula130001 formula = new TeldaNex.TeldaNex130001().Formula("State Unemployment", "0001234", ref error);
             AppDomain.CurrentDomain.SetData("result", error + " " + formula.NameValuePairs[0].Key + "=" +
                 formula.NameValuePairs[0].Value + " type " + formula.Type);
+        }
+
+        [Fact]
+        public void TaxTableListNamesTheFormulasOfTheTable()
+        {
+            Assert.Equal("Social Security,State Unemployment|", InOwnDomain(ListTaxTables));
+        }
+
+        static void ListTaxTables()
+        {
+            var list = Services.PayrollTaxFormulaService.List("0001234");
+            AppDomain.CurrentDomain.SetData("result", string.Join(",", list.Select(x => x.Name)) + "|" +
+                Services.PayrollTaxFormulaService.ErrorMessage);
         }
     }
 }
