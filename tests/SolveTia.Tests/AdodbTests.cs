@@ -7,9 +7,6 @@ using SolveTia.Models;
 using SolveTia.SQLControllers;
 using Xunit;
 
-// The controllers share one static connection (SQLControllerBase.Conn), so test classes take turns.
-[assembly: CollectionBehavior(DisableTestParallelization = true)]
-
 namespace SolveTia.Tests
 {
     /// <summary>
