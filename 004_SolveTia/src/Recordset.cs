@@ -9,13 +9,22 @@ namespace SolveTia
     /// with the helpers the callers use (Edit, SetFieldValue, Get/SetDateField, Dataview). It
     /// converts to and from ADODB.Recordset; both views share the one underlying recordset.
     /// </summary>
+    public delegate void FetchCompleteEventHandler(ADODB.Error pError, ref EventStatusEnum adStatus, Recordset pRecordset);
+
     public class Recordset
     {
+        /// <summary>Passed on from BaseRecordset's FetchComplete (asynchronous open).</summary>
+        public event FetchCompleteEventHandler FetchComplete;
+
         public Recordset() : this(new ADODB.Recordset()) { }
 
         public Recordset(ADODB.Recordset rs)
         {
             BaseRecordset = rs;
+            rs.FetchComplete += (ADODB.Error pError, ref EventStatusEnum adStatus, ADODB.Recordset pRecordset) =>
+            {
+                if (FetchComplete != null) FetchComplete(pError, ref adStatus, this);
+            };
         }
 
         public ADODB.Recordset BaseRecordset { get; private set; }
