@@ -505,7 +505,7 @@ namespace CaldeLix
                             szTender.CheckDate = payEn.Date;
                             szTender.PayType = "Check";
                             break;
-                        case SolveTia.PaymentEntry.PaymentType.CreditCard:
+                        case SolveTia.PaymentEntry.PaymentType.Credit:
                             szTender.Amount = payEn.Amount;
                             szTender.Auth = payEn.CardAuth;
                             szTender.CardNumber = payEn.Number;

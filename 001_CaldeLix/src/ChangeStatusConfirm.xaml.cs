@@ -1,5 +1,7 @@
 using System;
+using System.Collections.Generic;
 using System.Linq;
+using System.Xml.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using CaldeLix.MiddleTierWebService;

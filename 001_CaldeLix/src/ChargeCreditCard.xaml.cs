@@ -145,16 +145,16 @@ namespace CaldeLix
                     objPayment.CardType = "";
                     switch( clsGlobals.State.MerchantWareTransObject.CardType )
                     {
-                            case MerchantWareTransaction.eCardType.AmericanExpress:
+                            case MerchantWareTransaction.eCardType.AMEX:
                             objPayment.CardType = "American Express";
                             break;
-                            case MerchantWareTransaction.eCardType.Visa:
+                            case MerchantWareTransaction.eCardType.VISA:
                             objPayment.CardType = "Visa";
                             break;
-                            case MerchantWareTransaction.eCardType.MasterCard:
+                            case MerchantWareTransaction.eCardType.MASTERCARD:
                             objPayment.CardType = "MasterCard";
                             break;
-                            case MerchantWareTransaction.eCardType.Discover:
+                            case MerchantWareTransaction.eCardType.DISCOVER:
                             objPayment.CardType = "Discover";
                             break;
                     }

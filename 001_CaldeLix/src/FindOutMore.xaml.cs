@@ -9,7 +9,7 @@ namespace CaldeLix
     public partial class FindOutMore : Page
     {
 
-        const string UtilitiesWebService120000Ticket = "YOUR_UTILITIES_SERVICE_TICKET";
+        internal const string UtilitiesWebService120000Ticket = "YOUR_UTILITIES_SERVICE_TICKET";
         UtilitiesWebService120001SoapClient m_objClient;
         bool m_bAbort = false;
 

@@ -4,7 +4,6 @@ using System.Windows.Controls;
 using System.Windows.Navigation;
 
 using SolveTia;
-using RENBEDORSuppNet;
 using VelviTix;
 
 namespace CaldeLix

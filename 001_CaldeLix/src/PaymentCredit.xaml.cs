@@ -6,7 +6,6 @@ using System.Windows.Navigation;
 using System.Globalization;
 
 using SolveTia;
-using RENBEDORSuppNet;
 using VelviTix;
 
 namespace CaldeLix

@@ -74,7 +74,7 @@ namespace CaldeLix
             #endregion
             
             #region "Sounds"
-            ObnoFen.SoundNotifications.Play(ObnoFen.SoundNotifications.SoundEnum.UpdateWizardLogon); //notification sound
+            ObnoFen.SoundNotifications.Play(ObnoFen.SoundNotifications.SoundEnum.ScanItem, false); //notification sound
             #endregion
 
             #region "Navigation"
@@ -279,7 +279,7 @@ namespace CaldeLix
                     if (App.InventoryDB.Serial)
                     {
                         objSale.PartType = "Serial";
-                        ObnoFen.SoundNotifications.Play(ObnoFen.SoundNotifications.SoundEnum.Save); //notification sound
+                        ObnoFen.SoundNotifications.Play(ObnoFen.SoundNotifications.SoundEnum.ScanSerialNumber, false); //notification sound
                         this.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Send, (System.Threading.ThreadStart)delegate()
                         {
                             SerialNumber.Text = "";
@@ -307,7 +307,7 @@ namespace CaldeLix
             }
             else
             {
-                ObnoFen.SoundNotifications.Play(ObnoFen.SoundNotifications.SoundEnum.Error); //notification sound
+                ObnoFen.SoundNotifications.Play(ObnoFen.SoundNotifications.SoundEnum.ItemDoesntExist, false); //notification sound
                 this.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Send, (System.Threading.ThreadStart)delegate()
                 {
                     ScanInfo.Text = "Item '" + part + "' does not exist in the database";

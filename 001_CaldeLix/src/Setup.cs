@@ -8,7 +8,6 @@ using VelviTix;
 using SolveTia;
 using System.Xml.Linq;
 using System.Net.NetworkInformation;
-using ESCMobileSupp;
 
 namespace CaldeLix {
     public partial class Setup

@@ -5,7 +5,6 @@ using System.Xml.Linq;
 using System.Windows;
 using System.Data;
 using System.Windows.Controls;
-using RENBEDOR_Mobile_Supplimentary;
 using SolveTia;
 
 namespace CaldeLix

@@ -1,7 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
 
-using RENBEDORMobileShared;
 using VelviTix;
 
 namespace CaldeLix

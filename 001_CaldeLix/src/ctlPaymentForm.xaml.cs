@@ -59,7 +59,7 @@ namespace CaldeLix {
                     case SolveTia.PaymentEntry.PaymentType.Check:
                         this.txtCheckAmount.Text = string.Format("{0:C}", payment.Amount);
                         break;
-                    case SolveTia.PaymentEntry.PaymentType.CreditCard:
+                    case SolveTia.PaymentEntry.PaymentType.Credit:
                         this.txtCreditAmount.Text = string.Format("{0:C}", payment.Amount);
                         break;
                 }

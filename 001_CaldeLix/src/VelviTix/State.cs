@@ -445,7 +445,7 @@ namespace VelviTix
     /// Output format comes from the inherited writer settings and namespaces, so changes there
     /// change every saved state.
     /// </summary>
-    public class StateSerializer : RENBEDORMobileSerializer
+    public class StateSerializer : ESCMobileSerializer
     {
         public string SaveToXML(clsState obj)
         {

@@ -1,7 +1,6 @@
 using System;
 using System.IO.IsolatedStorage;
 using System.Windows;
-using ESCMobileSupp;
 using ObnoFen;
 using SolveTia;
 using System.IO;
