@@ -176,7 +176,7 @@ namespace CaldeLix
 
                     // Flags the dispatch list for a refresh when the user came from it, then goes
                     // back to the previous page.
-                    if (VelviTix.clsGlobals.State.AppArea == VelviTix.clsGlobals.AppAreaEnum.DispatchListScreen)
+                    if (VelviTix.clsGlobals.State.AppArea == VelviTix.clsState.eAppArea.Dispatches)
                     {
                         VelviTix.clsGlobals.State.GoingToDispatchListScreen = true;
                     }

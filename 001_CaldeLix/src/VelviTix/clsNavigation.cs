@@ -49,7 +49,7 @@ namespace VelviTix
                 case eNagivagtionPage.Error: return new ErrorReport();
                 case eNagivagtionPage.SalesItemSearch: return new SalesItemSearch();
                 case eNagivagtionPage.SalesItemSearchResults: return new SalesItemSearchResults();
-                case eNagivagtionPage.SalesItemDetail: return Late("SalesItemDetail");
+                case eNagivagtionPage.SalesItemDetail: return new SalesItemDetail();
                 case eNagivagtionPage.CashPayment: return new CashPayment();
                 case eNagivagtionPage.CreditPayment: return new PaymentCredit();
                 case eNagivagtionPage.CheckPayment: return new PaymentCheck();
@@ -62,7 +62,7 @@ namespace VelviTix
                 case eNagivagtionPage.FindOutMore: return new FindOutMore();
                 case eNagivagtionPage.AddPhoto: return new AddPhoto();
                 case eNagivagtionPage.SignatureCapture: return new SignatureCapture();
-                case eNagivagtionPage.AddEquipment: return Late("AddEquipment");
+                case eNagivagtionPage.AddEquipment: return new AddEquipment();
                 case eNagivagtionPage.ChangeStatusConfirm: return new ChangeStatusConfirm();
                 case eNagivagtionPage.About: return new About();
                 case eNagivagtionPage.AddQuote: return Late("AddQuote");
@@ -73,7 +73,7 @@ namespace VelviTix
                 case eNagivagtionPage.ManageDispatchDetails: return new ManageDispatchDetails();
                 case eNagivagtionPage.ScheduleDispatch: return new ScheduleDispatch();
                 case eNagivagtionPage.ScheduleDispatchTime: return new ScheduleDispatchTime();
-                case eNagivagtionPage.AddDispatch: return Late("AddDispatch");
+                case eNagivagtionPage.AddDispatch: return new AddDispatch();
                 case eNagivagtionPage.DispatchList: return new DispatchList(false);
                 case eNagivagtionPage.RecentDispatches: return new DispatchList(true);
                 case eNagivagtionPage.ScheduleDispatchNotes: return new ScheduleDispatchNotes();
