@@ -4,6 +4,8 @@ using System.Windows;
 using System.Windows.Controls;
 using VelviTix;
 
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("CaldeLix.Tests")]
+
 namespace CaldeLix
 {
     /// <summary>

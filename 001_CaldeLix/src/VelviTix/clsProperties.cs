@@ -36,9 +36,10 @@ namespace VelviTix
         public int GPSInterval { get; set; }
         public MobileSettings Settings { get; set; } = new MobileSettings();
 
-        /// <summary>The photo being attached (not saved).</summary>
+        /// <summary>The photo being attached (not saved; held as object so the settings load without WPF).</summary>
         [XmlIgnore]
-        public BitmapImage CurrentImage { get; set; }
+        public BitmapImage CurrentImage { get { return (BitmapImage)m_objCurrentImage; } set { m_objCurrentImage = value; } }
+        private object m_objCurrentImage;
         [XmlIgnore]
         public System.Drawing.Bitmap CurrentImageBitmap { get; set; }
     }

@@ -1,0 +1,158 @@
+using System;
+using System.IO;
+using System.Reflection;
+using System.Threading;
+using System.Xml.Linq;
+using SolveTia;
+using VelviTix;
+using Xunit;
+
+namespace CaldeLix.Tests
+{
+    /// <summary>The technician's client through its own non-window classes.</summary>
+    public class ClientTests : IDisposable
+    {
+        readonly string dir = Path.Combine(Path.GetTempPath(), "caldelix-" + Guid.NewGuid().ToString("N"));
+
+        public ClientTests()
+        {
+            Directory.CreateDirectory(dir);
+            clsGlobals.DataDirectory = dir;
+            clsGlobals.InitState();
+        }
+
+        public void Dispose() { Directory.Delete(dir, true); }
+
+        [Fact]
+        public void SettingsStateAndDispatchesSavedAndLoadedBackEqual()
+        {
+            clsGlobals.Properties = new clsProperties { ServerID = "42", User = "pat", TechID = "T7", Warehouse = "0002", GPSPort = 3, GPSInterval = 5 };
+            clsGlobals.Properties.Settings.CompanyName = "Acme Heating";
+            clsGlobals.Properties.Settings.StatusCodes.Add(new StatusCodeEntry { Name = "DONE", Complete = true });
+            clsGlobals.State.NewStatus = "ONSITE";
+            clsGlobals.State.SelectedCustomer = new clsCustomerSearchResult { CustNo = "C1", LastName = "Smith" };
+            clsGlobals.State.SelectedCustomer.Taxes.Add(new TaxEntry { Rate = 6.5, Labor = true });
+            var d = new MobileDispatch { Dispatch = "1001", Ctr = "2", LocName = "Smith home", Status = "ONSITE" };
+            d.AddStatusEntry("ONSITE", new DateTime(2024, 5, 1, 9, 30, 0), false);
+            d.Sales.Add(new SaleEntry { Part = "FLT-100", Quan = 2, Price = 12.5, Amount = 25 });
+            d.Equipment.Add(new EquipmentEntry { Mfg = "Carrier", Model = "X1", Modified = true });
+            clsGlobals.CurrentDispatches = new MobileDispatches();
+            clsGlobals.CurrentDispatches.Dispatches.Add(new MobileDispatch { Dispatch = "1000", Ctr = "1" });
+            clsGlobals.CurrentDispatches.Dispatches.Add(d);
+            clsGlobals.CurrentDispatches.CurrentDispatchObject = d;
+
+            Assert.True(clsGlobals.SaveProperties(), clsGlobals.State.ErrorDescription);
+            Assert.True(clsGlobals.SaveState(), clsGlobals.State.ErrorDescription);
+            Assert.True(clsGlobals.SaveDispatches(), clsGlobals.State.ErrorDescription);
+            clsGlobals.CurrentDispatches = new MobileDispatches();
+
+            Assert.True(clsGlobals.LoadProperties(), clsGlobals.State.ErrorDescription);
+            Assert.True(clsGlobals.LoadState(), clsGlobals.State.ErrorDescription);
+            Assert.True(clsGlobals.LoadDispatches(), clsGlobals.State.ErrorDescription);
+            Assert.Equal("T7", clsGlobals.Properties.TechID);
+            Assert.Equal((short)3, clsGlobals.Properties.GPSPort);
+            Assert.Equal("Acme Heating", clsGlobals.Properties.Settings.CompanyName);
+            Assert.True(clsGlobals.Properties.Settings.StatusCodes[0].Complete);
+            Assert.Equal("ONSITE", clsGlobals.State.NewStatus);
+            Assert.Equal("Smith", clsGlobals.State.SelectedCustomer.LastName);
+            Assert.Equal(6.5, clsGlobals.State.SelectedCustomer.Taxes[0].Rate);
+            MobileDispatch back = clsGlobals.CurrentDispatches.CurrentDispatchObject;
+            Assert.Equal("1001", back.Dispatch);
+            Assert.Equal(new DateTime(2024, 5, 1, 9, 30, 0), back.StatusEntries[0].Date);
+            Assert.Equal(25, back.Sales[0].Amount);
+            Assert.Equal("Carrier", back.Equipment[0].Mfg);
+            Assert.Equal(2, clsGlobals.CurrentDispatches.Dispatches.Count);
+        }
+
+        [Fact]
+        public void LoadingMissingFilesFailsWithTheReason()
+        {
+            Assert.False(clsGlobals.LoadState());
+            Assert.False(string.IsNullOrEmpty(clsGlobals.State.ErrorDescription));
+            Assert.False(clsGlobals.LoadProperties());
+            Assert.NotNull(clsGlobals.Properties);
+        }
+
+        [Fact]
+        public void ChangesSentAreMarkedSentAndTheOfficesDispatchesTaken()
+        {
+            var d = new MobileDispatch { Dispatch = "1001", Ctr = "1", UnsentNotes = "Replaced filter" };
+            d.AddStatusEntry("DONE", DateTime.Now, false);
+            var store = new MobileDispatches();
+            store.Dispatches.Add(d);
+            XElement req = XElement.Parse(store.BuildDispatchMobileChangesReqXML("T7", "0001", false));
+            Assert.Equal("Replaced filter", (string)req.Element("Dispatches").Element("Dispatch").Element("Notes"));
+
+            string err = "", notes = "";
+            Assert.False(store.ProcessChangesResult("<DispatchMobileChangesResponse><Result>Locked</Result></DispatchMobileChangesResponse>", ref err, ref notes));
+            Assert.Equal("Locked", err);
+            Assert.False(d.StatusEntries[0].Sent);
+
+            var fresh = new MobileDispatches();
+            fresh.Dispatches.Add(new MobileDispatch { Dispatch = "2002", Ctr = "1", LocName = "New call" });
+            string reply = "<DispatchMobileChangesResponse><Result>Success</Result><Notification>Call the office</Notification>"
+                + XElement.Parse(new MobileDispatchesSerializer().SaveToXML(fresh)).Element("Dispatches") + "</DispatchMobileChangesResponse>";
+            Assert.True(store.ProcessChangesResult(reply, ref err, ref notes), err);
+            Assert.Equal("Call the office", notes);
+            Assert.True(d.StatusEntries[0].Sent);
+            Assert.Equal("", d.UnsentNotes);
+            Assert.Equal("New call", store.FindDispatch("2002", "1").LocName);
+            Assert.Empty(XElement.Parse(store.BuildDispatchMobileChangesReqXML("T7", "0001", false)).Element("Dispatches").Elements());
+        }
+
+        // Waits for the web-service clients' area: under Mono the WCF client finds its contract only by
+        // its full type name (as SolveTia's clients are set up), and 001's clients and App.config
+        // still use the short configuration names, so Mono scans CaldeLix's WPF types and fails.
+        [Fact(Skip = "001's WCF contract configuration names are not yet the full type names Mono looks up")]
+        public void LoginRequestComesBackAsTheLoginResponse()
+        {
+            using (var server = new WebServices.SoapServer(WebServices.SoapServer.DefaultPrefix, Path.Combine(dir, "tax.txt")))
+            {
+                server.Start();
+                var comm = new clsMobileCommunications { ServerID = "42" };
+                MiddleTierWebService.TransactionCompletedEventArgs result = null;
+                var done = new ManualResetEvent(false);
+                comm.TransactionComplete += (s, e) => { result = e; done.Set(); };
+                Assert.True(comm.Transaction(modMiddleTierServer.MobileLoginRequest("pat", "secret", true), "MobileLoginResponse"));
+                Assert.True(done.WaitOne(30000));
+                Assert.Null(result.Error);
+                XElement reply = XElement.Load(new StringReader(result.Result.Xml));
+                Assert.Equal("MobileLoginResponse", reply.Name.LocalName);
+                Assert.Equal(clsGlobals.eCSVersionState.Valid, clsGlobals.IsValidConnectionServer(result.Result.Envelope));
+                Assert.Contains("ToServerID=\"42\"", result.Result.Envelope);
+            }
+        }
+
+        [Fact]
+        public void RecordedRmcSentenceGivesPositionAndSpeed()
+        {
+            var gps = new clsGPS();
+            typeof(clsGPS).GetMethod("ProcessIncoming", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(gps, new object[] { "$GPRMC,123519,A,4807.038,N,01131.000,W,022.4,084.4,230394,003.1,W*6A" });
+            Assert.True(gps.GoodData);
+            Assert.Equal(48.117, gps.Lattitude, 6);
+            Assert.Equal(-11.516, gps.Longitude, 6);
+            Assert.Equal(22.4 * 1.151, gps.Speed, 2);
+            Assert.Equal(84.4, gps.Bearing, 1);
+        }
+
+        [Fact]
+        public void InventoryStoreFindsAPartByNumberWithItsPrice()
+        {
+            string file = Path.Combine(dir, "Inventory.xml");
+            var db = new clsMobileInventoryDB { Filename = file };
+            Assert.True(db.Load());
+            // The record as the sync sends it: [*]part[*]desc[*]cat[*]priceA[*]priceB[*]priceC[*]mfg[*]model[*]type[*]salestype[*]serial[*]nontaxable[*]epa
+            Assert.Equal("FLT-100", db.CreateInventoryRecord("[*]FLT-100[*]Air filter[*]FILTERS[*]12.50[*]15[*]17[*]Acme[*]X1[*]I[*]M[*]F[*]F[*]"));
+            Assert.True(db.Save(), db.ErrorDescription);
+
+            var back = new clsMobileInventoryDB { Filename = file };
+            Assert.True(back.Load());
+            Assert.False(back.Find("NOPE", "", "", "", ""));
+            Assert.True(back.Find("flt-100", "", "", "", ""));
+            Assert.Equal("Air filter", back.Desc);
+            Assert.Equal(15, back.Price("B"));
+            Assert.Equal(0, back.Price("Z"));
+        }
+    }
+}
