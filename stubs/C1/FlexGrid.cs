@@ -713,7 +713,7 @@ namespace C1.Win.C1FlexGrid
             return x + (node ? 14 : 0) + (check ? 16 : 0);
         }
 
-        internal void Format(DataGridViewCellFormattingEventArgs e)
+        internal void FormatCell(DataGridViewCellFormattingEventArgs e)
         {
             int r = e.RowIndex, c = e.ColumnIndex;
             if (!Valid(r, c)) return;
@@ -752,7 +752,7 @@ namespace C1.Win.C1FlexGrid
             e.FormattingApplied = true;
         }
 
-        internal void Paint(DataGridViewCellPaintingEventArgs e)
+        internal void PaintCell(DataGridViewCellPaintingEventArgs e)
         {
             int r = e.RowIndex, c = e.ColumnIndex;
             if (!Valid(r, c)) return;
@@ -860,8 +860,8 @@ namespace C1.Win.C1FlexGrid
                 DoubleBuffered = true;
                 CellValueNeeded += (s, e) => { if (e.RowIndex < grid.rows.Count && e.ColumnIndex < grid.cols.Count) e.Value = grid.GetData(e.RowIndex, e.ColumnIndex); };
                 CellValuePushed += (s, e) => { if (!grid.Syncing) grid.UserSet(e.RowIndex, e.ColumnIndex, e.Value); };
-                CellFormatting += (s, e) => grid.Format(e);
-                CellPainting += (s, e) => grid.Paint(e);
+                CellFormatting += (s, e) => grid.FormatCell(e);
+                CellPainting += (s, e) => grid.PaintCell(e);
                 CellBeginEdit += (s, e) =>
                 {
                     if (!grid.CanEdit(e.RowIndex, e.ColumnIndex) || grid.rows[e.RowIndex].checks?.ContainsKey(grid.cols[e.ColumnIndex]) == true) { e.Cancel = true; return; }
