@@ -7,7 +7,7 @@ using System.Windows.Forms;
 
 namespace C1.Win.C1BarCode
 {
-    public enum CodeTypeEnum { Code39 = 0, Code39Extended = 1 }
+    public enum CodeTypeEnum { Code39Extended = 1 }
 
     public class C1BarCode : Control
     {

@@ -676,6 +676,8 @@ namespace C1.Win.C1FlexGrid
                     r.depth = r.isNode ? r.level : nodeLevel + 1;
                     if (!r.visible || hidden) view.Rows[i].Visible = false;
                 }
+                for (int i = fixedRows; i < rows.Count; i++)
+                    rows[i].hasKids = rows[i].isNode && i + 1 < rows.Count && rows[i + 1].depth > rows[i].level;
                 view.CurrentCell = ViewCell(Row, Col);
                 foreach (var r in rows) if (r.selected && view.Rows[r.index].Visible) view.Rows[r.index].Selected = true;
             }
@@ -768,6 +770,7 @@ namespace C1.Win.C1FlexGrid
             int x = e.CellBounds.X + indent - (node ? 14 : 0) - (check ? 16 : 0), y = e.CellBounds.Y + (e.CellBounds.Height - 9) / 2;
             if (node)
             {
+                if (rows[r].hasKids)
                 using (var pen = new Pen(Tree.LineColor))
                 {
                     e.Graphics.DrawRectangle(pen, x, y, 8, 8);
@@ -790,7 +793,7 @@ namespace C1.Win.C1FlexGrid
             if (r < fixedRows) { HeaderClick(c); return; }
             int indent = Indent(r, c, out bool node, out bool check);
             int glyph = indent - (node ? 14 : 0) - (check ? 16 : 0);
-            if (node && e.X >= glyph && e.X < glyph + 14) rows[r].Node.Collapsed = !rows[r].node.collapsed;
+            if (node && rows[r].hasKids && e.X >= glyph && e.X < glyph + 14) rows[r].Node.Collapsed = !rows[r].node.collapsed;
             else if (check && e.X >= indent - 16 && e.X < indent) ToggleCheck(r, c);
         }
 
@@ -901,6 +904,15 @@ namespace C1.Win.C1FlexGrid
                 var k = keyData & Keys.KeyCode;
                 if ((k == Keys.Enter || k == Keys.Tab) && grid.KeyAction(k, (keyData & Keys.Shift) != 0)) return true;
                 return base.ProcessDialogKey(keyData);
+            }
+
+            // Where the editing control hands its keys up as messages (Mono), Enter and Tab
+            // still make the KeyAction move.
+            protected override bool ProcessKeyPreview(ref Message m)
+            {
+                var k = (Keys)(int)m.WParam & Keys.KeyCode;
+                if (m.Msg == 0x100 && (k == Keys.Enter || k == Keys.Tab) && IsCurrentCellInEditMode && grid.KeyAction(k, (ModifierKeys & Keys.Shift) != 0)) return true;
+                return base.ProcessKeyPreview(ref m);
             }
 
             protected override bool ProcessDataGridViewKey(KeyEventArgs e)

@@ -84,7 +84,7 @@ namespace C1.Win.C1FlexGrid
         internal readonly Dictionary<Column, object> cells = new Dictionary<Column, object>();
         internal Dictionary<Column, CellStyle> cellStyles;
         internal Dictionary<Column, CheckEnum> checks;
-        internal bool isNode, isNew, subtotal;
+        internal bool isNode, isNew, subtotal, hasKids;
         internal int level, depth;
         internal Node node;
 
