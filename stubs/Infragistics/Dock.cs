@@ -208,7 +208,10 @@ namespace Infragistics.Win.UltraWinDock
         public WindowStyle WindowStyle { get; set; }
 
         public event EventHandler<PaneEventArgs> AfterToggleDockState;
+        // Panes are not dragged in this stand-in, so no dock change starts; the form's handler stays wired.
+#pragma warning disable CS0067
         public event EventHandler<CancelablePaneEventArgs> BeforeDockChangeStart;
+#pragma warning restore CS0067
         public event EventHandler<CancelablePaneEventArgs> BeforeToggleDockState;
 
         public void BeginInit() => initializing = true;
