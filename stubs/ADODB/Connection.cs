@@ -42,6 +42,7 @@ namespace ADODB
 
         public void Open(string ConnectionString = "", string UserID = "", string Password = "", int Options = -1)
         {
+            Close();
             if (!string.IsNullOrEmpty(ConnectionString)) this.ConnectionString = ConnectionString;
             var b = Map(this.ConnectionString, out ProgramName);
             if (!string.IsNullOrEmpty(UserID)) { b.UserID = UserID; b.Password = Password ?? ""; }
@@ -132,8 +133,20 @@ namespace ADODB
                 var sets = Server.TryRun(this, tsql, out affected);
                 if (sets != null) return sets;
                 string sql = Sql.Translate(tsql, this, rowIds);
-                if (Sql.IsDdl(sql)) Schema.Clear();
-                return Query(sql, args, out affected);
+                List<Rowset> result;
+                try { result = Query(sql, args, out affected); }
+                catch (MySqlException ex) when (ex.Number == 1071 && Sql.PrefixIndex(ref sql, this))
+                {
+                    // SQL Server allows 900 bytes of key; MariaDB 3072 bytes of 4-byte characters.
+                    result = Query(sql, args, out affected);
+                }
+                if (Sql.IsDdl(sql))
+                {
+                    Server.SchemaChanged();
+                    var m = Regex.Match(sql, @"^\s*CREATE\s+(?:TABLE|VIEW)\s+(?:`((?:[^`]|``)+)`|(\w+))", RegexOptions.IgnoreCase);
+                    if (m.Success) Schema.Remember(m.Groups[1].Success ? m.Groups[1].Value.Replace("``", "`") : m.Groups[2].Value);
+                }
+                return result;
             }
             catch (MySqlException ex) { throw Err.From(ex, this); }
         }
@@ -187,7 +200,8 @@ namespace ADODB
         {
             RequireOpen();
             var rs = new Recordset();
-            rs.Attach(this, "", new List<Rowset> { this.Schema.Rowset(Schema) }, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly);
+            try { rs.Attach(this, "", new List<Rowset> { this.Schema.Rowset(Schema) }, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly); }
+            catch (MySqlException ex) { throw Err.From(ex, this); }
             return rs;
         }
     }

@@ -174,8 +174,10 @@ namespace ADODB
                 string name = t[i].Text.ToUpperInvariant();
                 if (name == "LEN")
                 {
-                    t[i].Text = "CHAR_LENGTH(RTRIM";
+                    t[i].Text = "CHAR_LENGTH";
                     t.Insert(close, new Tok(K.Op, ")"));
+                    t.Insert(open + 1, new Tok(K.Op, "("));
+                    t.Insert(open + 1, new Tok(K.Word, "RTRIM"));
                 }
                 else if (name == "CHARINDEX") t[i].Text = "LOCATE";
                 else if (name == "ISNULL") t[i].Text = "IFNULL";
@@ -270,13 +272,14 @@ namespace ADODB
                           && (j >= t.Count || !(t[j].Kind == K.Op && "*/%".Contains(t[j].Text)));
                 if (prims.Count > 1 && bound && prims.Any(p => IsText(p, c, tables)))
                 {
-                    result.Add(new Tok(K.Word, "CONCAT("));
+                    result.Add(new Tok(K.Word, "CONCAT"));
+                    result.Add(new Tok(K.Op, "("));
                     for (int p = 0; p < prims.Count; p++)
                     {
                         if (p > 0) result.Add(new Tok(K.Op, ", "));
                         bool date = prims[p].Count == 1 && IsColumn(prims[p]) && c.Schema.IsDate(prims[p][0].Text, tables)
                                  || prims[p].Count == 3 && IsColumn(prims[p]) && c.Schema.IsDate(prims[p][2].Text, tables);
-                        if (date) result.Add(new Tok(K.Word, "DATE("));
+                        if (date) { result.Add(new Tok(K.Word, "DATE")); result.Add(new Tok(K.Op, "(")); }
                         result.AddRange(prims[p]);
                         if (date) result.Add(new Tok(K.Op, ")"));
                     }
@@ -406,11 +409,13 @@ namespace ADODB
             var sets = t.GetRange(set + 1, from - set - 1);
             depth = 0;
             bool itemStart = true;
-            foreach (var x in sets)
+            for (int i = 0; i < sets.Count; i++)
             {
+                var x = sets[i];
                 if (itemStart && x.Kind != K.Space)
                 {
-                    if (target.Count == 1 && (x.Kind == K.Word || x.Kind == K.Ident)) { r.Add(target[0]); r.Add(new Tok(K.Op, ".")); }
+                    bool qualified = i + 1 < sets.Count && O(sets[i + 1], ".");
+                    if (target.Count == 1 && !qualified && (x.Kind == K.Word || x.Kind == K.Ident)) { r.Add(target[0]); r.Add(new Tok(K.Op, ".")); }
                     itemStart = false;
                 }
                 if (O(x, "(")) depth++;
@@ -440,6 +445,21 @@ namespace ADODB
             int close = Close(t, open) - 1;
             if (t.Skip(open).Any(x => x.Kind == K.Ident && x.Text.Equals(Rowset.RowId, StringComparison.OrdinalIgnoreCase))) return;
             t.Insert(close, new Tok(K.Word, ", `" + Rowset.RowId + "` BIGINT NOT NULL AUTO_INCREMENT INVISIBLE UNIQUE"));
+        }
+
+        /// <summary>A non-unique index too long for MariaDB's key limit indexes the leading part of
+        /// each text column instead (unique ones MariaDB keeps whole by a hash).</summary>
+        public static bool PrefixIndex(ref string sql, Connection c)
+        {
+            var m = Regex.Match(sql, @"^(\s*CREATE\s+INDEX\s+\S+\s+ON\s+`?([^`\s(]+)`?\s*)\((.*)\)\s*$", RegexOptions.IgnoreCase | RegexOptions.Singleline);
+            if (!m.Success || !c.Schema.Tables.TryGetValue(m.Groups[2].Value, out var table)) return false;
+            var cols = m.Groups[3].Value.Split(',').Select(x => x.Trim().Trim('`')).ToList();
+            Func<string, bool> text = n => table.Cols.Any(x => x.Name.Equals(n, StringComparison.OrdinalIgnoreCase) && x.DataType.Contains("char"));
+            int texts = cols.Count(text);
+            if (texts == 0) return false;
+            int prefix = (3072 - 8 * (cols.Count - texts)) / (4 * texts);
+            sql = m.Groups[1].Value + "(" + string.Join(", ", cols.Select(n => "`" + n + "`" + (text(n) ? "(" + prefix + ")" : ""))) + ")";
+            return true;
         }
 
         /// <summary>A plain one-table SELECT opened for update also reads the hidden row id.</summary>
