@@ -115,7 +115,9 @@ namespace SolveTia.Models
             Tech = 0,
             Dispatch = 1,
             CurrentDispatch = 2,
-            UnreachableDispatch = 3
+            UnreachableDispatch = 3,
+            Skips = 4,
+            NextTech = 5
         }
     }
 }

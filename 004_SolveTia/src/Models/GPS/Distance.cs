@@ -1,0 +1,9 @@
+using System;
+
+namespace SolveTia.Models.GPS
+{
+    public class Distance
+    {
+        public string text { get; set; }
+    }
+}

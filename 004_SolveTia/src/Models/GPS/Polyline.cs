@@ -1,0 +1,9 @@
+using System;
+
+namespace SolveTia.Models.GPS
+{
+    public class Polyline
+    {
+        public string points { get; set; }
+    }
+}

@@ -1,0 +1,9 @@
+using System;
+
+namespace SolveTia.Models.GPS
+{
+    public class Step
+    {
+        public Polyline polyline { get; set; }
+    }
+}
