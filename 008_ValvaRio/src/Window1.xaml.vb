@@ -8,6 +8,7 @@ Partial Public Class frmAccountManage
     Private m_LicenseInfo As LicenseInformation120059 = Nothing
 
     Private m_lic As ILansaZo
+    Private m_Conn As DatabaseConnection
     Private m_Password As String
 #End Region
 
@@ -52,17 +53,17 @@ Partial Public Class frmAccountManage
 
         ' A missing inactive flag counts as inactive, as does an expiry date before today. A
         ' licence expiring today still shows its fees.
-        If m_LicenseInfo.RENBEDOR_SaInactive Is Nothing OrElse m_LicenseInfo.RENBEDOR_SaInactive.Value = True OrElse m_LicenseInfo.RENBEDOR_ExpireDate < Today.Date Then
+        If m_LicenseInfo.ESC_SaInactive Is Nothing OrElse m_LicenseInfo.ESC_SaInactive.Value = True OrElse m_LicenseInfo.ESC_ExpireDate < Today.Date Then
             MobileAppLicensesOff.Visibility = Windows.Visibility.Visible
             MobileAppLicenses.Visibility = Windows.Visibility.Collapsed
 
             'Client was cancelled
         Else
-            Users.Text = m_LicenseInfo.RENBEDOR_Quantity.ToString
-            Rate.Text = Format(m_LicenseInfo.RENBEDOR_Price, "######0.00")
+            Users.Text = m_LicenseInfo.ESC_Quantity.ToString
+            Rate.Text = Format(m_LicenseInfo.ESC_Price, "######0.00")
             ' For example, 3 users at 12.5 shows 37.50. The format keeps at least one integer
             ' digit and two decimals.
-            TotalFee.Text = Format((m_LicenseInfo.RENBEDOR_Quantity * m_LicenseInfo.RENBEDOR_Price), "######0.00")
+            TotalFee.Text = Format((m_LicenseInfo.ESC_Quantity * m_LicenseInfo.ESC_Price), "######0.00")
         End If
 
 
@@ -92,7 +93,7 @@ Partial Public Class frmAccountManage
         If m_lic.FeaturePayroll Then Features.Add("Payroll")
         If m_lic.FeatureCallerID Then Features.Add("Caller ID")
         If m_lic.FeatureMapping Then Features.Add("Map Point Server")
-        If m_lic.FeatureRENBEDORAccounting Then Features.Add("Accounting")
+        If m_lic.FeatureESCAccounting Then Features.Add("Accounting")
         If m_lic.FeaturePeachtree Then Features.Add("Peachtree")
         If m_lic.FeatureFrontOffice Then Features.Add("Web Front Office")
         If m_lic.FeatureSageQuest Then Features.Add("In Truck GPS")

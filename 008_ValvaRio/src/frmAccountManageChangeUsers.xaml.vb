@@ -16,6 +16,7 @@ Partial Public Class frmAccountManageChangeUsers
 
     Private m_LicenseInfo As MainWebService.LicenseInformation120059 = Nothing
     Protected m_Password As String
+    Private m_Conn As SolveTia.DatabaseConnection
     Private m_Users As New List(Of UserItemClass)
 
 

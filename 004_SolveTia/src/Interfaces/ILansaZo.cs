@@ -47,5 +47,6 @@ namespace SolveTia.Interfaces
         bool FeatureBribeDor { get; set; }
         bool FeatureSageQuest { get; set; }
         bool FeaturePayroll { get; set; }
+        bool FeatureESCAccounting { get; set; }
     }
 }
