@@ -40,7 +40,7 @@ Partial Public Class DispatchParts
 
             With DB
                 ' Reloads parts in the order they were saved.
-                .Open("SELECT * FROM DispParts WHERE Dispatch = '" & ObnoFen.modADOLib.SQLStr(Dispatch) & "' ORDER BY [Counter]", m_Conn)
+                .Open("SELECT * FROM DispParts WHERE Dispatch = '" & modADOLib.SQLStr(Dispatch) & "' ORDER BY [Counter]", m_Conn)
 
                 Do Until .EOF
                     Part = New DispatchPart()
@@ -90,10 +90,10 @@ Partial Public Class DispatchParts
         Try
             ' Delete and reinsert, so the stored parts always match m_Parts. No transaction is
             ' opened here.
-            m_Conn.Execute("DELETE FROM DispParts WHERE Dispatch = '" & ObnoFen.modADOLib.SQLStr(Dispatch) & "'")
+            m_Conn.Execute("DELETE FROM DispParts WHERE Dispatch = '" & modADOLib.SQLStr(Dispatch) & "'")
 
             With DB
-                .Open("SELECT * FROM DispParts WHERE Dispatch = '" & ObnoFen.modADOLib.SQLStr(Dispatch) & "'", m_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+                .Open("SELECT * FROM DispParts WHERE Dispatch = '" & modADOLib.SQLStr(Dispatch) & "'", m_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
                 For Each Part In m_Parts
                     .AddNew()

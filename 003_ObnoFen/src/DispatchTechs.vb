@@ -26,7 +26,7 @@ Partial Public Class DispatchTechs
         If Not m_Conn Is Nothing Then
             Dim DB As New Recordset
             With DB
-                .Open("SELECT EmpName, Unassign FROM Employee WHERE EmpNo = '" & ObnoFen.modADOLib.SQLStr(Tech.Tech) & "'", m_Conn)
+                .Open("SELECT EmpName, Unassign FROM Employee WHERE EmpNo = '" & modADOLib.SQLStr(Tech.Tech) & "'", m_Conn)
                 If Not .EOF Then
                     Tech.TechName = .Fields("EmpName").Value
                     Tech.Unassign = .Fields("Unassign").Value
@@ -61,7 +61,7 @@ Partial Public Class DispatchTechs
             With DB
                 ' The LEFT JOIN keeps techs with no Employee row, giving a null EmpName. ORDER BY
                 ' Counter restores the saved order.
-                .Open("SELECT * FROM DispTech LEFT JOIN Employee ON DispTech.Serviceman = Employee.EmpNo WHERE Dispatch = '" & ObnoFen.modADOLib.SQLStr(Dispatch) & "' ORDER BY Counter", m_Conn)
+                .Open("SELECT * FROM DispTech LEFT JOIN Employee ON DispTech.Serviceman = Employee.EmpNo WHERE Dispatch = '" & modADOLib.SQLStr(Dispatch) & "' ORDER BY Counter", m_Conn)
 
                 Do Until .EOF
                     Tech = New DispatchTech
@@ -152,12 +152,12 @@ Partial Public Class DispatchTechs
 
         Try
             'Save Techs
-            m_Conn.Execute("DELETE FROM DispTech WHERE Dispatch = '" & ObnoFen.modADOLib.SQLStr(Dispatch) & "'")
+            m_Conn.Execute("DELETE FROM DispTech WHERE Dispatch = '" & modADOLib.SQLStr(Dispatch) & "'")
 
             With DB
                 ' Opened after the delete, so it returns no rows and is only used for AddNew. The
                 ' dynamic, optimistic cursor makes it updatable.
-                .Open("SELECT * FROM DispTech WHERE Dispatch = '" & ObnoFen.modADOLib.SQLStr(Dispatch) & "'", m_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+                .Open("SELECT * FROM DispTech WHERE Dispatch = '" & modADOLib.SQLStr(Dispatch) & "'", m_Conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
                 For Each Tech As DispatchTech In Techs
 

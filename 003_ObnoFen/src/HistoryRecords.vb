@@ -41,12 +41,12 @@ Imports SolveTia
 					'create a new object
                     Dim objHistoryRecord As New HistoryRecordsBase.HistoryRecord
 					
-                    objHistoryRecord.Counter = ObnoFen.modConversions.ObjectToInteger(.Fields("Counter").Value)
+                    objHistoryRecord.Counter = modConversions.ObjectToInteger(.Fields("Counter").Value)
                     ' Only the line with Counter 1 is treated as an invoice's first line; only it
                     ' gets invoice, date, employee and amount, and the other lines keep their
                     ' defaults.
                     If objHistoryRecord.Counter = 1 Then
-                        objHistoryRecord.Invoice = ObnoFen.modConversions.ObjectToString(.Fields("Invoice").Value)
+                        objHistoryRecord.Invoice = modConversions.ObjectToString(.Fields("Invoice").Value)
 
                         If .Fields("Date").Value Is System.DBNull.Value Then
                             ' A null date is stored as DateTime.MinValue.
@@ -59,23 +59,23 @@ Imports SolveTia
                             ' A line with no matching History row shows "***" as its employee.
                             objHistoryRecord.EmpNo = "***"
                         Else
-                            objHistoryRecord.EmpNo = ObnoFen.modConversions.ObjectToString(.Fields("EmpNo").Value)
+                            objHistoryRecord.EmpNo = modConversions.ObjectToString(.Fields("EmpNo").Value)
                         End If
 
                         If .Fields("EmpName").Value Is System.DBNull.Value Then
                             objHistoryRecord.EmpName = ""
                         Else
-                            objHistoryRecord.EmpName = ObnoFen.modConversions.ObjectToString(.Fields("EmpName").Value)
+                            objHistoryRecord.EmpName = modConversions.ObjectToString(.Fields("EmpName").Value)
                         End If
 
-                        objHistoryRecord.InvAmount = ObnoFen.modConversions.ObjectToDouble(.Fields("InvoiceAmt").Value)
+                        objHistoryRecord.InvAmount = modConversions.ObjectToDouble(.Fields("InvoiceAmt").Value)
                     End If
 
-                    objHistoryRecord.Code = ObnoFen.modConversions.ObjectToString(.Fields("Code").Value)
-                    objHistoryRecord.Description = ObnoFen.modConversions.ObjectToString(.Fields("Desc").Value)
-                    objHistoryRecord.EPA = ObnoFen.modConversions.StringToDouble(ObnoFen.modConversions.ObjectToString(.Fields("EPA").Value))
+                    objHistoryRecord.Code = modConversions.ObjectToString(.Fields("Code").Value)
+                    objHistoryRecord.Description = modConversions.ObjectToString(.Fields("Desc").Value)
+                    objHistoryRecord.EPA = modConversions.StringToDouble(modConversions.ObjectToString(.Fields("EPA").Value))
 
-                    objHistoryRecord.Reference = ObnoFen.modConversions.ObjectToString(.Fields("Reference").Value)
+                    objHistoryRecord.Reference = modConversions.ObjectToString(.Fields("Reference").Value)
 
 					'add to collection
 					m_colHistoryRecords.Add(objHistoryRecord)

@@ -7,7 +7,7 @@ Imports System.Xml.Serialization
 ''' </summary>
 <Serializable()>
 <System.ComponentModel.DataObject()>
-<XmlInclude(GetType(SingleItem))>
+<XmlInclude(GetType(clsSingleFieldBase.SingleItem))>
 Public MustInherit Class clsSingleFieldBase
     <NonSerialized()>
     Private m_objProperties As ESCProperties = Nothing

@@ -1,5 +1,6 @@
 Imports System.Drawing
 Imports System.IO
+Imports System.Runtime.CompilerServices
 
 ''' <summary>
 ''' Shared helpers: XML text, wait cursor, embedded resources, typing case, addresses and fonts.
@@ -96,5 +97,12 @@ Public Module modUtils
     ''' </summary>
     Public Function Brightness(ByVal Clr As Color) As Integer
         Return CInt(Math.Sqrt(Clr.R * Clr.R * 0.241 + Clr.G * Clr.G * 0.691 + Clr.B * Clr.B * 0.068))
+    End Function
+    ''' <summary>
+    ''' The items of an untyped list as a typed sequence.
+    ''' </summary>
+    <Extension()>
+    Public Function IListToIEnumerable(Of T)(ByVal List As IList) As IEnumerable(Of T)
+        Return List.Cast(Of T)()
     End Function
 End Module
