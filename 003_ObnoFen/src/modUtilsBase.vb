@@ -23,9 +23,9 @@ Public Module modUtilsBase
     End Function
 
     ''' <summary>
-    ''' The folder of the program's executable, without a trailing separator.
+    ''' The folder the program runs from (its executable's), without a trailing separator.
     ''' </summary>
     Public Function EXEPath() As String
-        Return Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+        Return AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
     End Function
 End Module
