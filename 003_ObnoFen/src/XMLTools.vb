@@ -168,7 +168,7 @@ Public Class XMLTools
     End Property
 
     ' Methods
-    Public Function FieldByNum(ByVal rec As Integer, ByVal FieldNum As Integer, ByRef fieldNameReturn As String) As String
+    Public Function FieldByNum(ByVal rec As Integer, ByVal FieldNum As Integer, ByRef fieldNameReturn As String) As String Implements IXMLTools.FieldByNum
         ' Returns the field at a zero-based position and passes its name out through
         ' fieldNameReturn. It keeps its own cache, tracked by LastRecByNum, so alternating with
         ' FieldValue does not evict either cache.
@@ -338,6 +338,10 @@ Public Class XMLTools
     ''' <summary>
     ''' Holds the message from the last failed Doc load, or "" after a successful one.
     ''' </summary>
+    Public Function Element(ByVal rec As Integer, ByVal FieldName As String) As String Implements IXMLTools.Element
+        Return FieldValue(rec, FieldName)
+    End Function
+
     Public ReadOnly Property ErrorDescription() As String Implements IXMLTools.ErrorDescription
         Get
             ErrorDescription = m_Err
