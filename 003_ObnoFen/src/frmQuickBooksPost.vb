@@ -74,7 +74,7 @@ Public Class frmQuickBooksPost
     Private Sub txtFinPeriod_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFinPeriod.Validated
 
         If Len(txtFinPeriod.Text) > 0 Then
-            txtFinPeriod.Text = FormatPeriod(txtFinPeriod.Text, m_LogonDate.ToShortDateString)
+            txtFinPeriod.Text = StringFormatVB.FormatPeriod(txtFinPeriod.Text, m_LogonDate.ToShortDateString)
         End If
 
     End Sub
