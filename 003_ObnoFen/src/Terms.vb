@@ -6,7 +6,7 @@ Option Explicit On
 ''' </summary>
 <System.Serializable(), ObnoFen.XmlObjectTransfer.Request("TermsRequest"), ObnoFen.XmlObjectTransfer.Response("TermsResponse")> _
 Public Class Terms
-    Inherits ObnoFen.ObjectBase
+    Inherits ObjectBase
     ''' <summary>
     ''' Name as last loaded. It stays empty for a term that was never loaded, and that empty value
     ''' turns off the rename cascade in Save.
@@ -82,6 +82,7 @@ Public Class Terms
 
     Private Sub Fill(ByVal rs As SolveTia.Recordset)
         With rs
+            TermID = CStr(.Fields("TermID").Value)
             Term = CStr(.Fields("Term").Value)
             ' Enum.Parse accepts the stored value either as a member name or as its number written
             ' as text.
