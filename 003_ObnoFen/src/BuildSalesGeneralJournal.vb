@@ -41,7 +41,7 @@ Partial Public Class BuildSalesGeneralJournal
     ''' before any validation.
     ''' </summary>
     Private Function ValidateAccount(ByVal Account As String, ByVal xxok As Boolean, ByVal Dept As String, ByRef ReturnAcct As String) As Boolean
-        Dim AccountValidation As New Account()
+        Dim AccountValidation As New AccountValidator()
         AccountValidation.SetConnection(m_objConn)
 
         Return AccountValidation.ValidateAccount(Account, xxok, Dept, ReturnAcct)

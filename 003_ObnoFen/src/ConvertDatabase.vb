@@ -681,12 +681,12 @@ Public Class ConvertDatabase
 
         Dim srcGroup As ViewGroup = InitGroup(Value)
 
-        For Each view As ViewStructure In srcGroup.DefaultViews
+        For Each view As ListViewStructure In srcGroup.DefaultViews
             Dim rptView As SolveTia.Models.ReportViewModel = ConvertView(report, view)
             report.Views.Add(rptView)
         Next
 
-        For Each view As ViewStructure In srcGroup.UserDefinedViews
+        For Each view As ListViewStructure In srcGroup.UserDefinedViews
             Dim rptView As SolveTia.Models.ReportViewModel = ConvertView(report, view)
             report.Views.Add(rptView)
         Next
@@ -703,7 +703,7 @@ Public Class ConvertDatabase
         Return report
     End Function
 
-    Private Function ConvertView(ByVal report As SolveTia.Models.ReportModel, ByVal view As ViewStructure) As SolveTia.Models.ReportViewModel
+    Private Function ConvertView(ByVal report As SolveTia.Models.ReportModel, ByVal view As ListViewStructure) As SolveTia.Models.ReportViewModel
         Dim rptView As New SolveTia.Models.ReportViewModel
         rptView.ReportID = report.ReportID
         rptView.ViewID = view.ID

@@ -40,7 +40,7 @@ Public Class InventoryAdjustment
         m_frmInventoryAdjustment.SetPeachtreeObject(PTObj)
     End Sub
 
-    Public Sub SetProperties(ByRef Prop As ObnoFen.ESCProperties) Implements IInventoryAdjustment.SetProperties
+    Public Sub SetProperties(ByRef Prop As ESCProperties) Implements IInventoryAdjustment.SetProperties
         m_frmInventoryAdjustment.SetProperties(Prop)
     End Sub
 

@@ -96,7 +96,7 @@ Imports SolveTia.ESCBase
                     ' The test is on the amount rounded to cents, but the lines post the unrounded
                     ' sum. A sum of 0.004 adds nothing, while -0.006 rounds to -0.01 and is
                     ' posted.
-                    If Round(dAmount, 2) <> 0 Then
+                    If Math.Round(dAmount, 2) <> 0 Then
                         ' For a WIP balance of 250.00, the WIP account gets -250.00 and the
                         ' closing account gets +250.00, with units mirrored the same way. Each
                         ' pair nets to zero, so the entry balances.

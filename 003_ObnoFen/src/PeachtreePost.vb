@@ -62,7 +62,7 @@ Public Class PeachtreePost
     ''' for the department.
     ''' </summary>
     Private Function ValidateAccount(Account As String, xxok As Boolean, Dept As String, ByRef ReturnAcct As String) As Boolean
-        Dim objVal As New k
+        Dim objVal As New AccountValidator
 
         objVal.SetConnection(Me.m_objProperties.ConnectionObject)
 

@@ -1,4 +1,4 @@
-Imports ObnoFen.RENBEDORDispatchBoard
+Imports ObnoFen.ESCDispatchBoard
 
 #Region "  Definitions Module  "
 ''' <summary>

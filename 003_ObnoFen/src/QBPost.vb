@@ -44,7 +44,7 @@ Public Class QBPost
     ''' </summary>
     Private Function ValidateAccount(ByVal Account As String, ByVal xxok As Boolean, ByVal Dept As String, ByRef ReturnAcct As String) As Boolean
 
-        Dim obj As New ESCAcctInt
+        Dim obj As New AccountValidator
 
         obj.SetConnection(m_objProperties.ConnectionObject)
         Return obj.ValidateAccount(Account, xxok, Dept, ReturnAcct)

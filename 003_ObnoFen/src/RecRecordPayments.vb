@@ -493,7 +493,7 @@ Public Class RecRecordPayments
                     'Retrieve the default receivables account based on the selected
                     'department:
                     'Receivables (Property is validated)
-                    Dim objAccount As New SolveTia.Account
+                    Dim objAccount As New AccountValidator
                     objAccount.SetConnection(Me.m_objProperties.ConnectionObject)
                     ' The default receivables account must validate together with the department
                     ' name before anything is written. The header below then gets type "P", with
@@ -547,7 +547,7 @@ Public Class RecRecordPayments
                 ' As with prepayments, the account must validate before the header is written. The
                 ' header period is rebuilt from szPeriod by taking characters 4 onward and then
                 ' the first two, so 03/2024 becomes 202403.
-                Dim objAccount As New SolveTia.Account
+                Dim objAccount As New AccountValidator
                 objAccount.SetConnection(Me.m_objProperties.ConnectionObject)
                 If objAccount.ValidateAccount(CStr(m_objProperties.Value(DorteRioBase.eProperties.propDefRecAccount)), True, sDeptname, szRevAcct) = False Then
                     ErrorMessage = "The receivables account could not be produced based on account '" & m_objProperties.Value(DorteRioBase.eProperties.propDefRecAccount) & "' combined with department '" & sDeptname & "'"

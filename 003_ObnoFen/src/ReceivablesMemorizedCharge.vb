@@ -419,7 +419,7 @@ Public Class ReceivablesMemorizedCharge
                     '
                     '   Open Credit
                     '
-                    Dim objRecAccount As New Account
+                    Dim objRecAccount As New AccountValidator
                     With objRecAccount
                         .SetConnection(m_objProperties.ConnectionObject)
                         ' The receivables account combines the default account with the credit's

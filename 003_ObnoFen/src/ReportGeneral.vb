@@ -8,7 +8,7 @@ Partial Public Class ReportGeneral
     Inherits ReportInterface
 
     ''' <summary>
-    ''' Members take implicit values 0 through 12 in declaration order, so inserting or reordering
+    ''' Members take implicit values from 0 in declaration order, so inserting or reordering
     ''' one shifts the value of every member after it.
     ''' </summary>
     Public Enum ReportsEnum
@@ -25,6 +25,90 @@ Partial Public Class ReportGeneral
         BayLeasing
         CampusLeasing
         YearEnd
+        CustomerSortCodeAnalysis
+        TechEmailReport
+        ServiceRequestAnalysis
+        ServiceAgreementReport
+        CostperClickReport
+        AgreementProfitabilityReport
+        ContractValueReportMonthly
+        TechnicianDailySchedule
+        AgreementUsage
+        EquipmentReportWithHistory
+        HistoryReport
+        HistoryReportWithCost
+        UsageReport
+        TechnicianSalesAnalysis
+        QuoteList
+        JobSalesReport
+        MonthlyProfitTrend
+        MonthlyProductUsageChart
+        DepartmentSalesComparison
+        FlatRatePriceBooks
+        InventoryActivity
+        PurchaseOrderDetail
+        PurchaseOrderSummary
+        OnOrderPartsList
+        AdjustmentReport
+        PriceList
+        PriceListwithBarcodes
+        PriceListwithQRCodes
+        WarehouseReorderReport
+        FloorPlanReport
+        InventoryCategoryReport
+        InventoryTransactionReport
+        VendorList
+        SalesTimeSummary
+        SalesInvoiceList
+        AgreementReserveReport
+        GeneralJournalReport
+        InventoryWarehouseSummary
+        InventoryWarehouseDetail
+        Payroll401KReport
+        PayrollReport
+        PayrollItemReport
+        WorkmansCompensationReport
+        InvPhysicalWorksheet
+        EquipmentReport
+        DepositReport
+        EmailPOHistory
+        EmailInvoiceHistory
+        ReceivingReport
+        CashReconciliation
+        InvAssemblyList
+        EmployeePayrollSetup
+        EmployeeDataAddress
+        EmployeeRaiseReview
+        CustomerList
+        CustomerDataSheet
+        JobProfitLossDetail
+        JobProfitLossSummary
+        LaborReport
+        ChartOfAccountsReport
+        RegisterOpenTrans
+        VendorTransList
+        JobReport
+        ReconciliationReport
+        APAgingDetail
+        APAgingSummary
+        PayrollTimeEntryReport
+        PayrollLiabilityReport
+        PayrollUnemploymentReport
+        PayrollTaxLiability
+        OpenTaxReport
+        APOpenInvoice
+        PTLeadHistoryReport
+        SalesCommissionReport
+        PTLeadSource
+        CertifiedPayrollReport
+        SalesItemSummary
+        QuoteRejectedAnalysis
+        SalesTopCustomers
+        TechnicianSalesSummary
+        AgreementRenewalRate
+        TechCommissionReport
+        ReceivableAuthorization
+        Vendor1099
     End Enum
 
 

@@ -6,7 +6,7 @@ Option Explicit On
 ''' </summary>
 <System.Serializable(), ObnoFen.XmlObjectTransfer.Request("TermsRequest"), ObnoFen.XmlObjectTransfer.Response("TermsResponse")> _
 Public Class Terms
-    Inherits ObnoFen.ObjectBase
+    Inherits ObjectBase
     ''' <summary>
     ''' Name as last loaded. It stays empty for a term that was never loaded, and that empty value
     ''' turns off the rename cascade in Save.

@@ -17,11 +17,11 @@ Imports Infragistics.Win
 ''' </summary>
 <Serializable(), _
      XmlInclude(GetType(SolveTia.Models.ViewStructure.ViewGroupEnum)), _
-     XmlInclude(GetType(ViewStructure))> _
+     XmlInclude(GetType(ListViewStructure))> _
 Public Class ViewGroup
     Inherits ObjectBase
-    Private m_DefaultViews As New List(Of ViewStructure)
-    Private m_UserDefinedViews As New List(Of ViewStructure)
+    Private m_DefaultViews As New List(Of ListViewStructure)
+    Private m_UserDefinedViews As New List(Of ListViewStructure)
     Private m_Group As Models.ViewStructure.ViewGroupEnum
     Private m_Source As String = ""
     Private m_Loaded As Boolean = False
@@ -107,7 +107,7 @@ Public Class ViewGroup
         ' Default views may already exist from a deserialized group; "All" is added only when
         ' there are none.
         If (m_DefaultViews.Count = 0) Then
-            Dim objAll As New ViewStructure
+            Dim objAll As New ListViewStructure
             objAll.PropertiesObject = m_objProperties
             objAll.LogonDate = Now.Date
             objAll.Name = "All"
@@ -118,7 +118,7 @@ Public Class ViewGroup
 
         ' Every default view is forced to the System type and this group, whatever it was stored
         ' with.
-        For Each objView As ViewStructure In m_DefaultViews
+        For Each objView As ListViewStructure In m_DefaultViews
             objView.PropertiesObject = m_objProperties
             objView.ViewType = Models.ViewStructure.ViewTypeEnum.System
             objView.ViewGroup = Group
@@ -147,7 +147,7 @@ Public Class ViewGroup
             da.Fill(dt, rs.BaseRecordset)
 
             For Each dtr As DataRow In dt.Rows
-                Dim ItemView As ViewStructure = LoadView(dtr)
+                Dim ItemView As ListViewStructure = LoadView(dtr)
                 ItemView.PropertiesObject = m_objProperties
                 ItemView.Initialize()
                 ' Rows are appended; UserDefinedViews is not cleared here, and Loaded marks that
@@ -164,10 +164,10 @@ Public Class ViewGroup
         Loaded = True
     End Sub
 
-    Public Function LoadView(ByVal dtr As DataRow) As ViewStructure
+    Public Function LoadView(ByVal dtr As DataRow) As ListViewStructure
         Dim ser As New ViewStructureSerialize
         Dim szUser As String = dtr("User")
-        Dim ItemView As ViewStructure = ser.Deserialize(dtr("ViewData"))
+        Dim ItemView As ListViewStructure = ser.Deserialize(dtr("ViewData"))
         ' The row's User column always replaces whatever User the XML carried.
         ItemView.User = szUser
 
@@ -197,7 +197,7 @@ Public Class ViewGroup
     ''' Only views with an ID are deleted, from both the table and the list; an unsaved view stays
     ''' in the list.
     ''' </summary>
-    Public Sub Delete(ByVal objView As ViewStructure)
+    Public Sub Delete(ByVal objView As ListViewStructure)
         If (objView IsNot Nothing) Then
             If (Not String.IsNullOrEmpty(objView.ID)) Then
                 m_objProperties.ConnectionObject.Execute("DELETE FROM ListViews WHERE ItemID = '" & SQLStr(objView.ID) & "'")
@@ -210,7 +210,7 @@ Public Class ViewGroup
     ''' Inserts or updates the ListViews row keyed by ItemID. Returns False and sets ErrorMessage
     ''' when the update fails.
     ''' </summary>
-    Public Function Save(ByVal objView As ViewStructure) As Boolean
+    Public Function Save(ByVal objView As ListViewStructure) As Boolean
         Dim rsList As New SolveTia.Recordset
         Dim bSuccess As Boolean = True
 
@@ -303,8 +303,8 @@ End Class
 ''' rows built from them.
 ''' </summary>
 <Serializable(), _
-     XmlInclude(GetType(SolveTia.Models.ViewField))>
-Public Class ViewStructure
+     XmlInclude(GetType(SolveTia.Models.ViewField)), XmlType("ViewStructure")>
+Public Class ListViewStructure
 
 
 #Region "Enumerations"
@@ -751,9 +751,9 @@ End Class
 ''' stored.
 ''' </summary>
 Public Class ViewStructureSerialize
-    Public Function Serialize(ByVal View As ViewStructure) As String
+    Public Function Serialize(ByVal View As ListViewStructure) As String
         Dim stream As MemoryStream = New MemoryStream()
-        Dim xml As XmlSerializer = New XmlSerializer(GetType(ViewStructure))
+        Dim xml As XmlSerializer = New XmlSerializer(GetType(ListViewStructure))
         Dim szSerialized As String
 
         xml.Serialize(stream, View)
@@ -766,12 +766,12 @@ Public Class ViewStructureSerialize
 
     End Function
 
-    Public Function Deserialize(ByVal szView As String) As ViewStructure
+    Public Function Deserialize(ByVal szView As String) As ListViewStructure
         Dim Data As Byte() = Encoding.UTF8.GetBytes(szView)
         Dim stream As MemoryStream = New MemoryStream(Data)
-        Dim xml As New XmlSerializer(GetType(ViewStructure))
+        Dim xml As New XmlSerializer(GetType(ListViewStructure))
         stream.Position = 0
-        Dim objView As ViewStructure = xml.Deserialize(stream)
+        Dim objView As ListViewStructure = xml.Deserialize(stream)
         Return objView
     End Function
 End Class

@@ -2,7 +2,7 @@ Option Explicit On
 
 Imports SolveTia
 Public Class WPManageTemplates
-    Inherits Global.ObnoFen.ObjectBase
+    Inherits ObjectBase
     Public Sub ManageCustomerWordProcTemplates()
 
         '-------------------------------------------------------------------------------------

@@ -17,8 +17,8 @@ Partial Friend Class frmEmployee
     Friend WithEvents Label58 As System.Windows.Forms.Label
     Friend WithEvents Label57 As System.Windows.Forms.Label
     Friend WithEvents tabDocuments As System.Windows.Forms.TabPage
-    Friend WithEvents ctlDocs As SolveTia.ctlAttachedDocuments
-    Friend WithEvents cbCommissionCode As SolveTia.ctlADOFillCombo
+    Friend WithEvents ctlDocs As ctlAttachedDocuments
+    Friend WithEvents cbCommissionCode As ctlADOFillCombo
     Friend WithEvents lblCommissionCode As System.Windows.Forms.Label
     Friend WithEvents tbQBSalesRepName As System.Windows.Forms.TextBox
     Friend WithEvents lblQBSalesRepName As System.Windows.Forms.Label

@@ -43,7 +43,7 @@ Public Class frmFillListOfWarehouseParts
         cbWarehouse.FillNameValue(ctlADOFillCombo.FillTypeEnum.Warehouse, "", "", False)
 
     End Sub
-    Public Sub SetProperties(ByRef Prop As ObnoFen.RENBEDORProperties)
+    Public Sub SetProperties(ByRef Prop As RENBEDORProperties)
         m_objProperties = Prop
 
     End Sub

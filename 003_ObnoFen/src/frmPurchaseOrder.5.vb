@@ -20,7 +20,7 @@ Partial Public Class frmPurchaseOrder
         Dim dDiscDate As Date
         Dim eCostType As IJournalEntry.CostTypeEnum
         Dim oNV As JournalRelationalNameValue
-        Dim oFunc As AccessFunctions.FunctionsClass
+        Dim oFunc As AccountValidator
         Dim rs As SolveTia.Recordset
         Dim sAcct As String
         Dim sName As String
@@ -36,7 +36,7 @@ Partial Public Class frmPurchaseOrder
         oNV.SetConnection(m_Conn, "Purchase Order")
 
         ' create the functions class
-        oFunc = New AccessFunctions.FunctionsClass
+        oFunc = New AccountValidator
         oFunc.SetConnection(m_Conn)
 
         ' grab item list so we can grab costs

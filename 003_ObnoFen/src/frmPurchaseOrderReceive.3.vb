@@ -15,7 +15,7 @@ Partial Friend Class frmPurchaseOrderReceive
 
         Dim rsItems As SolveTia.Recordset
         Dim AcctObj As IJournalEntry
-        Dim NameValue As CNameValue
+        Dim NameValue As AccountValidator
         Dim NetDue As Date
         Dim DiscountDate As Date
         Dim DiscountAmount As Double
@@ -26,7 +26,7 @@ Partial Friend Class frmPurchaseOrderReceive
         ' close.
         If Not CheckPrivilege(m_Conn, m_szUser, "Enter Bills", False) Then Exit Sub
 
-        NameValue = New CNameValue
+        NameValue = New AccountValidator
         NameValue.SetConnection(m_Conn)
 
         rsItems = New SolveTia.Recordset

@@ -234,7 +234,7 @@ Partial Friend Class frmPurchaseOrderReceive
                         .Item("Quantity") += 1
                         ' The amount is rounded to cents with halves away from zero. For example,
                         ' 0.125 × 3 = 0.375 becomes 0.38.
-                        .Item("Amount") = Round(.Item("Cost") * .Item("Quantity"), 2, MidpointRounding.AwayFromZero)
+                        .Item("Amount") = Math.Round(.Item("Cost") * .Item("Quantity"), 2, MidpointRounding.AwayFromZero)
                     End With
                     lblTotal.Text = Format(Balance, "######0.00")
                     If objPart.PartType = ObnoFen.InventoryPartEnum.PartTypeEnum.Serial Then
@@ -340,7 +340,7 @@ Partial Friend Class frmPurchaseOrderReceive
             objNewRow("Cost") = 0
         End If
 
-        objNewRow("Amount") = Round(objNewRow("Cost") * objNewRow("Quantity"), 2, MidpointRounding.AwayFromZero)
+        objNewRow("Amount") = Math.Round(objNewRow("Cost") * objNewRow("Quantity"), 2, MidpointRounding.AwayFromZero)
         objNewRow("Serial") = ""
         objNewRow("Lot") = ""
 
@@ -564,7 +564,7 @@ Partial Friend Class frmPurchaseOrderReceive
     Private Function Balance() As Double
         For i As Integer = 1 To fgJournal.Rows.Count - 1
             If Not fgJournal.Rows(i).Item("Amount") Is Nothing Then
-                Balance += Round(fgJournal.Rows(i).Item("Amount"), 2, MidpointRounding.AwayFromZero)
+                Balance += Math.Round(fgJournal.Rows(i).Item("Amount"), 2, MidpointRounding.AwayFromZero)
             End If
         Next
     End Function

@@ -2,13 +2,13 @@ Imports SolveTia.Models
 
 Public Class frmViewSave
 
-    Private m_View As ViewStructure
+    Private m_View As ListViewStructure
 
-    Public Property ViewStructureObject() As ViewStructure
+    Public Property ViewStructureObject() As ListViewStructure
         Get
             Return m_View
         End Get
-        Set(ByVal Value As ViewStructure)
+        Set(ByVal Value As ListViewStructure)
             m_View = Value
         End Set
     End Property
