@@ -902,7 +902,7 @@ Public Class CallerID
                 ' one TCPIPConnectionError, and then falls through to the DNS lookup below.
                 Dim objIP As System.Net.IPAddress = System.Net.IPAddress.Parse(m_szIPAddress)
 
-                Dim objIPep As New Net.IPEndPoint(objIP, m_iTCPIPPort)
+                Dim objIPep As New System.Net.IPEndPoint(objIP, m_iTCPIPPort)
                 m_objTCPIPClient.Connect(objIPep)
 
                 bConnected = True
@@ -927,7 +927,7 @@ Public Class CallerID
                     ' Resolved addresses are tried in order and the first that connects wins.
                     ' Every failure along the way raises its own TCPIPConnectionError.
                     For Each objIP In objHostInfo.AddressList
-                        Dim objIPep As New Net.IPEndPoint(objIP, Me.m_iTCPIPPort)
+                        Dim objIPep As New System.Net.IPEndPoint(objIP, Me.m_iTCPIPPort)
 
                         Try
                             m_objTCPIPClient.Connect(objIPep)

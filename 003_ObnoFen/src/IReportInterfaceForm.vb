@@ -88,38 +88,38 @@ Public Interface IReportInterfaceForm
     ''' attribute through ByRef parameters.
     ''' </summary>
     Sub ReturnField(ByVal FLDCOUNT As Integer, _
-                    ByRef structType As Integer, _
-                    ByRef fld As String, _
-                    ByRef fldlbl As String, _
-                    ByRef typ As SolveTia.Models.ReportViewFilterModel.FieldTypeEnum, _
-                    ByRef pic As String, _
-                    ByRef srch As SolveTia.Models.ViewStructure.eSearchType, _
-                    ByRef MaxLen As Integer, _
-                    ByRef Deflt As String, _
-                    ByRef QueryField As String, _
-                    ByRef StockFilter As Boolean, _
-                    ByRef FilterFrom As String, _
-                    ByRef FilterTo As String, _
-                    ByRef range As Boolean)
+                    Optional ByRef structType As Integer = Nothing, _
+                    Optional ByRef fld As String = Nothing, _
+                    Optional ByRef fldlbl As String = Nothing, _
+                    Optional ByRef typ As SolveTia.Models.ReportViewFilterModel.FieldTypeEnum = Nothing, _
+                    Optional ByRef pic As String = Nothing, _
+                    Optional ByRef srch As SolveTia.Models.ViewStructure.eSearchType = Nothing, _
+                    Optional ByRef MaxLen As Integer = Nothing, _
+                    Optional ByRef Deflt As String = Nothing, _
+                    Optional ByRef QueryField As String = Nothing, _
+                    Optional ByRef StockFilter As Boolean = Nothing, _
+                    Optional ByRef FilterFrom As String = Nothing, _
+                    Optional ByRef FilterTo As String = Nothing, _
+                    Optional ByRef range As Boolean = Nothing)
 
     ''' <summary>
     ''' Overload resolution picks this version when the first argument is a String. An Integer
     ''' selects the positional version.
     ''' </summary>
     Sub ReturnField(ByVal FLDNAME As String, _
-                    ByRef structType As Integer, _
-                    ByRef fld As String, _
-                    ByRef fldlbl As String, _
-                    ByRef typ As SolveTia.Models.ReportViewFilterModel.FieldTypeEnum, _
-                    ByRef pic As String, _
-                    ByRef srch As SolveTia.Models.ViewStructure.eSearchType, _
-                    ByRef MaxLen As Integer, _
-                    ByRef Deflt As String, _
-                    ByRef QueryField As String, _
-                    ByRef StockFilter As Boolean, _
-                    ByRef FilterFrom As String, _
-                    ByRef FilterTo As String, _
-                    ByRef range As Boolean)
+                    Optional ByRef structType As Integer = Nothing, _
+                    Optional ByRef fld As String = Nothing, _
+                    Optional ByRef fldlbl As String = Nothing, _
+                    Optional ByRef typ As SolveTia.Models.ReportViewFilterModel.FieldTypeEnum = Nothing, _
+                    Optional ByRef pic As String = Nothing, _
+                    Optional ByRef srch As SolveTia.Models.ViewStructure.eSearchType = Nothing, _
+                    Optional ByRef MaxLen As Integer = Nothing, _
+                    Optional ByRef Deflt As String = Nothing, _
+                    Optional ByRef QueryField As String = Nothing, _
+                    Optional ByRef StockFilter As Boolean = Nothing, _
+                    Optional ByRef FilterFrom As String = Nothing, _
+                    Optional ByRef FilterTo As String = Nothing, _
+                    Optional ByRef range As Boolean = Nothing)
 
     ''' <summary>
     ''' Dispose of the form

@@ -154,7 +154,7 @@ Friend MustInherit Class PayrollEFW2
             Public IsMonetary As Boolean
             Public IsEmail As Boolean
 
-            Public Sub New(ByVal Length As Short, ByVal IsNumeric As Boolean, Optional ByVal IsSpecific As Boolean = False,
+            Public Sub New(ByVal Length As Short, Optional ByVal IsNumeric As Boolean = False, Optional ByVal IsSpecific As Boolean = False,
                            Optional IsStatic As Boolean = False, Optional IsMonetary As Boolean = False, Optional IsEmail As Boolean = False)
                 Me.Length = Length
                 Me.IsNumberic = IsNumeric

@@ -8,7 +8,7 @@ Public Class TCPClientExt
     Inherits TcpClient
     Implements ITCPClientExt
 
-    Private m_Stream As Net.Sockets.NetworkStream
+    Private m_Stream As System.Net.Sockets.NetworkStream
 
     '---------------------------------------------
     ' gets hostname IP if necessary
@@ -16,13 +16,13 @@ Public Class TCPClientExt
     '---------------------------------------------
     Public Function ConnectToServer(ByVal Address As String, ByVal Port As Integer) As Boolean Implements ITCPClientExt.ConnectToServer
         Dim vAddr As System.Net.IPAddress
-        Dim ep As Net.IPEndPoint
+        Dim ep As System.Net.IPEndPoint
 
         ' Four dot-separated numeric parts are parsed directly. Any other text goes through DNS.
         If IsIPAddress(Address) = True Then
             Try
                 vAddr = System.Net.IPAddress.Parse(Address)
-                ep = New Net.IPEndPoint(vAddr, Port)
+                ep = New System.Net.IPEndPoint(vAddr, Port)
                 MyBase.Connect(ep)
                 m_Stream = MyBase.GetStream
                 Return True
@@ -36,7 +36,7 @@ Public Class TCPClientExt
                 ' Tries each resolved address in order and keeps the first that accepts. A failure
                 ' on one address is swallowed so the next is tried. Returns False when all fail.
                 For Each Adr In hostInfo.AddressList
-                    ep = New Net.IPEndPoint(Adr, Port)
+                    ep = New System.Net.IPEndPoint(Adr, Port)
                     Try
                         MyBase.Connect(ep)
                         m_Stream = MyBase.GetStream

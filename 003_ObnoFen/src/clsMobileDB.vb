@@ -56,7 +56,7 @@ Public Class clsMobileDB
     ''' nothing without a cursor. A missing child is created through AddNode, so a blank or
     ''' zero-like value leaves it absent, which reads back as "" anyway.
     ''' </summary>
-    Default Protected Property Item(ByVal szName As String) As String
+    Default Protected Friend Property Item(ByVal szName As String) As String
         Get
             Try
                 If m_objCurrentNode Is Nothing Then
