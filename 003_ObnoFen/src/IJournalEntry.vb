@@ -311,6 +311,8 @@ Public Interface IJournalEntry
     ''' Each write-only setter targets one line by Item and one field by JournalFieldsEnum; use the
     ''' setter whose type matches that field's enum comment.
     ''' </summary>
+    ''' <summary>A line's field as text.</summary>
+    Default Property Item(Field As JournalFieldsEnum, Index As Integer) As String
     WriteOnly Property ValueString(Field As JournalFieldsEnum, Item As Integer) As String
 
     WriteOnly Property ValueDouble(Field As JournalFieldsEnum, Item As Integer) As Double

@@ -14,6 +14,9 @@ Public Interface IPurchaseOrder
     'Clear the JournalLinesVB collection
     Sub ClearLines()
 
+    'A field of a line (the callers read it as Fields(field, line) or as the default)
+    Default Property Fields(ByVal Field As POFieldsEnum, ByVal Item As Integer) As Object
+
     'How many lines were added?
     ReadOnly Property LineCount() As Integer
 

@@ -294,7 +294,7 @@ Public Class PurchaseOrder
         m_POLed.Clear()
     End Sub
 
-    Public Property Value(ByVal Field As IPurchaseOrder.POFieldsEnum, ByVal Item As Integer) As Object
+    Public Property Value(ByVal Field As IPurchaseOrder.POFieldsEnum, ByVal Item As Integer) As Object Implements IPurchaseOrder.Fields
         Get
             Dim POLed As clsPOLed
             ' Item is zero-based while Collection is one-based, hence the +1. An index outside 0

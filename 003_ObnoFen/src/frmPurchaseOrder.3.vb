@@ -22,6 +22,8 @@ Partial Public Class frmPurchaseOrder
             Case SolveTia.Models.ReportViewActivityModel.ActivityIDEnum.EditPurchaseOrder
                 Dim szPO As String = e.Value(SolveTia.Models.ReportViewActivityFieldModel.ParamEnum.TransactionID)
                 ExtLoad(szPO)
+            Case SolveTia.Models.ReportViewActivityModel.ActivityIDEnum.PurchaseOrder_EditTransaction
+                ExtLoad(e.Value(SolveTia.Models.ReportViewActivityFieldModel.ParamEnum.PurchaseOrder_EditTransactionID))
             ' A list request needs nothing from this form.
             Case SolveTia.Models.ReportViewActivityModel.ActivityIDEnum.PurchaseOrderList
         End Select

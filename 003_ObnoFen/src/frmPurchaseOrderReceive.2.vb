@@ -20,7 +20,7 @@ Partial Friend Class frmPurchaseOrderReceive
         If m_Properties.Value(ESCProperties.eProperties.propInvAutoJobTrans) = True Then
             If ShowMessageBox("Do you wish to cost items received to a job?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Inventory received to a job") = MsgBoxResult.Yes Then
                 Dim InvJobTrans As IInventoryJobTransfer
-                InvJobTrans = New InventoryJobTransfer
+                InvJobTrans = New clsInventoryJobTransfer
                 With InvJobTrans
                     .TransactionProcess = False
                     .LogonDate = m_LogonDate

@@ -118,7 +118,7 @@ Partial Friend Class frmPurchaseOrderReceive
                 End With
                 .AddJournalLine(Dept, szAccount, Amt, szDept, szJob, szClass, CostTypeID, strMemo, dblUnits, IJournalEntry.ClearedEnum.eClearedOpen, szNote, IJournalEntry.AccrualTypeEnum.eNone, "", VendAdd, #1/1/1962#, "", 0, "", #1/1/1962#, "", 0, 0, "", "")
                 .ValueString(IJournalEntry.JournalFieldsEnum.eAccrualVendor, 0) = Vendor
-                .ValueInt(IJournalEntry.JournalFieldsEnum.eAccrualType, 0) = IJournalEntry.AccrualTypeEnum.eAPBill
+                .ValueInt(IJournalEntry.JournalFieldsEnum.eAccrualType, 0) = IJournalEntry.AccrualTypeEnum.eAccountsPayable
                 'NOW ADD THE ITEMS TO THE BILL
 
                 Dim dblTotal As Double = 0
