@@ -705,8 +705,8 @@ Partial Friend Class frmC1ReportPreviewNew
         Try
 
             If m_VirtualData Is Nothing Then
-                adp = New OleDb.OleDbDataAdapter
-                adp.Fill(dtDatatable, tblRecordset.BaseRecordset)
+                ' OLE DB's import of an ADO recordset is Windows COM; the recordset hands its rows over itself.
+                dtDatatable = tblRecordset.Dataview.Table
             Else
                 dtDatatable = m_VirtualData.DataViewCreated.Table
             End If
@@ -887,8 +887,7 @@ Partial Friend Class frmC1ReportPreviewNew
 
                             dtDatatable = New DataTable
                             Try
-                                adp = New OleDb.OleDbDataAdapter
-                                adp.Fill(dtDatatable, datasource.objRecordSet.BaseRecordset)
+                                dtDatatable = datasource.objRecordSet.Dataview.Table
                             Catch ex As Exception
                                 ShowMessageBox("Unable to load data for the subreport. Error:" & ex.Message, MsgBoxStyle.Critical, "Report Error")
                                 Exit Sub

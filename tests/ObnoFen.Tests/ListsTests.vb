@@ -1,0 +1,129 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' A sample company of its own for the lists, reports, documents and posting tests, opened the way
+''' the main window opens a company (the SolveTia statics set, logged on as ADMIN).
+''' </summary>
+Public Class ListsCompanyFixture
+    Implements IDisposable
+    Public Const TestDatabase As String = "obnofen_lists_test"
+    Public ReadOnly Sample As New ObnoFen.clsCreateSampleDatabase
+    Public ReadOnly Props As SolveTia.ESCProperties
+    Public ReadOnly WorkFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "obnofen_lists_test")
+
+    Public Sub New()
+        Dim net As New ObnoFen.NetworkUtils With {.Server = New ObnoFen.NetworkUtils().DefaultServerInstance, .WindowsAuthenticate = True}
+        Dim conn As New SolveTia.DatabaseConnection
+        conn.Open(net.ConnectionString("", True))
+        conn.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
+        conn.Close()
+        Sample.Server = net.Server
+        Sample.DatabaseName = TestDatabase
+        Sample.XMLFilename = IO.Path.Combine(ObnoFen.modUtilsBase.EXEPath(), "ZentaVo.xml")
+        If Not Sample.OpenSampleDatabase() Then Throw New Exception(Sample.ErrorDescription)
+        If IO.Directory.Exists(WorkFolder) Then IO.Directory.Delete(WorkFolder, True)
+        IO.Directory.CreateDirectory(WorkFolder)
+
+        Props = New SolveTia.ESCProperties With {.ConnectionObject = Company.ConnectionObject}
+        Props.Load()
+        SolveTia.SQLControllers.SQLControllerBase.Conn = Company.ConnectionObject
+        SolveTia.ESCBase.ESCBase.Properties = SolveTia.SQLControllers.PropertiesController.Load()
+        SolveTia.ESCBase.ESCBase.LocalProperties = New SolveTia.Models.PropertiesLocalUserModel With {.QuickBooksPath = IO.Path.Combine(WorkFolder, "company")}
+        SolveTia.ESCBase.ESCBase.LogonName = "ADMIN"
+        SolveTia.ESCBase.ESCBase.LogonDate = Today
+    End Sub
+
+    Public ReadOnly Property Company As ObnoFen.WelnoRix
+        Get
+            Return Sample.Company
+        End Get
+    End Property
+
+    Public ReadOnly Property Conn As SolveTia.DatabaseConnection
+        Get
+            Return Company.ConnectionObject
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Sample.Company.CloseDatabase()
+    End Sub
+End Class
+
+''' <summary>Drives the program's windows the way a user does: finds them once shown and works their controls.</summary>
+Public Module UI
+    ''' <summary>Runs Action on the window named FormName as soon as the code under test has shown it.</summary>
+    Public Sub WhenShown(ByVal FormName As String, ByVal Action As Action(Of Form))
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = FormName AndAlso x.Visible)
+                                 If f Is Nothing Then Return
+                                 tmr.Stop()
+                                 tmr.Dispose()
+                                 Action(f)
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    Public Function Ctl(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    Public Sub Click(ByVal Parent As Control, ByVal Name As String)
+        Ctl(Of Button)(Parent, Name).PerformClick()
+    End Sub
+
+    ''' <summary>Shows a dialog the way its caller would (not modally, so the test goes on) and returns it.</summary>
+    Public Function Shown(Of T As Form)(ByVal f As T) As T
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+End Module
+
+<Collection("Company statics")>
+Public Class ListsTests
+    Implements IClassFixture(Of ListsCompanyFixture)
+    Private ReadOnly m_Co As ListsCompanyFixture
+
+    Public Sub New(ByVal Fixture As ListsCompanyFixture)
+        m_Co = Fixture
+    End Sub
+
+    <Fact>
+    Public Sub TermsAndTaxCodeAddedThroughTheirFormsPriceAnInvoice()
+        Dim frmTerm As ObnoFen.frmTerms = Shown(New ObnoFen.frmTerms)
+        frmTerm.AddNew(m_Co.Conn, m_Co.Props)
+        Ctl(Of TextBox)(frmTerm, "txtTerm").Text = "Net 30"
+        Ctl(Of TextBox)(frmTerm, "txtNetDue").Text = "30"
+        Click(frmTerm, "btnOK")
+        Assert.Equal(DialogResult.OK, frmTerm.DialogResult)
+        Assert.NotEqual("", frmTerm.SelectedTermsID)
+
+        Dim frmTax As ObnoFen.frmTaxCodes = Shown(New ObnoFen.frmTaxCodes)
+        frmTax.SetConnection(m_Co.Conn)
+        frmTax.SetProperties(m_Co.Props)
+        frmTax.AddNew("CO7", "Seven percent")
+        frmTax.FillGridRow(1, "2300", "State", 7, "", True, True, True, True)
+        Click(frmTax, "btnOK")
+        Assert.Equal("CO7", frmTax.Record)
+
+        ' The invoice takes its due date from its terms and its tax from its tax code.
+        Dim invoiceDate As Date = #3/10/2024#
+        Dim tc As ObnoFen.TermsCalculate = CType(ObnoFen.TermsCalculate.Create(m_Co.Conn, "Net 30"), ObnoFen.TermsCalculate)
+        tc.TransactionDate = invoiceDate
+        Assert.True(tc.Calculate())
+        Assert.Equal(#4/9/2024#, tc.DueDate)
+
+        Dim inv As New ObnoFen.SalesRecordBase
+        inv.SetPropertiesObject(m_Co.Props)
+        Assert.True(inv.Tax.Load("CO7"))
+        inv.Add(New ObnoFen.SalesLedRecord With {.Product = "FILTER", .Quantity = 2, .Price = 50, .Amount = 100, .ProductType = "M", .Taxed = True})
+        inv.Add(New ObnoFen.SalesLedRecord With {.Product = "LABOR", .Quantity = 1, .Price = 80, .Amount = 80, .ProductType = "L", .Taxed = False})
+        inv.Tax.CalculateTax(inv)
+        inv.AddTotals()
+        Assert.Equal(7.0, inv.Totals.Tax)
+        Assert.Equal(187.0, inv.Totals.Total)
+    End Sub
+End Class
