@@ -1572,6 +1572,16 @@ Public Class AttachedDocuments
 #Region "SQL Database Functions"
 
 	'Doubles single quotes so that a value can be placed inside a quoted SQL string
+	''' <summary>
+	''' The document name with every character a file name can't hold replaced by "_".
+	''' </summary>
+	Private Function FixFilename(ByVal szName As String) As String
+		For Each c As Char In IO.Path.GetInvalidFileNameChars()
+			szName = szName.Replace(c, "_"c)
+		Next
+		Return szName
+	End Function
+
 	Private Function SQLSafe(ByVal szValue As String) As String
 		' Null becomes "", and each quote is doubled: it's becomes it''s.
 		Return If(szValue, "").Replace("'", "''")

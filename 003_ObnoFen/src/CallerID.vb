@@ -1543,4 +1543,11 @@ Public Class CallerID
 
 #End Region
 
+    ''' <summary>
+    ''' The caller's name as the line reports it (often upper case) with each word capitalised.
+    ''' </summary>
+    Private Function ConvertProper(ByVal szName As String) As String
+        Return StrConv(szName, VbStrConv.ProperCase)
+    End Function
+
 End Class

@@ -203,6 +203,15 @@ Public Class DocumentPageBuild
     ''' Only pages closed by NewPage are counted. The page currently being drawn on is not printed
     ''' or exported until NewPage is called.
     ''' </summary>
+    ''' <summary>
+    ''' The page with this 1-based number.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal Page As Integer) As DocumentPage Implements IDocumentPageBuild.Item
+        Get
+            Return m_Pages(Page - 1)
+        End Get
+    End Property
+
     Public ReadOnly Property Count() Implements IDocumentPageBuild.Count
         Get
             Return (m_Pages.Count)

@@ -708,7 +708,7 @@ Public Class ReportInterface
         End If
     End Sub
 
-    Public Function SQL(ByRef SelectStr As String, ByRef WhereStr As String, ByRef OrderByStr As String, ByRef Verbose As Boolean) As String
+    Public Function SQL(ByRef SelectStr As String, ByRef WhereStr As String, ByRef OrderByStr As String, Optional ByRef Verbose As Boolean = False) As String
         Dim szSqlResult As String
         Dim szWhere As String
         Dim szOrder As String
@@ -1039,7 +1039,7 @@ Public Class ReportInterface
         Query = rQuery
     End Sub
 
-    Public Sub NewField(ByVal fld As String, ByVal fldlbl As String, ByVal typ As SolveTia.Models.ReportViewFilterModel.FieldTypeEnum, ByVal pic As String, ByVal srch As SolveTia.Models.ViewStructure.eSearchType, ByVal range As Boolean, ByVal MaxLen As Integer, Optional ByVal Deflt As String = "", Optional ByVal Required As Boolean = false)
+    Public Sub NewField(ByVal fld As String, ByVal fldlbl As String, Optional ByVal typ As SolveTia.Models.ReportViewFilterModel.FieldTypeEnum = Nothing, Optional ByVal pic As String = "", Optional ByVal srch As SolveTia.Models.ViewStructure.eSearchType = Nothing, Optional ByVal range As Boolean = False, Optional ByVal MaxLen As Integer = 0, Optional ByVal Deflt As String = "", Optional ByVal Required As Boolean = false)
         Dim szFrom As String
         Dim szTo As String
         Dim nPipe As Integer

@@ -17,7 +17,7 @@ Public Class FormSetupLists
     Private m_bQBOpen As Boolean = False
 
     ''' <summary>
-    ''' Numbers skip 9 to 11. Keep values fixed, since they are part of the COM-visible interface.
+    ''' 9 to 11 are reserved (caserved1-3). Keep values fixed, since they are part of the COM-visible interface.
     ''' </summary>
     Public Enum ListTypeEnum
         StatusCodes = 0
@@ -29,6 +29,9 @@ Public Class FormSetupLists
         Terms = 6
         Categories = 7
         ServiceRequests = 8
+        caserved1 = 9
+        caserved2 = 10
+        caserved3 = 11
         NonTechDispatchColumn = 12
         Employee = 13
         ChartOfAccounts = 14

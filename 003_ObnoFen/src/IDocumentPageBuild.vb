@@ -40,6 +40,7 @@ Public Interface IDocumentPageBuild
     ''' Count is typed Object, so callers get a late-bound value to convert before arithmetic.
     ''' </summary>
     ReadOnly Property Count() As Object
+    Default ReadOnly Property Item(ByVal Page As Integer) As DocumentPage
     Sub Dispose()
     Sub Clear()
 

@@ -30,6 +30,15 @@ Public Class ImageBrowse
     Private WithEvents frmBrowse As frmImageBrowseVB6Mod
     Private m_ptrParent As IntPtr
 
+    ''' <summary>
+    ''' How several selected images are combined into one: side by side or one above the other.
+    ''' The value is stored as the "Combine Image Setting".
+    ''' </summary>
+    Public Enum LayoutEnum
+        IMAGE_COMBINE_LEFT_RIGHT = 0
+        IMAGE_COMBINE_TOP_BOTTOM = 1
+    End Enum
+
     Public Sub ShowForm()
         frmBrowse.Show()
     End Sub

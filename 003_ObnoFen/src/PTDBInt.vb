@@ -34,6 +34,17 @@ Public Class PTDBInt
         m_objConn = Conn
     End Sub
 
+    ''' <summary>
+    ''' The customer row's fax number: the first of Phone1 to Phone4 whose label holds "FAX", as
+    ''' CustomerRecord.GetFaxPhone picks it; "" when none does.
+    ''' </summary>
+    Private Function GetFaxPhone(ByVal tblCust As SolveTia.Recordset) As String
+        For i As Integer = 1 To 4
+            If InStr(UCase(tblCust.Fields("lblPhone" & i).Value & ""), "FAX") > 0 Then Return tblCust.Fields("Phone" & i).Value & ""
+        Next
+        Return ""
+    End Function
+
     Public Function PostCustomer(ByRef tblCust As SolveTia.Recordset) As Boolean
         Dim Key As String
         Dim TermType As Boolean

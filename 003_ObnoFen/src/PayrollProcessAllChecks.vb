@@ -48,14 +48,14 @@ Public Class PayrollProcessAllChecks
         ' failures only warn, and processing continues with the previous formulas. Any other
         ' status proceeds silently.
         Select Case DownloadRet
-            Case PayrollDownloadFormulas.eStatus.INVALID_FORMULA_INFO
+            Case PayrollDownloadFormulas.eStatus.FormulaNotFound
                 ShowMessageBox("A formula for one of your tax items could not be located on the server.  Payroll can't be processed.  Please review the formulas attached to your payroll tax items to make sure they are correct.", MsgBoxStyle.Critical, "Error")
                 Exit Sub
-            Case PayrollDownloadFormulas.eStatus.DOWNLOAD_FORMULAS_FAILED
+            Case PayrollDownloadFormulas.eStatus.CouldNotConnect
                 ShowMessageBox("Could not connect to the payroll server in order to update tax formulas.  The tax formulas used during your last processing of payroll will be used.", MsgBoxStyle.Exclamation, "Warning")
-            Case PayrollDownloadFormulas.eStatus.UPDATEDB_FORMULAS_FAILED
+            Case PayrollDownloadFormulas.eStatus.UnableToUpdate
                 ShowMessageBox("Unable to update tax formulas.  The tax formulas used during your last processing of payroll will be used.", MsgBoxStyle.Exclamation, "Warning")
-            Case PayrollDownloadFormulas.eStatus.UNKNOWN_ERROR
+            Case PayrollDownloadFormulas.eStatus.GeneralError
                 ShowMessageBox("The following error occurred attempting to update payroll tax formulas: " + msg, MsgBoxStyle.Critical, "Error")
                 Exit Sub
         End Select

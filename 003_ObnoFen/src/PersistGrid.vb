@@ -57,10 +57,10 @@ Public Class PersistGrid
 			For Each col As Column In m_objGrid.Cols
 				sbXML.Append("<Column>")
 				sbXML.Append("<Name>")
-				sbXML.Append(XMLEncode(col.Name))
+				sbXML.Append(XMLCode(col.Name))
 				sbXML.Append("</Name>")
 				sbXML.Append("<Width>")
-				sbXML.Append(XMLEncode(col.Width.ToString))
+				sbXML.Append(XMLCode(col.Width.ToString))
 				sbXML.Append("</Width>")
 				sbXML.Append("</Column>")
 			Next

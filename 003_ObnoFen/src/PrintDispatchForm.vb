@@ -282,28 +282,28 @@ Public Class PrintDispatchForm
             ' or any other value leaves the flag as it was.
             m_FormObject.EnableCanGrow()
 
-            Opt = m_FormObject.OptionByName("Print dispatch notes in body")
+            Opt = m_FormObject.OptionsItem("Print dispatch notes in body")
             If Opt Is Nothing = False Then
                 If Opt.Value = "Yes" Then
                     m_PrintDispatchNotesInBody = True
                 End If
             End If
 
-            Opt = m_FormObject.OptionByName("Print location notes in body")
+            Opt = m_FormObject.OptionsItem("Print location notes in body")
             If Opt Is Nothing = False Then
                 If Opt.Value = "Yes" Then
                     m_PrintLocationNotesInBody = True
                 End If
             End If
 
-            Opt = m_FormObject.OptionByName("Print equipment notes")
+            Opt = m_FormObject.OptionsItem("Print equipment notes")
             If Opt Is Nothing = False Then
                 If Opt.Value = "Yes" Then
                     m_PrintEquipmentNotes = True
                 End If
             End If
 
-            Opt = m_FormObject.OptionByName("Print all equipment")
+            Opt = m_FormObject.OptionsItem("Print all equipment")
             If Opt Is Nothing = False Then
                 If Opt.Value = "Yes" Then
                     m_PrintAllEquipment = True

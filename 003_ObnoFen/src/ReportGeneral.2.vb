@@ -735,7 +735,7 @@ Partial Public Class ReportGeneral
 					Init("SELECT RecLed.CustNo, Amount, CkNo, CkDate, DepNo, EntryDate, LastName, FirstName, PaySort = CASE RecLed.[Type] WHEN 'X' THEN '100' WHEN 'A' THEN '200' WHEN 'R' THEN '300' ELSE '400' END, PayType = CASE RecLed.[Type] WHEN 'X' THEN 'Checks' WHEN 'A' THEN 'Cash' WHEN 'R' THEN 'Credit Cards' ELSE 'Credit' END FROM RecLed INNER JOIN Customer ON RecLed.CustNo = Customer.CustNo", "Deposit Report", "rptDeposit.xml", "DepNo, PaySort, CkDate, RecLed.CustNo, CkNo", "Deposit Report for " & LogonDate, "", "")
 					' The Date of Deposit field is added only under the AccountingClassic
 					' package, and it defaults to the logon date.
-					If m_objProp.Value(DorteRioBase.eProperties.propAcctPackageInt) = eAcctPackage.AccountingClassic Then NewField("DepositDate", "Date of Deposit", FieldTypeEnum.DateBegin, "", Models.ViewStructure.eSearchType.NoSearch, True, 10, Format(LogonDate, "short date"))
+					If m_objProp.Value(DorteRioBase.eProperties.propAcctPackageInt) = ESCProperties.eAcctPackage.AccountingClassic Then NewField("DepositDate", "Date of Deposit", FieldTypeEnum.DateBegin, "", Models.ViewStructure.eSearchType.NoSearch, True, 10, Format(LogonDate, "short date"))
 					NewField("CkDate", "Transaction Date", FieldTypeEnum.DateBegin, "", Models.ViewStructure.eSearchType.NoSearch, True, 10)
 				Case ReportsEnum.EmailPOHistory
 					Init("SELECT [Counter], Vendor, VenName, Email, PO, DateSent, TimeSent, SentBy FROM EmailPO", "Email Purchase History", "rptEmailPOHistory.xml", "[Counter]", "Email Purchase History", "", "")

@@ -111,6 +111,42 @@ Partial Public Class ReportGeneral
         Vendor1099
     End Enum
 
+    ''' <summary>
+    ''' Captions of the report fields.
+    ''' </summary>
+    Private Const strAcctStr As String = "Account"
+    Private Const strAgrExpDateStr As String = "Expiration Date"
+    Private Const strAgrNumStr As String = "Agreement Number"
+    Private Const strAgrStr As String = "Agreement"
+    Private Const strAgrTypeStr As String = "Agreement Type"
+    Private Const strCustomerStr As String = "Customer"
+    Private Const strDateStr As String = "Date"
+    Private Const strDeptStr As String = "Department"
+    Private Const strDivisionStr As String = "Division"
+    Private Const strDocumentStr As String = "Document"
+    Private Const strEmployeeStr As String = "Employee"
+    Private Const strHistTypeStr As String = "History Type"
+    Private Const strJobNameStr As String = "Job Name"
+    Private Const strLocationStr As String = "Location"
+    Private Const strMfgStr As String = "Manufacturer"
+    Private Const strSalesPersonStr As String = "Salesperson"
+    Private Const strServiceRequestStr As String = "Service Request"
+    Private Const strTechStr As String = "Technician"
+    Private Const strVendorNameStr As String = "Vendor Name"
+    Private Const strVendorStr As String = "Vendor"
+    Private Const strWarehouseStr As String = "Warehouse"
+    Private Const strWHStr As String = "Warehouse"
+
+    ''' <summary>
+    ''' The stored inventory valuation (InvSetup.AcctType): 0 FIFO, whose stock stands at the last
+    ''' purchases, 1 weighted (perpetual) average, 2 average cost of usage.
+    ''' </summary>
+    Public Enum eInventoryAccounting
+        Last_Purchase_Value = 0
+        Perpetual_Average_Value = 1
+        Average_Cost_Usage = 2
+    End Enum
+
 
 #Region " Private Variables "
 

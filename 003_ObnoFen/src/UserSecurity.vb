@@ -136,6 +136,14 @@ Public Class UserSecurity
         m_objProperties = objProperties
         m_objSecurity.ConnectionObject = objProperties.ConnectionObject
     End Sub
+    ''' <summary>
+    ''' The ticket the vendor's account service asks for. It is the vendor's own secret and these files
+    ''' don't hold it, so the ticket is empty and the service refuses; the user counts then stay 0.
+    ''' </summary>
+    Private Function GetScCode() As String
+        Return ""
+    End Function
+
     Private Function LoadUserSecurityXML() As Stream
         Dim objAssy As [Assembly] = System.Reflection.Assembly.GetExecutingAssembly()
         Dim szAssyName As String = objAssy.FullName

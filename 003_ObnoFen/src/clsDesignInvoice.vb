@@ -1436,6 +1436,11 @@ Public Class clsDesignInvoice
         Call LoadForm(CType(fs, System.IO.Stream))
     End Sub
 
+    ''' <summary>
+    ''' The VB6 colour constant for black; the page builder takes colours as RGB integers.
+    ''' </summary>
+    Private Const vbBlack As Integer = 0
+
     Public Sub OutputSeparator(ByRef m_objpagebuild As IDocumentPageBuild, ByRef g As Graphics, ByVal X As Integer, ByVal y As Integer, ByVal width As Integer)
         ' Positions are hundredths of an inch.
         Dim X1 As Single = X / 100

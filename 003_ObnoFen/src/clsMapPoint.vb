@@ -709,4 +709,76 @@ Err_Handler:
         End If
     End Function
 
+    ''' <summary>
+    ''' The ID of the custom symbol CreateCustomSymbols added for this image (eImageMapCircleSymbol is
+    ''' "MapCircleSymbol"); 0, MapPoint's plain pushpin, when the map has no such symbol.
+    ''' </summary>
+    Function ImageEnumToSymbol(ByVal Index As clsImages.eImage) As Short
+        On Error GoTo Err_Handler
+        Dim objSymbol As MapPoint.Symbol = Map.ActiveMap.Symbols.ItemByName(Replace(Index.ToString, "eImage", "", 1, 1))
+        If Not objSymbol Is Nothing Then Return objSymbol.ID
+Err_Handler:
+        Err.Number = 0
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Geocodes the address with MapPoint. RetCode is 0 when it is found, 1 when it is not (Nothing is
+    ''' returned).
+    ''' </summary>
+    Function LocationOfAddress(ByRef Address As String, ByRef City As String, ByRef State As String, ByRef Zip As String, ByRef RetCode As Short) As MapPoint.Location
+        On Error GoTo Err_Handler
+        RetCode = 1
+        Dim objResults As MapPoint.FindResults = Map.ActiveMap.FindAddressResults(Address, City, "", State, Zip)
+        If objResults.Count > 0 Then
+            RetCode = 0
+            Return objResults.Item(1)
+        End If
+Err_Handler:
+        Err.Number = 0
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Places a technician's truck at Lat/Lng (millionths of a degree), replacing the one with the same
+    ''' key. With the custom truck icons loaded, the icon points the way the truck heads (TruckStop when it
+    ''' stands), and the "Old" icons mark a position that is not recent.
+    ''' </summary>
+    Sub AddTruck(ByRef key As String, ByRef Lat As Integer, ByRef Lng As Integer, ByRef Recent As Boolean, ByRef Course As Double, ByRef Speed As Double, ByVal Note As String)
+        On Error GoTo Err_Handler
+        DeleteSymbol(key)
+        If Lat = 0 Or Lng = 0 Then Exit Sub
+        Dim objPushPin As MapPoint.Pushpin = Map.ActiveMap.AddPushpin(Map.ActiveMap.GetLocation(Lat / 1000000, Lng / 1000000, 0), key)
+        objPushPin.Note = Note
+        If bCustomTrucksLoaded Then
+            Dim szName As String = "Stop"
+            If Speed > 0 Then szName = Split("N NE E SE S SW W NW")(CInt(Math.Floor(((Course Mod 360) + 382.5) / 45)) Mod 8)
+            objPushPin.Symbol = Map.ActiveMap.Symbols.ItemByName("Truck" & szName & IIf(Recent, "", "Old")).ID
+        Else
+            objPushPin.Symbol = ImageEnumToSymbol(IIf(Recent, clsImages.eImage.eImageMapTriSymbol0, clsImages.eImage.eImageMapTriSymbol1))
+        End If
+Err_Handler:
+        Err.Number = 0
+    End Sub
+
+    ''' <summary>
+    ''' Shows the view SetViewToDefault saved (the top and bottom of the map at its centre); with none
+    ''' saved, all pushpins.
+    ''' </summary>
+    Sub GotoView()
+        On Error GoTo Err_Handler
+        With SolveTia.RENBEDORBase.RENBEDORBase.LocalProperties
+            If .MapTopLatDbl = 0 And .MapBottomLatDbl = 0 Then
+                ZoomToAllPushPins()
+                Exit Sub
+            End If
+            Dim objTop As MapPoint.Location = Map.ActiveMap.GetLocation(.MapTopLatDbl, .MapTopLngDbl, 0)
+            Dim objBottom As MapPoint.Location = Map.ActiveMap.GetLocation(.MapBottomLatDbl, .MapBottomLngDbl, 0)
+            Map.ActiveMap.GetLocation((.MapTopLatDbl + .MapBottomLatDbl) / 2, (.MapTopLngDbl + .MapBottomLngDbl) / 2, 0).GoTo()
+            Map.ActiveMap.Altitude = Map.ActiveMap.Distance(objTop, objBottom)
+        End With
+Err_Handler:
+        Err.Number = 0
+    End Sub
+
 End Class

@@ -147,6 +147,33 @@ Friend Class frmCallerIDTAPI
 
 
     'Determines if the line event should show a caller id form, OUTGOING calls don't
+    ''' <summary>
+    ''' Caller ID arrived for a call: its line, number and name are read and an incoming call is
+    ''' handed to the parent once (the same call handle is not reported twice).
+    ''' </summary>
+    Private Sub etLine1_OnCallerID(ByVal sender As Object, ByVal e As etTT37.IetLineEvents_OnCallerIDEvent)
+        If e.call = m_iLastCallHandle Then Exit Sub
+        m_iLastCallHandle = e.call
+        RetrieveCallInformation()
+        If Not IsOutgoing() AndAlso m_objParent IsNot Nothing Then m_objParent.TAPICallReceived(m_szLine, m_szNumber, m_szName)
+    End Sub
+
+    ''' <summary>
+    ''' The call was answered.
+    ''' </summary>
+    Private Sub etLine1_OnConnected(ByVal sender As Object, ByVal e As etTT37.IetLineEvents_OnConnectedEvent)
+        RetrieveCallInformation()
+        If m_objParent IsNot Nothing Then m_objParent.TAPICallConnected(m_szLine, m_szNumber, m_szName)
+    End Sub
+
+    ''' <summary>
+    ''' The call ended; the next call on the line may reuse its handle.
+    ''' </summary>
+    Private Sub etLine1_OnCallEnd(ByVal sender As Object, ByVal e As etTT37.IetLineEvents_OnCallEndEvent)
+        If m_objParent IsNot Nothing Then m_objParent.TAPICallCompleted(m_szLine, m_szNumber, m_szName)
+        m_iLastCallHandle = 0
+    End Sub
+
     'Need a caller ID form
     Private Function IsOutgoing() As Boolean
 

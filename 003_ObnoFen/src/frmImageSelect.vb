@@ -657,7 +657,7 @@ ErrHand:
             ' order. Top to bottom swaps the middle two, so selections 0,1,2,3 land in slots
             ' 0,2,1,3. Only four slots exist, so at most four pictures are combined.
             For i = 0 To objThumbs.SelectedCount - 1
-                szTemp = objThumbs.SelectedPath(CStr(i)) & "\" & objThumbs.Item(CStr(i))
+                szTemp = objThumbs.SelectedPath(CStr(i)) & "\" & objThumbs.SelectedImage(CStr(i))
                 If iLayoutMode = ImageBrowse.LayoutEnum.IMAGE_COMBINE_LEFT_RIGHT Then
                     szSources(i) = szTemp
                 Else

@@ -257,6 +257,29 @@ Friend Class frmMapPoint
     End Sub
 
     ''' <summary>
+    ''' A click on a pushpin (the one nearest the click, within a twentieth of the map's height) returns
+    ''' its name through MapClickReturn.
+    ''' </summary>
+    Private Sub Map_BeforeClick(ByVal sender As Object, ByVal e As AxMapPoint._IMappointCtrlEvents_BeforeClickEvent)
+        On Error Resume Next
+        Dim objClick As MapPoint.Location = Map.ActiveMap.XYToLocation(e.x, e.y)
+        Dim dNearest As Double = Map.ActiveMap.Altitude / 20
+        Dim szName As String = ""
+        For Each objDataSet As MapPoint.DataSet In Map.ActiveMap.DataSets
+            Dim rs As MapPoint.Recordset = objDataSet.QueryAllRecords()
+            Do While Not rs.EOF
+                If rs.Location.DistanceTo(objClick) < dNearest Then
+                    dNearest = rs.Location.DistanceTo(objClick)
+                    szName = rs.Location.Name
+                End If
+                rs.MoveNext()
+            Loop
+        Next
+        If Len(szName) > 0 Then RaiseEvent MapClickReturn(szName)
+        Err.Number = 0
+    End Sub
+
+    ''' <summary>
     ''' Any mouse movement over the map raises MapDontUpdateMobile, and handler exceptions are
     ''' ignored.
     ''' </summary>

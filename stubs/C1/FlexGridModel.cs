@@ -146,10 +146,11 @@ namespace C1.Win.C1FlexGrid
         public IEnumerator GetEnumerator() => List.ToList().GetEnumerator();
     }
 
-    public class ColumnCollection
+    public class ColumnCollection : IEnumerable
     {
         readonly C1FlexGrid grid;
         internal ColumnCollection(C1FlexGrid grid) { this.grid = grid; }
+        public IEnumerator GetEnumerator() => grid.cols.GetEnumerator();
 
         public Column this[int index] => grid.cols[index];
         public Column this[string name] => grid.cols[grid.ColIndex(name)];

@@ -18,15 +18,16 @@ namespace MapPoint
     public enum GeoZOrderCmd { geoBringToFront = 0, geoSendToBack = 1, geoSendBehindRoads = 5 }
 
     public interface Location { string Name { get; } double DistanceTo(Location other); void GoTo(); void Select(); }
-    public interface Pushpin { GeoBalloonState BalloonState { get; set; } short Symbol { get; set; } void Delete(); }
+    public interface Pushpin { GeoBalloonState BalloonState { get; set; } string Note { get; set; } short Symbol { get; set; } void Delete(); }
     public interface Recordset { bool EOF { get; } Location Location { get; } void MoveNext(); }
     public interface DataSet { string Name { get; set; } short Symbol { get; set; } void Delete(); Recordset QueryAllRecords(); }
     public interface DataSets : IEnumerable { DataSet ImportData(object fileName); DataSet ImportTerritories(object fileName); void ZoomTo(); }
     public interface LineFormat { int ForeColor { get; set; } int Weight { get; set; } }
     public interface Shape { LineFormat Line { get; } void Delete(); void ZOrder(GeoZOrderCmd cmd); }
     public interface Shapes : IEnumerable { Shape AddLine(Location begin, Location end); }
-    public interface Symbol { string Name { get; set; } }
-    public interface Symbols { Symbol Add(object iconFile); }
+    public interface Symbol { short ID { get; } string Name { get; set; } }
+    public interface Symbols { Symbol Add(object iconFile); Symbol ItemByName(string name); }
+    public interface FindResults { int Count { get; } Location this[object index] { get; } }
     public interface Waypoint { }
     public interface Waypoints { Waypoint Add(Location location, string name); }
     public interface Route { Waypoints Waypoints { get; } void Calculate(); void Clear(); }
@@ -44,6 +45,7 @@ namespace MapPoint
         Symbols Symbols { get; }
         Pushpin AddPushpin(Location location, string name);
         double Distance(Location a, Location b);
+        FindResults FindAddressResults(object street, object city, object otherCity, object region, object postalCode);
         Pushpin FindPushpin(string name);
         Location GetLocation(double latitude, double longitude, double altitude);
         void PrintOut();
@@ -67,6 +69,7 @@ namespace MapPoint
         public DataSetImpl Owner;
         public Loc Location;
         public GeoBalloonState BalloonState { get; set; }
+        public string Note { get; set; }
         public short Symbol { get; set; }
         public void Delete() { Owner.Records.Remove(this); Owner.Map.Changed(); }
     }
@@ -173,7 +176,7 @@ namespace MapPoint
 
     internal sealed class SymbolImpl : Symbol
     {
-        public short ID;
+        public short ID { get; set; }
         public System.Drawing.Image Picture;
         public string Name { get; set; }
     }
@@ -191,6 +194,15 @@ namespace MapPoint
             Items.Add(s);
             return s;
         }
+        public Symbol ItemByName(string name) { return Items.FirstOrDefault(s => s.Name == name); }
+    }
+
+    internal sealed class FindResultsImpl : FindResults
+    {
+        private readonly List<Location> _found;
+        public FindResultsImpl(List<Location> found) { _found = found; }
+        public int Count { get { return _found.Count; } }
+        public Location this[object index] { get { return _found[Convert.ToInt32(index) - 1]; } }
     }
 
     internal sealed class WaypointImpl : Waypoint { public Loc Location; public string Name; }
@@ -266,6 +278,12 @@ namespace MapPoint
             set.Records.Add(r);
             Changed();
             return r;
+        }
+
+        /// <summary>There is no street data (no geocoder), so no address is found: callers fall back to stored coordinates.</summary>
+        public FindResults FindAddressResults(object street, object city, object otherCity, object region, object postalCode)
+        {
+            return new FindResultsImpl(new List<Location>());
         }
 
         public Pushpin FindPushpin(string name)
