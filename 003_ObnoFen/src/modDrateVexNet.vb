@@ -1,15 +1,13 @@
 ''' <summary>
-''' The program's main module under its old name: the debug log that background jobs write to when
-''' they cannot show a message.
+''' Diagnostics of the program: SendDebug writes a line to the debug output and to Debug.log in
+''' the program's data folder.
 ''' </summary>
 Public Module modDrateVexNet
-
-    ''' <summary>Appends a dated line to the program's debug log; a failure to write is ignored.</summary>
-    Public Sub SendDebug(ByVal szLog As String)
+    Public Sub SendDebug(ByVal Message As String)
+        Debug.WriteLine(Message)
         Try
-            IO.File.AppendAllText(IO.Path.Combine(ApplicationDataPath(), "Debug.log"), Now.ToShortDateString & " " & Now.ToLongTimeString & " " & szLog & vbCrLf)
+            IO.File.AppendAllText(IO.Path.Combine(ApplicationDataPath(), "Debug.log"), Now.ToString("s") & " " & Message & Environment.NewLine)
         Catch ex As Exception
         End Try
     End Sub
-
 End Module
