@@ -977,7 +977,7 @@ Public Class AttachedDocuments
 	End Sub
 
 	'This is used both by the Add button and when a custom document type is added
-	Private Sub AddAttachedDoc(ByVal szFilename As String, Optional ByVal bCustomType As Boolean = False, Optional ByVal szCustomName As String = "")
+	Public Sub AddAttachedDoc(ByVal szFilename As String, Optional ByVal bCustomType As Boolean = False, Optional ByVal szCustomName As String = "")
 
 		Dim bCancel As Boolean = False
 		RaiseEvent BeforeFileAdded(szFilename, bCancel)

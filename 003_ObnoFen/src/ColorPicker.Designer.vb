@@ -1,4 +1,4 @@
-<System.ComponentModel.DesignerGenerated()> _
+<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ColorPicker
     Inherits System.Windows.Forms.ComboBox
 

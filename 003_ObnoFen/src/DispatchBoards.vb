@@ -21,26 +21,6 @@ Partial Public Class DispatchBoards
 
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents tsmItem10 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents pSidePanel As System.Windows.Forms.Panel
-    Friend WithEvents tsmItem9 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem11 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem8 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem7 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem12 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents tsmItem13 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem18 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmPlotRoute As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem17 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem14 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem16 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem4 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem15 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmItem3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents vsAssigned As Infragistics.Win.UltraWinScrollBar.UltraScrollBar
     Friend WithEvents tsmItem2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents pUnassigned As System.Windows.Forms.Panel
     Friend WithEvents hsAssigned As Infragistics.Win.UltraWinScrollBar.UltraScrollBar
@@ -90,6 +70,28 @@ Partial Public Class DispatchBoards
     Public Event TransferToTech As TransferToTechEventHandler
 #End Region ' events
 
+    ''' <summary>The board's views; the numbers are IDispatchUtilities.BOARDSTYLEENUM's and are saved in DispScrn.BoardStyle.</summary>
+    Public Enum eSchType
+        eTypeDispath = 0
+        eTypeGhant = 1
+        eTypeMonth = 2
+    End Enum
+
+    Public Enum eDoubleClickBehavior
+        eRecall = 0
+        eZoom = 1
+    End Enum
+
+    Private Enum eHoverObject
+        eNone = 0
+        eJob = 1
+    End Enum
+
+    Private Enum eHoverMode
+        eNone = 0
+        eBalloon = 1
+    End Enum
+
     Private SchType As eSchType
 
 #Region "constants"
@@ -116,7 +118,7 @@ Partial Public Class DispatchBoards
 
     Private m_objPriority As PriorityClass
 
-    Private m_objStatus As j
+    Private m_objStatus As Status
 
     Private m_objTechs As TechClass
 

@@ -6,7 +6,6 @@ Imports SolveTia
 ''' at least six contacts.
 ''' </summary>
 <System.Serializable()> <System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.AutoDual)> Public Class LocationContacts : Inherits Contacts
-    Private m_Err As String = ""
     ''' <summary>
     ''' True if any contact is flagged changed. Setting pushes the same value to every contact, so
     ''' False marks the whole set clean.

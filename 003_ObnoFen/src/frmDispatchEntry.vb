@@ -9,11 +9,6 @@ Partial Public Class frmDispatchEntry
     Private components As System.ComponentModel.IContainer
 
     ''' <summary>
-    ''' A single As clause types both fields as Object, so every member call made through either is
-    ''' resolved late, at run time.
-    ''' </summary>
-    Friend m_EditCtl As Object
-    ''' <summary>
     ''' Being a String, the leading zeros are part of the value and matching against it is done as
     ''' text.
     ''' </summary>
@@ -35,8 +30,6 @@ Partial Public Class frmDispatchEntry
     ''' </summary>
     Private m_objMapPoint As Object
 
-    Private m_szOldTechID As String
-    Private m_szLocationLoad As String
     'SPLIT-LOC DISPATCH ENHANCEMENT:
     ''' <summary>
     ''' Date fields start at Date.MinValue until set, so an unset value is distinguishable only by

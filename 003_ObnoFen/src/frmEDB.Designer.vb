@@ -25,7 +25,7 @@ Partial Class frmEDB
         Me.components = New System.ComponentModel.Container()
         Dim DateTimeIncrement3 As Infragistics.Shared.DateTimeIncrement = New Infragistics.Shared.DateTimeIncrement()
         Dim PriorityClass3 As ObnoFen.PriorityClass = New ObnoFen.PriorityClass()
-        Dim StatusClass3 As ObnoFen.StatusClass = New ObnoFen.StatusClass()
+        Dim StatusClass3 As ObnoFen.Status = New ObnoFen.Status()
         Dim TechClass3 As ObnoFen.TechClass = New ObnoFen.TechClass()
         Dim OptionSet4 As Infragistics.Win.UltraWinToolbars.OptionSet = New Infragistics.Win.UltraWinToolbars.OptionSet("Transparent")
         Dim OptionSet1 As Infragistics.Win.UltraWinToolbars.OptionSet = New Infragistics.Win.UltraWinToolbars.OptionSet("Draw Tool")

@@ -8,7 +8,7 @@ Partial Class frmEDBOriginal
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim PriorityClass1 As PriorityClass = New PriorityClass()
-        Dim Selected1 As StatusClass = New StatusClass()
+        Dim Selected1 As Status = New Status()
         Dim TechClass1 As TechClass = New TechClass()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmEDBOriginal))
         Dim BoardDate_DateTimeIncrement1 As Infragistics.Shared.DateTimeIncrement = New Infragistics.Shared.DateTimeIncrement()

@@ -49,7 +49,7 @@ Friend Class frmSetupFrontOffice
     ''' Loads the stored properties into the controls and keeps the object so the OK button can save
     ''' into it.
     ''' </summary>
-    Public Sub LoadFields(ByRef PropertiesObject As SolveTia.RENBEDORProperties)
+    Public Sub LoadFields(ByRef PropertiesObject As RENBEDORProperties)
         m_objProperties = PropertiesObject
         m_objProperties.Load()
 

@@ -113,7 +113,7 @@ Module modAPI
 		End Sub
 	End Structure
 	
-	Public Structure Size
+	Public Structure APISize
 		Dim cx As Integer
 		Dim cy As Integer
 	End Structure
@@ -193,7 +193,7 @@ Module modAPI
 	Public Declare Function CreateFontIndirect Lib "gdi32" Alias "CreateFontIndirectA"(ByRef lpLogFont As LOGFONT) As Integer
 	Public Declare Function SelectObject Lib "gdi32" (ByVal hdc As Integer, ByVal hObject As Integer) As Integer
 	Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
-	Public Declare Function GetTextExtentPoint32 Lib "gdi32" Alias "GetTextExtentPoint32A"(ByVal hdc As Integer, ByVal lpsz As String, ByVal cbString As Integer, ByRef lpSize As Size) As Integer
+	Public Declare Function GetTextExtentPoint32 Lib "gdi32" Alias "GetTextExtentPoint32A"(ByVal hdc As Integer, ByVal lpsz As String, ByVal cbString As Integer, ByRef lpSize As APISize) As Integer
 	Public Declare Function CreatePen Lib "gdi32" (ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
 	Public Declare Function CreateSolidBrush Lib "gdi32" (ByVal crColor As Integer) As Integer
 	Public Declare Function RoundRect Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer) As Integer

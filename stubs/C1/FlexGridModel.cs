@@ -146,12 +146,13 @@ namespace C1.Win.C1FlexGrid
         public IEnumerator GetEnumerator() => List.ToList().GetEnumerator();
     }
 
-    public class ColumnCollection
+    public class ColumnCollection : IEnumerable
     {
         readonly C1FlexGrid grid;
         internal ColumnCollection(C1FlexGrid grid) { this.grid = grid; }
 
         public Column this[int index] => grid.cols[index];
+        public IEnumerator GetEnumerator() => grid.cols.GetEnumerator();
         public Column this[string name] => grid.cols[grid.ColIndex(name)];
         public int Count { get => grid.cols.Count; set => grid.SetColCount(value); }
         public int Fixed { get => grid.fixedCols; set { grid.fixedCols = value; grid.Changed(); } }
