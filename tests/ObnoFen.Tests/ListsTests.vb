@@ -126,4 +126,28 @@ Public Class ListsTests
         Assert.Equal(7.0, inv.Totals.Tax)
         Assert.Equal(187.0, inv.Totals.Total)
     End Sub
+
+    <Fact>
+    Public Sub AgingReportPreviewHoldsTheSampleCustomers()
+        Dim rpt As New ObnoFen.ReportRecAging
+        rpt.SetProperties(m_Co.Props)
+        rpt.LogonName = "ADMIN"
+        rpt.LogonDate = Today
+        rpt.AgingType = ObnoFen.ReportRecAging.eAgingReportType.eAgingReportNormal
+        WhenShown("ReportInterfaceForm", Sub(f) Click(f, "btnPreview"))
+        rpt.ShowForm()
+
+        Dim preview As Form = Application.OpenForms.Cast(Of Form)().Single(Function(x) x.Name = "frmC1ReportPreviewNew")
+        Dim search As C1.Win.C1Preview.C1PreviewTextSearchPanel = Ctl(Of C1.Win.C1Preview.C1PrintPreviewControl)(preview, "objPrintPreview").PreviewTextSearchPanel
+        search.Visible = True
+        Dim Find = Function(Text As String) As String
+                       search.Controls.OfType(Of TextBox)().Single().Text = Text
+                       search.Controls.OfType(Of Button)().Single().PerformClick()
+                       Return search.Controls.OfType(Of Label)().Single().Text
+                   End Function
+        Assert.Equal("Page 1", Find("Johnson"))
+        Assert.Equal("Page 1", Find("0001001"))
+        Assert.Equal("Not found", Find("Garcia"))
+        preview.Close()
+    End Sub
 End Class
