@@ -70,6 +70,28 @@ Partial Public Class DispatchBoards
     Public Event TransferToTech As TransferToTechEventHandler
 #End Region ' events
 
+    ''' <summary>The board's views; the numbers are IDispatchUtilities.BOARDSTYLEENUM's and are saved in DispScrn.BoardStyle.</summary>
+    Public Enum eSchType
+        eTypeDispath = 0
+        eTypeGhant = 1
+        eTypeMonth = 2
+    End Enum
+
+    Public Enum eDoubleClickBehavior
+        eRecall = 0
+        eZoom = 1
+    End Enum
+
+    Private Enum eHoverObject
+        eNone = 0
+        eJob = 1
+    End Enum
+
+    Private Enum eHoverMode
+        eNone = 0
+        eBalloon = 1
+    End Enum
+
     Private SchType As eSchType
 
 #Region "constants"
@@ -96,7 +118,7 @@ Partial Public Class DispatchBoards
 
     Private m_objPriority As PriorityClass
 
-    Private m_objStatus As ObnoFen.Status
+    Private m_objStatus As Status
 
     Private m_objTechs As TechClass
 

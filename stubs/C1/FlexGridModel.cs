@@ -154,6 +154,7 @@ namespace C1.Win.C1FlexGrid
         public IEnumerator GetEnumerator() => grid.cols.ToList().GetEnumerator();
 
         public Column this[int index] => grid.cols[index];
+        public IEnumerator GetEnumerator() => grid.cols.GetEnumerator();
         public Column this[string name] => grid.cols[grid.ColIndex(name)];
         public int Count { get => grid.cols.Count; set => grid.SetColCount(value); }
         public int Fixed { get => grid.fixedCols; set { grid.fixedCols = value; grid.Changed(); } }
