@@ -151,8 +151,6 @@ namespace C1.Win.C1FlexGrid
         readonly C1FlexGrid grid;
         internal ColumnCollection(C1FlexGrid grid) { this.grid = grid; }
 
-        public IEnumerator GetEnumerator() => grid.cols.ToList().GetEnumerator();
-
         public Column this[int index] => grid.cols[index];
         public IEnumerator GetEnumerator() => grid.cols.GetEnumerator();
         public Column this[string name] => grid.cols[grid.ColIndex(name)];
