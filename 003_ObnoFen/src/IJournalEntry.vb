@@ -312,7 +312,7 @@ Public Interface IJournalEntry
     ''' setter whose type matches that field's enum comment.
     ''' </summary>
     ''' <summary>A line's field as text.</summary>
-    Default Property Item(Field As JournalFieldsEnum, Index As Integer) As String
+    Default Property Item(Field As JournalFieldsEnum, Optional Index As Integer = 0) As String
     WriteOnly Property ValueString(Field As JournalFieldsEnum, Item As Integer) As String
 
     WriteOnly Property ValueDouble(Field As JournalFieldsEnum, Item As Integer) As Double

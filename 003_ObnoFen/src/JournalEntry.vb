@@ -118,7 +118,7 @@ Public Class JournalEntry
     ''' <summary>
     ''' A line's field as text ("" when never set); setting it stores the value as given.
     ''' </summary>
-    Public Property Value(ByVal Field As IJournalEntry.JournalFieldsEnum, ByVal Item As Integer) As String Implements IJournalEntry.Item
+    Public Property Value(ByVal Field As IJournalEntry.JournalFieldsEnum, Optional ByVal Item As Integer = 0) As String Implements IJournalEntry.Item
         Get
             Dim o As Object = Nothing
             If m_Lines(Item).TryGetValue(Field, o) AndAlso o IsNot Nothing Then Return CStr(o)
