@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Interop.StdVCL
 ''' <summary>
 ''' The charge methods take no arguments, so card details and amount must be set through the
 ''' properties first.

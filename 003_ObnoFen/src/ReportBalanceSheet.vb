@@ -4,8 +4,8 @@ Option Explicit On
 Imports System.Collections.Generic
 Imports System.Linq
 
-Imports ObnoFen.SolveTia.Models
-Imports ObnoFen.SolveTia.SQLControllers
+Imports SolveTia.Models
+Imports SolveTia.SQLControllers
 
 <System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.AutoDual)> _
 Public Class ReportBalanceSheet

@@ -7,15 +7,6 @@ Friend Class frmTender
     '   Modal dialog that allows the user to enter payments.
     '=========================================================
 
-    ''' <summary>
-    ''' Accounting packages, as AcctPackageInt stores them, that this dialog treats apart: Keep It
-    ''' Simple keeps no deposits. It is none of the packages the setup offers now (0, 4, 5 and 6 of
-    ''' ESCProperties.eAcctPackage), so with those the deposit fields show.
-    ''' </summary>
-    Private Enum EnumModulePackage
-        mpKeepItSimple = 1
-    End Enum
-
     Private Const TYPE_CASH As Integer = 2
     ''' <summary>
     ''' These codes are what DisplayPayMethodFrame stores in m_iPrevPayType.
