@@ -643,8 +643,8 @@ Public Class AmericanHomeShield
                     ' A static cursor gives a real RecordCount. Zero or several rows count as no
                     ' match.
                     If .EOF = False And .RecordCount = 1 Then
-                        objDispatchXML.CustNo = CStr(.Recordset.Fields("CustNo").Value)
-                        objDispatchXML.LocNo = CStr(.Recordset.Fields("LocNo").Value)
+                        objDispatchXML.CustNo = CStr(.Fields("CustNo").Value)
+                        objDispatchXML.LocNo = CStr(.Fields("LocNo").Value)
                         FindCustomerMatch = True
                     End If
                 End With

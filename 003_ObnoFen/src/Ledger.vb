@@ -142,7 +142,7 @@ Public Class Ledger
             rsPeriod.Open("SELECT * FROM FinPeriod ORDER BY PeriodID", m_Conn, adOpenStatic, adLockOptimistic, -1)
             m_szFirstPeriodAfterOpen = ""
             For intMonth = 1 To 12
-                Dim szPeriod As String = Format(dtCount, "yyyyMM")
+                Dim szPeriod As String = Strings.Format(dtCount, "yyyyMM")
                 If m_szFirstPeriodAfterOpen.Length = 0 Then
                     ' This is only set on the first month, so after the loop it holds the
                     ' first period of the newly opened year.

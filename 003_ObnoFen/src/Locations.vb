@@ -382,6 +382,15 @@ Public Class Locations
     ''' <summary>
     ''' Writes one location into the current record of rs, for both updates and inserts.
     ''' </summary>
+    ''' <summary>
+    ''' Stores the street name and number of the location's address in Street and StreetNum, the columns
+    ''' the customer search and the duplicate check look addresses up by.
+    ''' </summary>
+    Private Sub StoreLocationSearch(ByRef rs As SolveTia.Recordset)
+        rs.Fields("Street").Value = modADOLib.StreetNameFromAddress(rs.Fields("Add1").Value, rs.Fields("Add2").Value)
+        rs.Fields("StreetNum").Value = modADOLib.StreetNumberFromAddress(rs.Fields("Add1").Value, rs.Fields("Add2").Value)
+    End Sub
+
     Private Sub WriteFields(ByRef rs As SolveTia.Recordset, ByRef l As ILocation)
         Dim sz As String = ""
 

@@ -179,7 +179,7 @@ Public Class PrintDispatchTickets
                 ' carries over to the next batch.
                 If String.IsNullOrEmpty(m_szDeviceName) = True Then
                     .ShowPrinterSelectDialog = True
-                    .DeviceName = LocalProperties.DispatchPrinter
+                    .DeviceName = SolveTia.ESCBase.ESCBase.LocalProperties.DispatchPrinter
                 Else
                     .ShowPrinterSelectDialog = False
                     .DeviceName = m_szDeviceName

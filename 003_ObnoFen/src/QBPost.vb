@@ -94,7 +94,7 @@ Public Class QBPost
 
         ' Always returns a date. On any failure it returns dt unchanged and raises Notify, so a
         ' bad term never stops the post.
-        Dim term As SolveTia.TermsCalculate
+        Dim term As TermsCalculate
 
         term = TermsCalculate.Create(m_objProperties.ConnectionObject, Terms)
         If Not term Is Nothing Then

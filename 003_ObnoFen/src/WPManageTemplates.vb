@@ -62,7 +62,7 @@ Public Class WPManageTemplates
                             ' source template was chosen.
                             If Len(Dir(strWPTemplateFile)) > 0 Then
                                 'If a template file was created on the WordProcessor OK button then create a customer template 
-                                .UpdateTemplate(, strTemplateName, strWPTemplateFile)
+                                .UpdateTemplate("", strTemplateName, strWPTemplateFile)
                             End If
                         End If
                     Case WPTemplates.WPTemplatesAction.Open

@@ -54,27 +54,6 @@ Friend Class frmSetupLists
 
 
     ''' <summary>
-    ''' An account is in use while the general ledger holds entries for it, or a setting names it (by
-    ''' number or ID) as one of the company's default accounts.
-    ''' </summary>
-    Private Function CheckForAccountUse(ByVal Conn As SolveTia.DatabaseConnection, ByVal Prop As ESCProperties, ByVal Account As String) As Boolean
-        Dim objJRNV As New JournalRelationalNameValue
-        objJRNV.SetConnection(Conn, "frmSetupLists.CheckForAccountUse")
-        Dim szID As String = objJRNV.IDFromAccount(Account)
-        objJRNV.Dispose()
-        Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = Conn.BaseConnection
-        cmd.CommandText = "SELECT COUNT(*) FROM [FinLedger] WHERE [AccountID] = ?"
-        cmd.Parameters.Append(cmd.CreateParameter("AccountID", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 50, szID))
-        If CInt(cmd.Execute().Fields(0).Value) > 0 Then Return True
-        For Each e As ESCPropertiesBase.eProperties In {ESCPropertiesBase.eProperties.propDefRecAccount, ESCPropertiesBase.eProperties.propNetProfitAccount, ESCPropertiesBase.eProperties.propAgreementReserveAcct, ESCPropertiesBase.eProperties.propWarrantyReserveAcct, ESCPropertiesBase.eProperties.propPayrollCheckingAcct}
-            Dim szValue As String = Prop.Value(e)
-            If Len(szValue) > 0 And (szValue = Account Or szValue = szID) Then Return True
-        Next
-        Return False
-    End Function
-
-    ''' <summary>
     ''' Must be called before Employee add or edit, Master Tasks, or History and Billing code
     ''' printing, because those read m_Lic.
     ''' </summary>

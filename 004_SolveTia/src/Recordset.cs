@@ -54,7 +54,8 @@ namespace SolveTia
             Open(Source, ActiveConnection, CursorType, LockType, -1);
         }
 
-        public void Open(object Source, object ActiveConnection, CursorTypeEnum CursorType, LockTypeEnum LockType, int Options)
+        /// <summary>VB callers leave out the cursor, lock and options arguments: the defaults are a forward-only, read-only cursor.</summary>
+        public void Open(object Source, object ActiveConnection, CursorTypeEnum CursorType = CursorTypeEnum.adOpenForwardOnly, LockTypeEnum LockType = LockTypeEnum.adLockReadOnly, int Options = -1)
         {
             try
             {
@@ -69,6 +70,8 @@ namespace SolveTia
 
         public bool EOF { get { return BaseRecordset.EOF; } }
         public Fields Fields { get { return BaseRecordset.Fields; } }
+        /// <summary>rs("Name") in VB: the field of that name or index.</summary>
+        public Field this[object Index] { get { return BaseRecordset.Fields[Index]; } }
         public int State { get { return BaseRecordset.State; } }
         public EditModeEnum EditMode { get { return BaseRecordset.EditMode; } }
         public int RecordCount { get { return BaseRecordset.RecordCount; } }
