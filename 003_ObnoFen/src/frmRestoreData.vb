@@ -76,7 +76,7 @@ Friend Class frmRestoreData
                     m_objCompany.OpenDatabase()
                     Try
 
-                        colSets = DatabaseController.GetBackupFilelist(m_objCompany.ConnectionObject, m_strPath & m_objCompany.Database & ".dat_bak'")
+                        colSets = DatabaseController.GetBackupFilelist(m_objCompany.ConnectionObject, m_strPath & m_objCompany.Database & ".dat_bak")
 
                         lstSets.Items.Clear()
 

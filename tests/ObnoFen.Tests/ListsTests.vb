@@ -66,6 +66,22 @@ Public Module UI
         tmr.Start()
     End Sub
 
+    ''' <summary>Answers OK to every message box shown from now on and keeps its title; Stop ends it.</summary>
+    Public Function AnswerMessages(ByVal Seen As List(Of String)) As Timer
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                     If f.Visible AndAlso f.GetType().Name.Contains("MessageBox") Then
+                                         Seen.Add(f.Text)
+                                         f.DialogResult = DialogResult.OK
+                                         f.Close()
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
     Public Function Ctl(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
         Return CType(Parent.Controls.Find(Name, True)(0), T)
     End Function
@@ -149,5 +165,56 @@ Public Class ListsTests
         Assert.Equal("Page 1", Find("0001001"))
         Assert.Equal("Not found", Find("Garcia"))
         preview.Close()
+    End Sub
+    <Fact>
+    Public Sub BackupIsMadeAndRestoredThroughTheBackupJob()
+        Const Db As String = "obnofen_lists_backup"
+        Dim sample As New ObnoFen.clsCreateSampleDatabase With {.Server = m_Co.Sample.Server, .DatabaseName = Db, .XMLFilename = m_Co.Sample.XMLFilename}
+        m_Co.Conn.Execute("DROP DATABASE IF EXISTS [" & Db & "]")
+        Assert.True(sample.OpenSampleDatabase(), sample.ErrorDescription)
+        Dim co As ObnoFen.WelnoRix = sample.Company
+        Dim props As New SolveTia.ESCProperties With {.ConnectionObject = co.ConnectionObject}
+        props.Load()
+        Dim folder As String = IO.Path.Combine(m_Co.WorkFolder, "backups")
+        IO.Directory.CreateDirectory(folder)
+
+        Dim backup As New ObnoFen.BackupOnServer
+        CType(backup, ObnoFen.IBackupOnServer).SetConnectionObject(co.ConnectionObject)
+        CType(backup, ObnoFen.IBackupOnServer).SetPropertiesObject(props)
+        CType(backup, ObnoFen.IBackupOnServer).SetCompanyObject(co)
+        WhenShown("BackupOnServer", Sub(f)
+                                        Ctl(Of TextBox)(f, "txtPath").Text = folder
+                                        Click(f, "btnBackup")
+                                    End Sub)
+        Assert.True(CType(backup, ObnoFen.IBackupOnServer).ShowDialog())
+        Assert.True(IO.File.Exists(IO.Path.Combine(folder, Db & ".dat_bak")))
+        Assert.Equal(folder, SolveTia.ESCBase.ESCBase.LocalProperties.BackupPath)
+
+        co.ConnectionObject.Execute("DELETE FROM Customer WHERE CustNo = '0000003'")
+        co.CloseDatabase()
+
+        ' The restore wizard (the main window opens it) reads the folder kept by the backup.
+        Dim target As New ObnoFen.WelnoRix With {.Server = co.Server, .Database = Db, .WindowsAuthenticate = True, .User = "ADMIN", .Password = ""}
+        Dim frm As Form = CType(Activator.CreateInstance(GetType(ObnoFen.WelnoRix).Assembly.GetType("ObnoFen.frmRestoreData"), True), Form)
+        frm.GetType().GetMethod("SetCompanyObject").Invoke(frm, New Object() {target})
+        frm.GetType().GetMethod("SetPropertiesObject").Invoke(frm, New Object() {props})
+        Dim messages As New List(Of String)
+        Dim answer As Timer = AnswerMessages(messages)
+        WhenShown("frmRestoreData", Sub(f)
+                                        Click(f, "cmdNext")
+                                        Assert.Equal(1, Ctl(Of ListBox)(f, "lstSets").Items.Count)
+                                        Click(f, "cmdNext")
+                                        Click(f, "cmdNext")
+                                    End Sub)
+        Assert.Equal(DialogResult.OK, frm.ShowDialog())
+        answer.Stop()
+        Assert.Equal(New String() {"Done"}, messages.ToArray())
+
+        Assert.True(target.OpenDatabase(), target.ErrorDescription)
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT LastName FROM Customer WHERE CustNo = '0000003'", target.ConnectionObject)
+        Assert.Equal("Garcia", CStr(rs.Fields("LastName").Value))
+        rs.Close()
+        target.CloseDatabase()
     End Sub
 End Class
