@@ -8,7 +8,7 @@ Public Class TCPClientExt
     Inherits TcpClient
     Implements ITCPClientExt
 
-    Private m_Stream As NetworkStream
+    Private m_Stream As System.Net.Sockets.NetworkStream
 
     '---------------------------------------------
     ' gets hostname IP if necessary
