@@ -82,6 +82,7 @@ Public Class Terms
 
     Private Sub Fill(ByVal rs As SolveTia.Recordset)
         With rs
+            TermID = CStr(.Fields("TermID").Value)
             Term = CStr(.Fields("Term").Value)
             ' Enum.Parse accepts the stored value either as a member name or as its number written
             ' as text.
