@@ -100,15 +100,26 @@ namespace CaldeLix.Tests
             Assert.Empty(XElement.Parse(store.BuildDispatchMobileChangesReqXML("T7", "0001", false)).Element("Dispatches").Elements());
         }
 
-        // Waits for the web-service clients' area: under Mono the WCF client finds its contract only by
-        // its full type name (as SolveTia's clients are set up), and 001's clients and App.config
-        // still use the short configuration names, so Mono scans CaldeLix's WPF types and fails.
-        [Fact(Skip = "001's WCF contract configuration names are not yet the full type names Mono looks up")]
+        [Fact]
         public void LoginRequestComesBackAsTheLoginResponse()
         {
-            using (var server = new WebServices.SoapServer(WebServices.SoapServer.DefaultPrefix, Path.Combine(dir, "tax.txt")))
+            string logins = Path.Combine(dir, "logins.txt");
+            File.WriteAllText(logins, "ServerID\tUser\tTechID\tCompanyName\tCompCity\n42\tpat\tT7\tAcme Heating\tDayton\n");
+            WebServices.SoapServer server = null;
+            // Another test run on this machine may hold the stand-in's port for a while: wait for it.
+            for (int tries = 0; server == null; tries++)
             {
-                server.Start();
+                server = new WebServices.SoapServer(WebServices.SoapServer.DefaultPrefix, null, logins);
+                try { server.Start(); }
+                catch (Exception e) when (tries < 60 && (e is System.Net.HttpListenerException || e is System.Net.Sockets.SocketException))
+                {
+                    server.Dispose();
+                    server = null;
+                    Thread.Sleep(1000);
+                }
+            }
+            using (server)
+            {
                 var comm = new clsMobileCommunications { ServerID = "42" };
                 MiddleTierWebService.TransactionCompletedEventArgs result = null;
                 var done = new ManualResetEvent(false);
@@ -116,10 +127,13 @@ namespace CaldeLix.Tests
                 Assert.True(comm.Transaction(modMiddleTierServer.MobileLoginRequest("pat", "secret", true), "MobileLoginResponse"));
                 Assert.True(done.WaitOne(30000));
                 Assert.Null(result.Error);
-                XElement reply = XElement.Load(new StringReader(result.Result.Xml));
-                Assert.Equal("MobileLoginResponse", reply.Name.LocalName);
+                // Read as the Setup page reads it.
                 Assert.Equal(clsGlobals.eCSVersionState.Valid, clsGlobals.IsValidConnectionServer(result.Result.Envelope));
-                Assert.Contains("ToServerID=\"42\"", result.Result.Envelope);
+                XElement reply = XElement.Load(new StringReader(result.Result.Xml));
+                Assert.Equal("Success", clsXML.XElementToString(reply.Element("Result")));
+                Assert.Equal("T7", clsXML.XElementToString(reply.Element("TechID")));
+                Assert.Equal("Acme Heating", clsXML.XElementToString(reply.Element("CompanyName")));
+                Assert.Equal("Dayton", clsXML.XElementToString(reply.Element("CompCity")));
             }
         }
 

@@ -2,7 +2,7 @@ namespace CaldeLix.MiddleTierWebService {
     
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
-    [System.ServiceModel.ServiceContractAttribute(Namespace="http://escwebservices.ixvolor.com/", ConfigurationName="MiddleTierWebService.MiddleTierWebService120100Soap")]
+    [System.ServiceModel.ServiceContractAttribute(Namespace="http://escwebservices.ixvolor.com/", ConfigurationName="CaldeLix.MiddleTierWebService.MiddleTierWebService120100Soap")]
     public interface MiddleTierWebService120100Soap {
         
         [System.ServiceModel.OperationContractAttribute(Action="http://escwebservices.ixvolor.com/Transaction", ReplyAction="*")]

@@ -3,7 +3,7 @@ namespace CaldeLix.MobileDemoWebService130000 {
     
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
-    [System.ServiceModel.ServiceContractAttribute(Namespace="http://mobiledemo.ixvolor.example/", ConfigurationName="MobileDemoWebService130000.MobileDemoWebService130000Soap")]
+    [System.ServiceModel.ServiceContractAttribute(Namespace="http://mobiledemo.ixvolor.example/", ConfigurationName="CaldeLix.MobileDemoWebService130000.MobileDemoWebService130000Soap")]
     public interface MobileDemoWebService130000Soap {
         
         [System.ServiceModel.OperationContractAttribute(Action="http://mobiledemo.ixvolor.example/Echo", ReplyAction="*")]

@@ -4,7 +4,7 @@ namespace CaldeLix.UtilitiesWebService120000 {
     
     
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
-    [System.ServiceModel.ServiceContractAttribute(Namespace="http://escwebservices.ixvolor.example/", ConfigurationName="UtilitiesWebService120000.UtilitiesWebService120001Soap")]
+    [System.ServiceModel.ServiceContractAttribute(Namespace="http://escwebservices.ixvolor.example/", ConfigurationName="CaldeLix.UtilitiesWebService120000.UtilitiesWebService120001Soap")]
     public interface UtilitiesWebService120001Soap {
         
         [System.ServiceModel.OperationContractAttribute(Action="http://escwebservices.ixvolor.example/AddToLog", ReplyAction="*")]
