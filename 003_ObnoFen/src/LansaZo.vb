@@ -177,7 +177,7 @@ Public Class LansaZo
         End Set
     End Property
 
-    Public Property FeatureESCAccounting As Boolean
+    Public Property FeatureESCAccounting As Boolean Implements SolveTia.Interfaces.ILansaZo.FeatureESCAccounting
         Get
             Return Feature("ESCAccounting")
         End Get
