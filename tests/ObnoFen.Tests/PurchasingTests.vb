@@ -1,0 +1,234 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' A sample company of its own for the purchasing, inventory, ledger and payroll tests, opened the
+''' way the main window opens a company (the SolveTia statics set, logged on as ADMIN). The sample
+''' parts are made stock parts bought into inventory (Type I), as the receiving and stock jobs need.
+''' </summary>
+Public Class PurchasingCompanyFixture
+    Implements IDisposable
+    Public Const TestDatabase As String = "obnofen_purchasing_test"
+    Public ReadOnly Sample As New ObnoFen.clsCreateSampleDatabase
+    Public ReadOnly Props As SolveTia.ESCProperties
+
+    Public Sub New()
+        Dim net As New ObnoFen.NetworkUtils With {.Server = New ObnoFen.NetworkUtils().DefaultServerInstance, .WindowsAuthenticate = True}
+        Dim conn As New SolveTia.DatabaseConnection
+        conn.Open(net.ConnectionString("", True))
+        conn.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
+        conn.Close()
+        Sample.Server = net.Server
+        Sample.DatabaseName = TestDatabase
+        Sample.XMLFilename = IO.Path.Combine(ObnoFen.modUtilsBase.EXEPath(), "ZentaVo.xml")
+        If Not Sample.OpenSampleDatabase() Then Throw New Exception(Sample.ErrorDescription)
+        Me.Conn.Execute("UPDATE [Inven] SET [Type] = 'I', [PartType] = 'Stock', [SalesType] = 'Material' WHERE [Part] IN ('FLTR-1625', 'CAP-355', 'TSTAT-P')")
+        Me.Conn.Execute("INSERT INTO [Vendor] ([Vendor], [Company], [FirstName], [VendorInactive]) VALUES ('V1', 'Filter Supply', '', 0)")
+        Me.Conn.Execute("INSERT INTO [VendorLocations] ([Vendor], [LocName], [ListID]) VALUES ('V1', 'Main office', 'V1-1')")
+
+        Props = New SolveTia.ESCProperties With {.ConnectionObject = Me.Conn}
+        Props.Load()
+        SolveTia.SQLControllers.SQLControllerBase.Conn = Me.Conn
+        SolveTia.ESCBase.ESCBase.Properties = SolveTia.SQLControllers.PropertiesController.Load()
+        SolveTia.ESCBase.ESCBase.LogonName = "ADMIN"
+        SolveTia.ESCBase.ESCBase.LogonDate = Today
+    End Sub
+
+    Public ReadOnly Property Conn As SolveTia.DatabaseConnection
+        Get
+            Return Sample.Company.ConnectionObject
+        End Get
+    End Property
+
+    ''' <summary>Stock on hand of a part in a warehouse, as the inventory reports count it.</summary>
+    Public Function OnHand(ByVal Part As String, ByVal WH As String) As Double
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT SUM([Quan] - [QuanOut]) AS Q FROM [InvenAct] WHERE [Part] = '" & Part & "' AND [WH] = '" & WH & "'", Conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        Dim d As Double = If(IsDBNull(rs.Fields("Q").Value), 0, CDbl(rs.Fields("Q").Value))
+        rs.Close()
+        Return d
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Sample.Company.CloseDatabase()
+    End Sub
+End Class
+
+Public Class PurchasingTests
+    Implements IClassFixture(Of PurchasingCompanyFixture)
+    Private ReadOnly m_Co As PurchasingCompanyFixture
+
+    Public Sub New(ByVal Fixture As PurchasingCompanyFixture)
+        m_Co = Fixture
+    End Sub
+
+    ''' <summary>The text of a message box that Mono shows (its prompt, not its title).</summary>
+    Private Shared Function MessageText(ByVal f As Form) As String
+        For Each fi In f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If fi.FieldType Is GetType(String) AndAlso fi.Name.Contains("text") Then Return CStr(fi.GetValue(f))
+        Next
+        Return f.Text
+    End Function
+
+    ''' <summary>Answers every message box from now on and keeps its prompt.</summary>
+    Private Shared Function CollectMessages(ByVal Seen As List(Of String)) As Timer
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                     If f.Visible AndAlso f.GetType().Name.Contains("MessageBox") Then
+                                         Seen.Add(MessageText(f))
+                                         f.DialogResult = DialogResult.OK
+                                         f.Close()
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ''' <summary>Types Value into a cell the way the grid's editor commits it: the cell, then the grid's AfterEdit handler of the form.</summary>
+    Private Shared Sub EditCell(ByVal frm As Form, ByVal Grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal Row As Integer, ByVal Col As String, ByVal Value As Object)
+        ' A grid that adds rows keeps its empty new row last; the lines come before it.
+        Do While Grid.Rows.Count - If(Grid.AllowAddNew, 1, 0) <= Row
+            Grid.Rows.Add()
+        Loop
+        Grid(Row, Grid.Cols(Col).Index) = Value
+        Dim handler = frm.GetType().GetMethod(Grid.Name & "_AfterEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim args As Object = Activator.CreateInstance(GetType(C1.Win.C1FlexGrid.RowColEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, New Object() {Row, Grid.Cols(Col).Index}, Nothing)
+        handler.Invoke(frm, New Object() {Grid, args})
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseOrderOfTwoPartsReceivedRaisesStock()
+        Dim filters As Double = m_Co.OnHand("FLTR-1625", "MAIN")
+        Dim caps As Double = m_Co.OnHand("CAP-355", "MAIN")
+
+        ' The order, as the purchase order form writes it.
+        Dim po As ObnoFen.IPurchaseOrder = New ObnoFen.PurchaseOrder
+        po.SetConnection(m_Co.Conn)
+        po.SetProperties(m_Co.Props)
+        po.AddTransaction(ObnoFen.IPurchaseOrder.TransType.ePurchaseOrder)
+        po.HeaderPO = "P-0001"
+        po.HeaderVendor = "V1"
+        po.HeaderVendorLoc = "V1-1"
+        po.HeaderDate = #3/15/2024#
+        po.AddLine("FLTR-1625", "Air filter", 10, 3.5, 35, 0, "", "", "", ItemID("FLTR-1625"), ObnoFen.IJournalEntry.CostTypeEnum.eTypeMaterial, "", ObnoFen.IPurchaseOrder.EntryType.eItem, "", "", "")
+        po.AddLine("CAP-355", "Capacitor", 5, 9, 45, 0, "", "", "", ItemID("CAP-355"), ObnoFen.IJournalEntry.CostTypeEnum.eTypeMaterial, "", ObnoFen.IPurchaseOrder.EntryType.eItem, "", "", "")
+        Assert.True(po.UpdateTransaction(), po.ErrorDescription)
+
+        ' Received as PurchaseOrderReceive.EditTransaction sets its form up: receive all, save.
+        Dim frm As New ObnoFen.frmPurchaseOrderReceive
+        frm.SetConnection(m_Co.Conn)
+        frm.SetProperties(m_Co.Props)
+        frm.CurrentUser = "ADMIN"
+        frm.LogonDate = #3/20/2024#
+        frm.EditTransaction("P-0001")
+        frm.CloseOnSave = True
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal(2, Enumerable.Range(1, frm.fgJournal.Rows.Count - 1).Count(Function(r) frm.fgJournal(r, frm.fgJournal.Cols("ItemID").Index) IsNot Nothing))
+        frm.ToolbarCommand("Receive All")
+        frm.ToolbarCommand("Save")
+        Application.DoEvents()
+
+        Assert.Equal(filters + 10, m_Co.OnHand("FLTR-1625", "MAIN"))
+        Assert.Equal(caps + 5, m_Co.OnHand("CAP-355", "MAIN"))
+        Dim stored As New ObnoFen.PurchaseOrder
+        stored.SetConnection(m_Co.Conn)
+        stored.SetProperties(m_Co.Props)
+        Assert.True(stored.EditTransaction("P-0001"))
+        Assert.Equal(10.0, CDbl(stored.Value(ObnoFen.IPurchaseOrder.POFieldsEnum.eReceived, 0)))
+        Assert.Equal("C", stored.HeaderStatus)
+        frm.Dispose()
+    End Sub
+
+    Private Function ItemID(ByVal Part As String) As String
+        Dim nv As New ObnoFen.JournalRelationalNameValue
+        nv.SetConnection(m_Co.Conn, "test")
+        Return nv.IDFromPart(Part)
+    End Function
+
+    <Fact>
+    Public Sub PartAdjustedAndTransferredBetweenWarehouses()
+        Dim main As Double = m_Co.OnHand("TSTAT-P", "MAIN")
+
+        Dim adj As New ObnoFen.frmInventoryAdjustment
+        adj.SetProperties(m_Co.Props)
+        adj.LogonName = "ADMIN"
+        adj.SelectedDate = #3/21/2024#
+        adj.Account = ItemAccount("401000")
+        adj.Show()
+        Application.DoEvents()
+        EditCell(adj, adj.fgItems, 1, "Item", "TSTAT-P")
+        EditCell(adj, adj.fgItems, 1, "Quantity", -2)
+        EditCell(adj, adj.fgItems, 1, "Reason", "Damaged")
+        Assert.Equal(main, CDbl(adj.fgItems(1, adj.fgItems.Cols("OnHand").Index)))
+        adj.btnAdjust.PerformClick()
+        adj.Dispose()
+        Assert.Equal(main - 2, m_Co.OnHand("TSTAT-P", "MAIN"))
+
+        Dim tr As New ObnoFen.frmInventoryWarehouseTransfer
+        tr.SetProperties(m_Co.Props)
+        tr.SelectedDate = #3/22/2024#
+        tr.Show()
+        Application.DoEvents()
+        tr.cbFrom.Value = "MAIN"
+        tr.cbTo.Value = "TRUCK1"
+        EditCell(tr, tr.fgItems, 1, "Item", "TSTAT-P")
+        EditCell(tr, tr.fgItems, 1, "Quantity", 3)
+        tr.btnTransfer.PerformClick()
+        Assert.Equal(main - 5, m_Co.OnHand("TSTAT-P", "MAIN"))
+        Assert.Equal(3.0, m_Co.OnHand("TSTAT-P", "TRUCK1"))
+        tr.Dispose()
+    End Sub
+
+    Private Function ItemAccount(ByVal Account As String) As String
+        Dim nv As New ObnoFen.JournalRelationalNameValue
+        nv.SetConnection(m_Co.Conn, "test")
+        Return nv.IDFromAccount(Account)
+    End Function
+
+    ''' <summary>Enters debit and credit lines in the journal entry form once LedgerJournalEntry shows it, and saves.</summary>
+    Private Sub EnterJournal(ByVal Description As String, ByVal Debit As Double, ByVal Credit As Double)
+        UI.WhenShown("frmLedgerJournalEntry", Sub(f)
+                                                  Dim je As ObnoFen.frmLedgerJournalEntry = f
+                                                  je.dtpDate.Value = #3/25/2024#
+                                                  je.txtDesc.Text = Description
+                                                  EditCell(je, je.fgLines, 1, "Account", "401000")
+                                                  EditCell(je, je.fgLines, 1, "Debit", Debit)
+                                                  EditCell(je, je.fgLines, 2, "Account", "100000")
+                                                  EditCell(je, je.fgLines, 2, "Credit", Credit)
+                                                  je.btnSave.PerformClick()
+                                                  If je.Visible Then je.DialogResult = DialogResult.Cancel
+                                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub JournalEntryIsPostedOnlyWhenItBalances()
+        Dim entry As New ObnoFen.LedgerJournalEntry
+        entry.SetConnection(m_Co.Conn)
+        entry.SetProperties(m_Co.Props)
+        entry.CurrentUser = "ADMIN"
+        entry.LogonDate = #3/25/2024#
+
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        EnterJournal("Filters used in the shop", 100, 90)
+        entry.ShowDialog()
+        Assert.Equal("", entry.LastSavedTransaction)
+        Assert.Contains("The transaction is out of balance by 10.00", seen)
+
+        EnterJournal("Filters used in the shop", 100, 100)
+        entry.ShowDialog()
+        answer.Stop()
+        Assert.NotEqual("", entry.LastSavedTransaction)
+
+        ' In the register of the checking account: the entry's credit of 100.
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT [Amount], [TransDesc] FROM [ViewGeneralJournal] WHERE [TransID] = '" & entry.LastSavedTransaction & "' AND [Account] = '100000'", m_Co.Conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        Assert.False(rs.EOF)
+        Assert.Equal(-100.0, CDbl(rs.Fields("Amount").Value))
+        Assert.Equal("Filters used in the shop", rs.Fields("TransDesc").Value)
+        rs.Close()
+    End Sub
+End Class
