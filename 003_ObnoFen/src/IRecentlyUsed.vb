@@ -13,6 +13,9 @@ Public Interface IRecentlyUsed
     'Remove an item from the list
     Sub Remove(ByVal Item As String)
 
+    'Returns the item name of the given index number
+    Default ReadOnly Property Item(ByVal Index As Integer) As String
+
     'Returns the full item name of the given index number
     ReadOnly Property FullName(ByVal Index As Integer) As String
 

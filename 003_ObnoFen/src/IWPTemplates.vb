@@ -23,7 +23,7 @@ Public Interface IWPTemplates
     Function ShowAddWPDocumentDialog() As Boolean
 
     'Adds or updates a template in the database.
-    Function UpdateTemplate(ByRef szGUID As String, ByVal szName As String, ByVal szFilename As String) As Boolean
+    Function UpdateTemplate(Optional ByRef szGUID As String = "", Optional ByVal szName As String = "", Optional ByVal szFilename As String = "") As Boolean
 
     'Deletes a template from the database.
     Function DeleteTemplate(ByVal szID As String) As Boolean

@@ -105,7 +105,7 @@ Public Class RecentlyUsed
 
     End Property
 
-    Public ReadOnly Property Item(ByVal Index As Integer) As String
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As String Implements IRecentlyUsed.Item
         Get
             Dim objElement As clsElement
             objElement = m_MRU(Index)

@@ -191,7 +191,7 @@ Public Class WPTemplates
     ''' Inserts or replaces one template. szGUID is ByRef: when it is empty, a new GUID is made and
     ''' handed back, so the caller learns the ID of the added row.
     ''' </summary>
-    Public Function UpdateTemplate(ByRef szGUID As String, szName As String, szFilename As String) As Boolean Implements IWPTemplates.UpdateTemplate
+    Public Function UpdateTemplate(Optional ByRef szGUID As String = "", Optional ByVal szName As String = "", Optional ByVal szFilename As String = "") As Boolean Implements IWPTemplates.UpdateTemplate
         Dim rsTemplate As SolveTia.Recordset
 
         'Add the selected template to the database...

@@ -91,6 +91,8 @@ namespace ADODB
                 IgnoreCommandTransaction = true,
                 AllowUserVariables = true,
                 DefaultCommandTimeout = 0,
+                // The server runs with NO_BACKSLASH_ESCAPES: parameters' backslashes go as they are.
+                NoBackslashEscapes = true,
             };
             string trusted = get(new[] { "Integrated Security", "Trusted_Connection" });
             if (Regex.IsMatch(trusted, "^(sspi|true|yes)$", RegexOptions.IgnoreCase)) { b.UserID = "root"; b.Password = ""; }

@@ -174,7 +174,19 @@ namespace TXTextControl
             }
         }
 
-        public HorizontalAlignment Alignment { get { return _part.Box.SelectionAlignment; } set { _part.Box.SelectionAlignment = value; } }
+        public HorizontalAlignment Alignment
+        {
+            get
+            {
+                var a = _part.Box.SelectionAlignment;
+                return a == System.Windows.Forms.HorizontalAlignment.Right ? HorizontalAlignment.Right : a == System.Windows.Forms.HorizontalAlignment.Center ? HorizontalAlignment.Center : HorizontalAlignment.Left;
+            }
+            set
+            {
+                _part.Box.SelectionAlignment = value == HorizontalAlignment.Right ? System.Windows.Forms.HorizontalAlignment.Right
+                    : value == HorizontalAlignment.Center ? System.Windows.Forms.HorizontalAlignment.Center : System.Windows.Forms.HorizontalAlignment.Left;
+            }
+        }
         /// <summary>In twips.</summary>
         public int LeftIndent { get { return _part.Box.SelectionIndent * 15; } set { _part.Box.SelectionIndent = value / 15; } }
         public Frame Frame { get { return Extras.Frame; } set { Extras.Frame = value; } }

@@ -217,4 +217,52 @@ Public Class ListsTests
         rs.Close()
         target.CloseDatabase()
     End Sub
+    <Fact>
+    Public Sub LetterWrittenFromATemplateFillsItsMergeFields()
+        ' A template saved as the word processor saves documents, kept among the customer templates.
+        Dim blank As New ObnoFen.W3DFile
+        Dim tx As TXTextControl.TextControl = CType(blank.CreateControl(), TXTextControl.TextControl)
+        tx.Text = "Dear [DB:Customer.First Name] [DB:Customer.Last Name]," & vbLf & "Thank you for your business."
+        blank.TextControl = tx
+        Dim templateFile As String = IO.Path.Combine(m_Co.WorkFolder, "welcome.ESCWord")
+        Assert.True(blank.SaveDocument(templateFile), blank.ErrorDescription)
+        Dim templates As ObnoFen.IWPTemplates = New ObnoFen.WPTemplates
+        templates.ConnectionObject = m_Co.Conn
+        templates.Source = ObnoFen.WPTemplates.WPTemplatesSource.Customer
+        Assert.True(templates.UpdateTemplate("", "Welcome letter", templateFile))
+
+        ' The customer's new document: the template is chosen, copied out and opened with the customer's merge codes.
+        WhenShown("frmWPAddDocument", Sub(f)
+                                          Dim lst As ListBox = Ctl(Of ListBox)(f, "lstTemplates")
+                                          lst.SelectedIndex = lst.FindStringExact("Welcome letter")
+                                          Click(f, "btnOK")
+                                      End Sub)
+        Assert.True(templates.ShowAddWPDocumentDialog())
+        Dim letter As String = IO.Path.Combine(m_Co.WorkFolder, "letter.ESCWord")
+        Assert.True(templates.ExtractTemplateToDisk(templates.SelectedTemplateID, letter))
+
+        Dim codes As New ObnoFen.FillMergeCodes
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT FirstName, LastName FROM Customer WHERE CustNo = '0000001'", m_Co.Conn)
+        codes.AddMergeField("Customer.First Name", CStr(rs.Fields("FirstName").Value))
+        codes.AddMergeField("Customer.Last Name", CStr(rs.Fields("LastName").Value))
+        rs.Close()
+        Dim wp As New ObnoFen.WordProcessor
+        wp.SetConnection(m_Co.Conn)
+        wp.SetProperties(m_Co.Props)
+        wp.MergeCodes = codes
+        wp.FillImportCodes()
+        Dim text As String = ""
+        Dim messages As New List(Of String)
+        Dim answer As Timer = AnswerMessages(messages)
+        WhenShown("frmWordProcessor", Sub(f)
+                                          text = Ctl(Of TXTextControl.TextControl)(f, "txWrite").Text
+                                          f.Close()
+                                      End Sub)
+        wp.ShowDialog(letter)
+        answer.Stop()
+        ' Closing the filled letter asks whether to save it.
+        Assert.Equal(New String() {"Close"}, messages.ToArray())
+        Assert.StartsWith("Dear Mark Johnson," & vbLf & "Thank you", text)
+    End Sub
 End Class
