@@ -73,10 +73,9 @@ Imports System.Xml.Serialization
     End Property
 
     ''' <summary>
-    ''' Private, so it is reachable only through ITender and XmlSerializer leaves it out.
-    ''' LoadPayments stores the card expDate from receivables here.
+    ''' XmlSerializer leaves it out. LoadPayments stores the card expDate from receivables here.
     ''' </summary>
-    <DefaultValue(GetType(DateTime), "0001-01-01T00:00:00")> Private Property DepositDate As Date Implements ITender.DepositDate
+    <DefaultValue(GetType(DateTime), "0001-01-01T00:00:00"), XmlIgnore()> Public Property DepositDate As Date Implements ITender.DepositDate
         Get
             Return m_dExpDate
         End Get
@@ -265,10 +264,10 @@ Imports System.Xml.Serialization
         End Set
     End Property
     ''' <summary>
-    ''' Private, so it is reachable only through ITender and left out of the XML. It holds the
-    ''' DepositDate column read by LoadPayments, and Deposited tests it.
+    ''' Left out of the XML. It holds the DepositDate column read by LoadPayments, and Deposited
+    ''' tests it.
     ''' </summary>
-    <DefaultValue(GetType(DateTime), "0001-01-01T00:00:00")> Private Property ExpDate As Date Implements ITender.ExpDate
+    <DefaultValue(GetType(DateTime), "0001-01-01T00:00:00"), XmlIgnore()> Public Property ExpDate As Date Implements ITender.ExpDate
         Get
             Return m_dDepositDate
         End Get

@@ -2196,7 +2196,7 @@ Public Class clsDesignInvoice
     ''' converted to pixels of the target: X 150 at 96 dpi is 144 pixels. Only DesignOutputPageBuild
     ''' draws. Hotspots are rebuilt from scratch on each call, in those pixels.
     ''' </summary>
-    Public Sub Draw(ByRef m_objPageBuild As IDocumentPageBuild, ByRef grObj As Graphics, ByRef bDesignTime As Boolean, Optional ByVal bClear As Boolean = False, Optional ByVal IndFieldToDraw As String = "")
+    Public Sub Draw(ByRef m_objPageBuild As IDocumentPageBuild, ByRef grObj As Graphics, Optional ByRef bDesignTime As Boolean = False, Optional ByVal bClear As Boolean = False, Optional ByVal IndFieldToDraw As String = "")
         Dim xy As DesignInvoiceObjType
         Dim i As Short
         Dim F As PropertyStruct

@@ -70,7 +70,7 @@ Partial Public Class frmSalesInvoicing
                     ' invoice that was on screen and not what Clearfields leaves in m_Invoice.
                     Dim sInvoice As String = Invoice
                     If CheckToSaveInvoice() Then
-                        If SolveTia.modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Sales Invoicing", False) Then
+                        If modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Sales Invoicing", False) Then
                             ' The nested call has its own Try, so an exception raised while
                             ' clearing is shown there and control still returns here to raise the
                             ' activity. If Clearfields returns False, the nested call also just
@@ -95,7 +95,7 @@ Partial Public Class frmSalesInvoicing
                     ' that branch, this form stays open after the activity is raised.
                     Dim sInvoice As String = Invoice
                     If CheckToSaveInvoice() Then
-                        If SolveTia.modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Sales Invoicing", False) Then
+                        If modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Sales Invoicing", False) Then
                             ToolbarCommand("Clear")
 
                             Dim act As ReportViewActivityModel = New ReportViewActivityModel()
@@ -131,7 +131,7 @@ Partial Public Class frmSalesInvoicing
                 Case "Edit Customer Information"
                     ' VB's And does not short-circuit, so the privilege check is queried even when
                     ' no customer or location is loaded.
-                    If Len(CustomerLoad) <> 0 And Len(LocationLoad) <> 0 And SolveTia.modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Enter Customers", False) Then
+                    If Len(CustomerLoad) <> 0 And Len(LocationLoad) <> 0 And modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Enter Customers", False) Then
                         Dim act As ReportViewActivityModel = New ReportViewActivityModel()
                         act.ActivityID = ReportViewActivityModel.ActivityIDEnum.CustomersInvoicing_29
                         Dim paat As ReportViewActivityFieldsModel = New ReportViewActivityFieldsModel()
@@ -144,7 +144,7 @@ Partial Public Class frmSalesInvoicing
                 Case "Enter Payments"
                     ' The error message below appears both when no customer is loaded and when the
                     ' Enter Payments privilege is refused.
-                    If Len(CustomerLoad) <> 0 And SolveTia.modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Enter Payments", False) Then
+                    If Len(CustomerLoad) <> 0 And modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Enter Payments", False) Then
                         If CheckToSaveInvoice() Then
                             Dim act As ReportViewActivityModel = New ReportViewActivityModel()
                             act.ActivityID = ReportViewActivityModel.ActivityIDEnum.CustomerPayments_26
@@ -170,7 +170,7 @@ Partial Public Class frmSalesInvoicing
                     EventRouting.Events.Handler.RaiseActivity(act)
 
                 Case "Create Credit Memo"
-                    If SolveTia.modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Enter Credit Memos", False) Then
+                    If modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Enter Credit Memos", False) Then
                         ' With an invoice number, the credit memo is raised against that invoice.
                         ' Without one, it is raised against the loaded customer and location.
                         If Invoice.Length > 0 Then
@@ -196,7 +196,7 @@ Partial Public Class frmSalesInvoicing
                     Me.Close()
 
                 Case "Create/Recall Dispatch"
-                    If SolveTia.modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Dispatch Entry", False) Then
+                    If modSecurity.CheckPrivilege(m_Prop.ConnectionObject, m_LogonName, "Dispatch Entry", False) Then
                         ' An existing dispatch is recalled as it is. Otherwise the invoice is
                         ' saved first, so the new dispatch can be created from a stored invoice
                         ' number.
