@@ -3,7 +3,7 @@ Imports ADODB
 ''' <summary>
 ''' A service agreement read from and written to its ServAgr row (the header the base class holds).
 ''' </summary>
-Public Class Agreement
+Partial Public Class Agreement
     Inherits AgreementBase
 
     Private m_objProperties As ESCProperties
@@ -54,6 +54,7 @@ Public Class Agreement
                 SchedRecur.TransactionID = .Fields("RecurSchedID").Value & ""
             End With
             rs.Close()
+            LoadDetails()
             Return True
         Catch ex As Exception
             ErrorDescription = ex.Message
@@ -97,7 +98,7 @@ Public Class Agreement
                 .Update()
             End With
             rs.Close()
-            Return True
+            Return SaveDetails(Customer, Location, Agreement, eSaveFlags)
         Catch ex As Exception
             ErrorDescription = ex.Message
             Return False
