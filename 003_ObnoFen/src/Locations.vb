@@ -454,15 +454,6 @@ Public Class Locations
         End With
     End Sub
 
-    ''' <summary>
-    ''' The street number and name the customer search and the duplicate check match on, taken
-    ''' from the address just written into rs.
-    ''' </summary>
-    Private Sub StoreLocationSearch(ByRef rs As SolveTia.Recordset)
-        rs.Fields("StreetNum").Value = modADOLib.StreetNumberFromAddress(rs.Fields("Add1").Value, rs.Fields("Add2").Value)
-        rs.Fields("Street").Value = modADOLib.StreetNameFromAddress(rs.Fields("Add1").Value, rs.Fields("Add2").Value)
-    End Sub
-
     Public Sub SetConnection(ByRef Conn As DatabaseConnection) Implements ILocations.SetConnection
         m_Conn = Conn
     End Sub
