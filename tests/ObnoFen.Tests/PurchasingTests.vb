@@ -182,6 +182,21 @@ Public Class PurchasingTests
         tr.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub StockRepricedFromItsMarkupCode()
+        For Each pc In {"A:200", "B:150", "C:120"}
+            m_Co.Conn.Execute("INSERT INTO [InMarkup] ([Markup], [Price], [Range], [MoreThan], [LessThan], [Cost]) VALUES ('T1', '" & pc.Split(":"c)(0) & "', '1', 0, 10000, " & pc.Split(":"c)(1) & ")")
+        Next
+        m_Co.Conn.Execute("UPDATE [Inven] SET [MarkupCode] = 'T1', [BPrice] = 5, [BuySellR] = 1 WHERE [Part] = 'CAP-355'")
+        Dim up As New ObnoFen.InvUpdatePricing
+        up.SetProperties(m_Co.Props)
+        Assert.True(up.UpdatePrices() >= 1)
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT [PriceA], [PriceB], [PriceC] FROM [Inven] WHERE [Part] = 'CAP-355'", m_Co.Conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        Assert.Equal({10.0, 7.5, 6.0}, {CDbl(rs.Fields("PriceA").Value), CDbl(rs.Fields("PriceB").Value), CDbl(rs.Fields("PriceC").Value)})
+        rs.Close()
+    End Sub
+
     Private Function ItemAccount(ByVal Account As String) As String
         Dim nv As New ObnoFen.JournalRelationalNameValue
         nv.SetConnection(m_Co.Conn, "test")
