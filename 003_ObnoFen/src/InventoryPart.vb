@@ -86,6 +86,68 @@ End Enum
 
 #End Region
 
+#Region "Stored fields the base keeps protected"
+    ' Read and set by the flat-rate importers (late-bound) and the inventory entry form.
+    Public Property AverageCost() As Double
+        Get
+            Return m_AverageCost
+        End Get
+        Set(ByVal value As Double)
+            m_AverageCost = value
+        End Set
+    End Property
+    Public Property Notes() As String
+        Get
+            Return m_Notes
+        End Get
+        Set(ByVal value As String)
+            m_Notes = value
+        End Set
+    End Property
+    Public Property WarrantyMonths() As Double
+        Get
+            Return m_WarrantyMonths
+        End Get
+        Set(ByVal value As Double)
+            m_WarrantyMonths = value
+        End Set
+    End Property
+    Public Property PostToEquipment() As Boolean
+        Get
+            Return m_PostToEquipment
+        End Get
+        Set(ByVal value As Boolean)
+            m_PostToEquipment = value
+        End Set
+    End Property
+    Public Property HistoryCode() As String
+        Get
+            Return m_HistoryCode
+        End Get
+        Set(ByVal value As String)
+            m_HistoryCode = value
+        End Set
+    End Property
+    Public Property EquipmentType() As String
+        Get
+            Return m_EquipmentType
+        End Get
+        Set(ByVal value As String)
+            m_EquipmentType = value
+        End Set
+    End Property
+    Public ReadOnly Property Assembly() As InventoryAssembly
+        Get
+            Return m_Assembly
+        End Get
+    End Property
+    Public ReadOnly Property Quantities() As InventoryQuantities
+        Get
+            Return m_Quantities
+        End Get
+    End Property
+#End Region
+
 #Region "Create, modify and delete functions"
 
 ''' <summary>

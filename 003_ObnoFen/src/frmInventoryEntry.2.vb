@@ -54,6 +54,18 @@ Partial Public Class frmInventoryEntry
 
    End Sub
 
+   ' The body's partial methods (frmInventoryEntry.Body.vb).
+   Private Sub PartShown()
+      EnableAssemblyTab()
+      SetSpiffEnabled()
+   End Sub
+
+   Private Sub WireHandlers()
+      AddHandler fgFlatRate.AfterEdit, AddressOf fgFlatRate_AfterEdit
+      AddHandler cbSpiffMethod.CommittedValue, AddressOf cbSpiffMethod_CommittedValue
+      AddHandler tbPartNumber.Validating, AddressOf tbPartNumber_Validating
+   End Sub
+
    Private Sub cbPartType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbPartType.SelectedIndexChanged
 
       ' Selection changes made while the form is initializing are ignored.

@@ -484,7 +484,7 @@ namespace ADODB
             string qualifier = t[name].Text;
             int alias = Next(t, name + 1);
             if (alias < t.Count && W(t[alias], "AS")) alias = Next(t, alias + 1);
-            if (alias < t.Count && (t[alias].Kind == K.Ident || (t[alias].Kind == K.Word && !Keywords.Contains(t[alias].Text)))) qualifier = t[alias].Text;
+            if (alias < t.Count && (t[alias].Kind == K.Ident || (t[alias].Kind == K.Word && !Keywords.Contains(t[alias].Text.Trim().Split(' ')[0])))) qualifier = t[alias].Text;
             t.Insert(from, new Tok(K.Word, ", `" + qualifier.Replace("`", "``") + "`.`" + Rowset.RowId + "` "));
         }
     }

@@ -197,6 +197,41 @@ Public Class PurchasingTests
         rs.Close()
     End Sub
 
+    <Fact>
+    Public Sub InventoryItemEnteredAndPricedFromItsMarkup()
+        For Each pc In {"A:200", "B:150", "C:120"}
+            m_Co.Conn.Execute("INSERT INTO [InMarkup] ([Markup], [Price], [Range], [MoreThan], [LessThan], [Cost]) VALUES ('T2', '" & pc.Split(":"c)(0) & "', '1', 0, 10000, " & pc.Split(":"c)(1) & ")")
+        Next
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        Dim frm As New ObnoFen.frmInventoryEntry
+        frm.SetProperties(m_Co.Props)
+        frm.LogonName = "ADMIN"
+        frm.AddNew()
+        frm.Show()
+        Application.DoEvents()
+        frm.tbPartNumber.Text = "f16"
+        frm.txtDescription.Text = "Filter 16x25"
+        frm.txtBasePrice.Text = "5"
+        frm.cbMarkupCode.Value = "T2"
+        frm.GetType().GetMethod("Recalc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
+        Assert.Equal("10.00", frm.txtPriceA.Text)
+        Dim r As C1.Win.C1FlexGrid.Row = frm.fgQuanLoc.Rows.Add()
+        r("Warehouse") = "MAIN" : r("Minimum") = 2 : r("Reorder") = 10
+        Dim ok As Boolean = frm.SavePart()
+        answer.Stop()
+        Assert.Equal("", String.Join("|", seen))
+        Assert.True(ok)
+        frm.Dispose()
+
+        Dim p As New ObnoFen.InventoryPart
+        p.SetProperties(m_Co.Props)
+        Assert.True(p.LoadByPart("F16"))
+        Assert.Equal({"Filter 16x25", "T2"}, {p.Description, p.MarkupCode})
+        Assert.Equal({10.0, 7.5, 6.0}, {p.PriceA, p.PriceB, p.PriceC})
+        Assert.Equal(10.0, p.Quantities.GetList.Single().ReorderQuantity)
+    End Sub
+
     Private Function ItemAccount(ByVal Account As String) As String
         Dim nv As New ObnoFen.JournalRelationalNameValue
         nv.SetConnection(m_Co.Conn, "test")
