@@ -62,7 +62,7 @@ Partial Class ctlDispatchList
         '
         Me.fg.AllowEditing = False
         Me.fg.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.XpThemes
-        Me.fg.ColumnInfo = resources.GetString("fg.ColumnInfo")
+        Me.fg.ColumnInfo = "13,1,0,0,0,85,Columns:0{Width:10;}" & vbTab & "1{Name:""Dispatch"";Caption:""Dispatch"";Width:70;}" & vbTab & "2{Name:""CustNo"";Caption:""Customer"";Width:70;}" & vbTab & "3{Name:""LocNo"";Caption:""Location no."";Width:50;}" & vbTab & "4{Name:""Location"";Caption:""Location"";Width:160;}" & vbTab & "5{Name:""Promised"";Caption:""Promised"";Width:90;Style:""DataType:System.DateTime;"";}" & vbTab & "6{Name:""Tech"";Caption:""Technician"";Width:140;}" & vbTab & "7{Name:""Received"";Caption:""Received"";Width:120;Style:""DataType:System.DateTime;"";}" & vbTab & "8{Name:""Job"";Caption:""Job"";Width:70;}" & vbTab & "9{Name:""Invoice"";Caption:""Invoice"";Width:70;}" & vbTab & "10{Name:""PO"";Caption:""PO"";Width:70;}" & vbTab & "11{Name:""Complete"";Caption:""Complete"";Width:50;}" & vbTab & "12{Name:""Notes"";Caption:""Notes"";Width:250;}"
         Me.fg.Dock = System.Windows.Forms.DockStyle.Fill
         Me.fg.ExtendLastCol = True
         Me.fg.FocusRect = C1.Win.C1FlexGrid.FocusRectEnum.None
@@ -128,7 +128,7 @@ Partial Class ctlDispatchList
         Me.fgSchedule.AllowEditing = False
         Me.fgSchedule.AllowSorting = C1.Win.C1FlexGrid.AllowSortingEnum.None
         Me.fgSchedule.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.XpThemes
-        Me.fgSchedule.ColumnInfo = resources.GetString("fgSchedule.ColumnInfo")
+        Me.fgSchedule.ColumnInfo = "20,1,0,0,0,85,Columns:0{Width:10;}" & vbTab & "1{Name:""Counter"";Caption:""Counter"";Width:40;}" & vbTab & "2{Name:""TechID"";Caption:""Tech ID"";Width:50;}" & vbTab & "3{Name:""Technician"";Caption:""Technician"";Width:140;}" & vbTab & "4{Name:""DatePromised"";Caption:""Promised"";Width:80;Style:""DataType:System.DateTime;"";}" & vbTab & "5{Name:""TimePromised"";Caption:""Time"";Width:60;}" & vbTab & "6{Name:""TPromDate"";Caption:""True promised"";Width:80;}" & vbTab & "7{Name:""EstimatedHours"";Caption:""Hours"";Width:50;}" & vbTab & "8{Name:""Status"";Caption:""Status"";Width:90;}" & vbTab & "9{Name:""DispatchDate"";Caption:""Dispatched"";Width:80;}" & vbTab & "10{Name:""DispatchTime"";Caption:""Time"";Width:60;}" & vbTab & "11{Name:""Dispatcher"";Caption:""Dispatcher"";Width:80;}" & vbTab & "12{Name:""TimeOn"";Caption:""Time on"";Width:60;}" & vbTab & "13{Name:""DateOff"";Caption:""Date off"";Width:80;}" & vbTab & "14{Name:""TimeOff"";Caption:""Time off"";Width:60;}" & vbTab & "15{Name:""Complete"";Caption:""Complete"";Width:50;}" & vbTab & "16{Name:""Unassign"";Caption:""Unassign"";Width:50;}" & vbTab & "17{Name:""Mobile"";Caption:""Mobile"";Width:50;}" & vbTab & "18{Name:""TimeCreated"";Caption:""Time entry"";Width:60;}" & vbTab & "19{Name:""HoursPayed"";Caption:""Hours paid"";Width:60;}"
         Me.fgSchedule.Dock = System.Windows.Forms.DockStyle.Fill
         Me.fgSchedule.FocusRect = C1.Win.C1FlexGrid.FocusRectEnum.None
         Me.fgSchedule.HighLight = C1.Win.C1FlexGrid.HighLightEnum.WithFocus

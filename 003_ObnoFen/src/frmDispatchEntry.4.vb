@@ -589,12 +589,18 @@ ErrorHandler:
             'get total width
 
             iTotalWidth = 0
+            Dim colDescription As C1.Win.C1FlexGrid.Column = Nothing
             For Each m_col In fgParts.Cols
                 ' Hidden columns take no space, so only visible ones are subtracted.
-                If m_col.Name <> "Description" And m_col.Visible Then
+                If m_col.Name = "Description" Then
+                    colDescription = m_col
+                ElseIf m_col.Visible Then
                     iTotalWidth += m_col.WidthDisplay
                 End If
             Next
+            ' Before the columns are defined (the designer sizes the grid first) there is
+            ' nothing to size.
+            If colDescription Is Nothing Then Return
 
 
             ' Description takes whatever client width the other visible columns leave, at least
@@ -603,8 +609,7 @@ ErrorHandler:
             iTotalWidth = fgParts.ClientSize.Width - iTotalWidth
             If iTotalWidth < 150 Then iTotalWidth = 150
 
-            m_col = fgParts.Cols("Description")
-            If Not m_col Is Nothing Then m_col.WidthDisplay = iTotalWidth
+            colDescription.WidthDisplay = iTotalWidth
 
         Catch ex As Exception
             ShowMessageBox(ex.Message, MsgBoxStyle.Critical, "Error sizing description column")

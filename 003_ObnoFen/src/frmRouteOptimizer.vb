@@ -56,7 +56,7 @@ Public Class frmRouteOptimizer
         lvTechs.Items.Clear()
         If m_objProperties Is Nothing Then Return
         Dim dDate As Date = dtpDate.Value.Date
-        Dim szDay As String = Left(dDate.DayOfWeek.ToString, 3)
+        Dim szDay As String = dDate.DayOfWeek.ToString.Substring(0, 3)
         Dim rows As New List(Of String())
         Dim rsTechs As New SolveTia.Recordset
         rsTechs.Open("SELECT EmpNo, EmpName, " & szDay & "Start AS DayStart FROM Employee WHERE Inactive = 0 AND Unassign <> 'Y' ORDER BY EmpName", m_objProperties.ConnectionObject, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)

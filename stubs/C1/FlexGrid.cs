@@ -835,6 +835,7 @@ namespace C1.Win.C1FlexGrid
         }
 
         public event EventHandler<RowColEventArgs> AfterEdit;
+        public event EventHandler<RowColEventArgs> BeforeEdit;
         public event EventHandler<RangeEventArgs> AfterRowColChange;
         public event EventHandler<SortColEventArgs> BeforeSort;
         public event EventHandler<KeyPressEditEventArgs> KeyPressEdit;
@@ -868,6 +869,9 @@ namespace C1.Win.C1FlexGrid
                 CellBeginEdit += (s, e) =>
                 {
                     if (!grid.CanEdit(e.RowIndex, e.ColumnIndex) || grid.rows[e.RowIndex].checks?.ContainsKey(grid.cols[e.ColumnIndex]) == true) { e.Cancel = true; return; }
+                    var be = new RowColEventArgs(e.RowIndex, e.ColumnIndex);
+                    grid.BeforeEdit?.Invoke(grid, be);
+                    if (be.Cancel) { e.Cancel = true; return; }
                     var ed = grid.cols[e.ColumnIndex].Editor;
                     if (ed != null) { e.Cancel = true; grid.StartCustomEdit(e.RowIndex, e.ColumnIndex, ed); }
                 };

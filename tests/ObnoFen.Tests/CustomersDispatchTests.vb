@@ -1,0 +1,268 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports SolveTia.modConversions
+
+''' <summary>
+''' A sample company of its own for the customer and dispatch tests, opened the way the main window
+''' opens a company (the SolveTia statics set, logged on as ADMIN).
+''' </summary>
+Public Class CustomersCompanyFixture
+    Implements IDisposable
+    Public Const TestDatabase As String = "obnofen_customers_test"
+    Public ReadOnly Sample As New ObnoFen.clsCreateSampleDatabase
+    Public ReadOnly Props As SolveTia.ESCProperties
+
+    Public Sub New()
+        Dim net As New ObnoFen.NetworkUtils With {.Server = New ObnoFen.NetworkUtils().DefaultServerInstance, .WindowsAuthenticate = True}
+        Dim server As New SolveTia.DatabaseConnection
+        server.Open(net.ConnectionString("", True))
+        server.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
+        server.Close()
+        Sample.Server = net.Server
+        Sample.DatabaseName = TestDatabase
+        Sample.XMLFilename = IO.Path.Combine(ObnoFen.modUtilsBase.EXEPath(), "ZentaVo.xml")
+        If Not Sample.OpenSampleDatabase() Then Throw New Exception(Sample.ErrorDescription)
+        Props = New SolveTia.ESCProperties With {.ConnectionObject = Conn}
+        Props.Load()
+        SolveTia.SQLControllers.SQLControllerBase.Conn = Conn
+        SolveTia.ESCBase.ESCBase.Properties = SolveTia.SQLControllers.PropertiesController.Load()
+        SolveTia.ESCBase.ESCBase.LocalProperties = New SolveTia.Models.PropertiesLocalUserModel
+        SolveTia.ESCBase.ESCBase.LogonName = "ADMIN"
+        SolveTia.ESCBase.ESCBase.LogonDate = Today
+    End Sub
+
+    Public ReadOnly Property Conn As SolveTia.DatabaseConnection
+        Get
+            Return Sample.Company.ConnectionObject
+        End Get
+    End Property
+
+    ''' <summary>One value read with a query.</summary>
+    Public Function Scalar(ByVal Sql As String) As Object
+        Dim rs As New SolveTia.Recordset
+        rs.Open(Sql, Conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        Scalar = If(rs.EOF, Nothing, rs.Fields(0).Value)
+        rs.Close()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Sample.Company.CloseDatabase()
+    End Sub
+End Class
+
+''' <summary>Customers (entry, search) and dispatch (entry, status, board, schedule, caller ID) through their forms.</summary>
+Public Class CustomersDispatchTests
+    Implements IClassFixture(Of CustomersCompanyFixture), IDisposable
+    Private ReadOnly F As CustomersCompanyFixture
+
+    Public Sub New(ByVal Fixture As CustomersCompanyFixture)
+        F = Fixture
+        ' An exception a form's event handler lets through is a failure of the test, not an exit.
+        AddHandler Application.ThreadException, AddressOf RecordException
+    End Sub
+
+    Private Sub RecordException(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        Messages.Add(e.Exception.ToString())
+    End Sub
+
+    ''' <summary>The watch stops with its test, so a later test's messages are not taken by it.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MessageWatch.Stop()
+        MessageWatch.Dispose()
+        RemoveHandler Application.ThreadException, AddressOf RecordException
+        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            frm.Dispose()
+        Next
+    End Sub
+
+#Region " Driving the windows "
+
+    Private Shared Function Find(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    Private Shared Sub SetText(ByVal Parent As Control, ByVal Name As String, ByVal Text As String)
+        Find(Of Control)(Parent, Name).Text = Text
+    End Sub
+
+    ''' <summary>Pumps messages until Done is true (or the time runs out).</summary>
+    Private Shared Sub WaitFor(ByVal Done As Func(Of Boolean), Optional ByVal Seconds As Integer = 10)
+        Dim tEnd As Date = Now.AddSeconds(Seconds)
+        Do Until Done() OrElse Now > tEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Runs Action on the next window of type-name TypeName once the code under test shows it (a
+    ''' modal dialog included); returns a holder that the action's result lands in.
+    ''' </summary>
+    Private Shared Sub WhenShown(ByVal TypeName As String, ByVal Action As Action(Of Form))
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = TypeName AndAlso x.Visible)
+                                 If frm Is Nothing Then Return
+                                 tmr.Stop()
+                                 tmr.Dispose()
+                                 Action(frm)
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    ''' <summary>The texts of the message boxes the code shows while the test runs; each is closed (Cancel) once read.</summary>
+    Private ReadOnly Messages As New List(Of String)
+    Private WithEvents MessageWatch As New Timer With {.Interval = 50, .Enabled = True}
+
+    Private Sub MessageWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles MessageWatch.Tick
+        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
+            Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Messages.Add(If(fld Is Nothing, box.Text, CStr(fld.GetValue(box))))
+            box.Close()
+        Next
+    End Sub
+
+    Private Shared Sub CallOnClick(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    Private Function NewCustomerEntry() As ObnoFen.frmCustomerEntry
+        Dim frm As New ObnoFen.frmCustomerEntry
+        frm.SetProperties(F.Props)
+        frm.CurrentUser = "ADMIN"
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    Private Shared Sub FillLocation(ByVal frm As Form, ByVal Name As String, ByVal Add1 As String)
+        SetText(frm, "tbLocName", Name)
+        SetText(frm, "tbLocAdd1", Add1)
+        SetText(frm, "tbLocCity", "Addison")
+        SetText(frm, "tbLocState", "TX")
+        SetText(frm, "tbLocZip", "75001")
+    End Sub
+
+#End Region
+
+    <Fact>
+    Public Sub CustomerWithTwoLocationsIsSavedFoundBySearchAndEdited()
+        Dim frm As ObnoFen.frmCustomerEntry = NewCustomerEntry()
+        SetText(frm, "tbLastName", "Smith")
+        SetText(frm, "tbFirstName", "Anna")
+        SetText(frm, "tbAdd1", "12 Elm Street")
+        SetText(frm, "tbPhone1", "(555) 555-0199")
+        Find(Of TabControl)(frm, "tcCustomer").SelectedTab = Find(Of TabPage)(frm, "tabLocations")
+        FillLocation(frm, "Smith home", "12 Elm Street")
+        Find(Of Button)(frm, "btnAddLocation").PerformClick()
+        FillLocation(frm, "Smith rental", "40 Birch Road")
+        ' The fields are left (validated: the phone takes the company's format) before the save.
+        frm.ValidateChildren()
+        frm.ToolbarCommand("Save")
+        Dim szCustNo As String = frm.CustomerNumber
+        frm.Close()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+
+        Assert.Equal("0000004", szCustNo)
+        Assert.Equal(2, CInt(F.Scalar("SELECT COUNT(*) FROM [Location] WHERE [CustNo] = '" & szCustNo & "'")))
+        Assert.Equal("40 Birch Road", F.Scalar("SELECT [Add1] FROM [Location] WHERE [CustNo] = '" & szCustNo & "' AND [LocNo] = '00002'"))
+
+        ' Found again by the customer search: the last name typed, the customer and its first location picked.
+        Dim search As New ObnoFen.CustSearch
+        WhenShown("frmCustSearch", Sub(dlg)
+                                       SetText(dlg, "tbLastName", "Smi")
+                                       Dim lst As ObnoFen.VirtualDataList.VirtualDataList = Find(Of ObnoFen.VirtualDataList.VirtualDataList)(dlg, "lstCust")
+                                       WaitFor(Function() lst.Value("CustNo") = szCustNo)
+                                       CallOnClick(Find(Of Control)(dlg, "picRel"))
+                                   End Sub)
+        Assert.True(search.Show(F.Conn, F.Props))
+        Assert.Equal(szCustNo, search.CustomerNumber)
+        Assert.Equal("00001", search.LocationNumber)
+
+        ' Edited: the second location's name changed and saved.
+        frm = New ObnoFen.frmCustomerEntry
+        frm.SetProperties(F.Props)
+        frm.CurrentUser = "ADMIN"
+        frm.CustomerLoad = search.CustomerNumber
+        frm.LocationLoad = "00002"
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal("Smith", Find(Of TextBox)(frm, "tbLastName").Text)
+        Assert.Equal("Smith rental", Find(Of TextBox)(frm, "tbLocName").Text)
+        SetText(frm, "tbLocName", "Smith rental unit")
+        frm.ToolbarCommand("Save")
+        frm.Close()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("Smith rental unit", F.Scalar("SELECT [LocName] FROM [Location] WHERE [CustNo] = '" & szCustNo & "' AND [LocNo] = '00002'"))
+    End Sub
+
+    <Fact>
+    Public Sub CustomerWithoutANameIsRefused()
+        Dim frm As ObnoFen.frmCustomerEntry = NewCustomerEntry()
+        FillLocation(frm, "Nobody's home", "1 Nowhere Lane")
+        frm.ToolbarCommand("Save")
+        Assert.Equal({"Last name is required"}, Messages)
+        Assert.Equal("", frm.CustomerNumber)
+        frm.Dispose()
+        Assert.Equal(0, CInt(F.Scalar("SELECT COUNT(*) FROM [Location] WHERE [LocName] = 'Nobody''s home'")))
+    End Sub
+
+
+    ''' <summary>Edits one grid cell the way a user does: the cell's editor opened, the text typed, the edit finished.</summary>
+    Private Shared Sub EditCell(ByVal fg As C1.Win.C1FlexGrid.C1FlexGrid, ByVal Row As Integer, ByVal ColName As String, ByVal Text As String)
+        Dim view As DataGridView = fg.Controls.OfType(Of DataGridView)().First()
+        WaitFor(Function() view.RowCount > Row)
+        view.CurrentCell = view(fg.Cols(ColName).Index, Row)
+        view.BeginEdit(True)
+        fg.Editor.Text = Text
+        fg.FinishEditing()
+    End Sub
+
+    <Fact>
+    Public Sub DispatchIsEnteredItsStatusChangedAndItShowsOnTheSchedule()
+        Dim frm As New ObnoFen.frmDispatchEntry
+        frm.SetProperties(F.Props)
+        frm.LogonName = "ADMIN"
+        frm.LogonDate = Today
+        frm.CustomerLoad = "0000002"
+        frm.LocationLoad = "00002"
+        frm.Show()
+        Application.DoEvents()
+        Dim szDispatch As String = frm.CurrentDispatch
+        Assert.Equal("0000103", szDispatch)
+        Assert.Equal("Acme Dental - North Clinic", frm.LocName)
+        SetText(frm, "txtCalledInBy", "Front desk")
+        frm.ToolbarCommand("Save")
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("00002", F.Scalar("SELECT [LocNo] FROM [Dispatch] WHERE [Dispatch] = '" & szDispatch & "'"))
+        Assert.Equal("Dispatched", F.Scalar("SELECT [Status] FROM [DispTech] WHERE [Dispatch] = '" & szDispatch & "'"))
+
+        ' The technician arrives: the line's status set to On Site in the schedule grid and saved.
+        frm = New ObnoFen.frmDispatchEntry
+        frm.SetProperties(F.Props)
+        frm.LogonName = "ADMIN"
+        frm.LogonDate = Today
+        frm.DispatchLoad = szDispatch
+        frm.Show()
+        Application.DoEvents()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "fgSchedule")
+        Assert.Equal(2, fg.Rows.Count)
+        Find(Of TabControl)(frm, "tabDispatchEntry").SelectedTab = Find(Of TabPage)(frm, "tabSchedule")
+        EditCell(fg, 1, "Status", "On Site")
+        frm.ToolbarCommand("Save")
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("On Site", F.Scalar("SELECT [Status] FROM [DispTech] WHERE [Dispatch] = '" & szDispatch & "'"))
+        Assert.NotEqual("", ObjectToString(F.Scalar("SELECT [TimeOn] FROM [DispTech] WHERE [Dispatch] = '" & szDispatch & "'")))
+
+        ' The schedule's list of the customer's calls promised today holds it.
+        Dim lst As New ObnoFen.ctlDispatchList
+        lst.SetPropertiesObject(F.Props)
+        lst.CustNo = "0000002"
+        lst.PromiseDateStart = Today
+        lst.PromiseDateEnd = Today
+        lst.LoadDispatches()
+        Assert.Contains(szDispatch, lst.Dispatches().Cast(Of String)())
+    End Sub
+
+End Class
