@@ -142,7 +142,7 @@ Public Class ctlWizardSalesTax
 
     End Property
 
-    Private Sub txtTaxAccount0_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtTaxAccount0_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtTaxAccount0.LostFocus
 
         ' Whitespace alone counts as blank. Only the first authority's account is checked here.
         If txtTaxAccount0.Text.Trim = "" Then
@@ -153,7 +153,7 @@ Public Class ctlWizardSalesTax
 
     End Sub
 
-    Private Sub txtTaxPerc0_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtTaxPerc0_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtTaxPerc0.LostFocus
 
         ' Val reads only the leading number and yields 0 for text, so "6.5" becomes "6.500",
         ' "7.25%" becomes "7.250" and "abc" becomes "0.000"; more decimals are rounded to three.
@@ -169,7 +169,7 @@ Public Class ctlWizardSalesTax
 
     End Sub
 
-    Private Sub txtTaxPerc1_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtTaxPerc1_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtTaxPerc1.LostFocus
 
         txtTaxPerc1.Text = Format(Val(txtTaxPerc1.Text), "#0.000")
 
