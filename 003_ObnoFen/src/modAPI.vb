@@ -165,14 +165,33 @@ Module modAPI
 		Dim Bottom As Integer
 	End Structure
 		
-	Public Declare Function GetClientRect Lib "user32" (ByVal hwnd As IntPtr, ByRef lpRect As RECT) As Integer
+	''' <summary>Win32's GetClientRect over the window's control (user32 isn't there under Mono).</summary>
+	Public Function GetClientRect(ByVal hwnd As IntPtr, ByRef lpRect As RECT) As Integer
+		Dim r As Rectangle = Control.FromHandle(hwnd).ClientRectangle
+		lpRect.Left = 0 : lpRect.Top = 0 : lpRect.Right = r.Width : lpRect.Bottom = r.Height
+		Return 1
+	End Function
 	Public Declare Function GetDC Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 	Public Declare Function ReleaseDC Lib "user32" (ByVal hwnd As Long, ByVal hdc As Long) As Long
 	Public Declare Function WindowFromDC Lib "user32" (ByVal hdc As IntPtr) As IntPtr
-	Public Declare Function SetParent Lib "user32" (ByVal hWndChild As IntPtr, ByVal hWndNewParent As IntPtr) As Integer
+	''' <summary>Win32's SetParent over the windows' controls: the child (a form stops being top-level; in an MDI client, it becomes an MDI child) moves into the parent.</summary>
+	Public Function SetParent(ByVal hWndChild As IntPtr, ByVal hWndNewParent As IntPtr) As Integer
+		Dim c As Control = Control.FromHandle(hWndChild)
+		Dim p As Control = Control.FromHandle(hWndNewParent)
+		If TypeOf c Is Form AndAlso TypeOf p Is MdiClient Then
+			CType(c, Form).MdiParent = p.FindForm() ' an MDI client holds only MDI children here
+			Return 1
+		End If
+		If TypeOf c Is Form Then CType(c, Form).TopLevel = False
+		c.Parent = p
+		Return 1
+	End Function
 	Public Declare Function GetParent Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 	
-	Public Declare Function LockWindowUpdate Lib "user32" (ByVal hwndLock As Integer) As Long
+	''' <summary>Win32's LockWindowUpdate stands for drawing held back while a window is refilled; under Mono (no user32) the window simply draws as it goes.</summary>
+	Public Function LockWindowUpdate(ByVal hwndLock As Integer) As Long
+		Return 1
+	End Function
 	
 	Public Declare Function SetMapMode Lib "gdi32" (ByVal hdc As Integer, ByVal nMapMode As Integer) As Integer
 	''' <summary>

@@ -69,11 +69,11 @@ namespace C1.Win.C1FlexGrid
             set { selected = value; Grid?.Changed(); }
         }
 
-        /// <summary>The text of its header cell (first fixed row or column).</summary>
+        /// <summary>The text of its header cell (first fixed row or column); with no such row or column there is none to set.</summary>
         public string Caption
         {
             get => Convert.ToString(this is Column ? Grid[0, index] : Grid[index, 0]);
-            set { if (this is Column) Grid[0, index] = value; else Grid[index, 0] = value; }
+            set { if (this is Column) { if (Grid.Rows.Count > 0) Grid[0, index] = value; } else if (Grid.Cols.Count > 0) Grid[index, 0] = value; }
         }
 
         public abstract void Move(int newIndex);
