@@ -1,0 +1,448 @@
+Imports Infragistics.Win.UltraWinToolbars
+Imports SolveTia.Interfaces
+
+''' <summary>
+''' The main window: the menus and the "Standard" toolbar (with its "Activities" menu) hold a
+''' command for every job; each command checks the user's privilege where the code names one,
+''' creates the job's class the way its wrapper expects and shows it. The dashboard fills the MDI
+''' client area and its drill-downs run the same commands. The window is the IMDICommTarget the
+''' library calls back (ESCStaticResources.MDIComm) and the report previews' g_MDIDrillDown.
+''' </summary>
+Public Class frmMDI
+    Implements IMDICommTarget
+
+    Private m_Company As WelnoRix
+    Private m_Props As ESCProperties
+    Private m_Lic As LansaZo
+    Private m_QB As QBInterface
+    Private m_PT As PeachtreeInt
+    Private WithEvents m_Dashboard As DashboardForm
+    Private m_Jobs As New Dictionary(Of String, Job)(StringComparer.OrdinalIgnoreCase)
+
+    Private Class Job
+        Public Group, Caption, Privilege As String
+        Public Run As Action
+    End Class
+
+    Public Sub New()
+        InitializeComponent()
+        DefineJobs()
+        tb.BeginUpdate()
+        Dim menus As New Dictionary(Of String, PopupMenuTool)
+        For Each kv As KeyValuePair(Of String, Job) In m_Jobs
+            If kv.Value.Group = "" Then Continue For
+            If Not menus.ContainsKey(kv.Value.Group) Then
+                menus(kv.Value.Group) = New PopupMenuTool("Menu " & kv.Value.Group)
+                menus(kv.Value.Group).SharedPropsInternal.Caption = kv.Value.Group
+                tb.Tools.Add(menus(kv.Value.Group))
+                tb.Toolbars("Main").Tools.AddTool("Menu " & kv.Value.Group)
+            End If
+            Dim bt As New ButtonTool(kv.Key)
+            bt.SharedPropsInternal.Caption = kv.Value.Caption
+            tb.Tools.Add(bt)
+            menus(kv.Value.Group).Tools.AddTool(kv.Key)
+        Next
+        For Each szKey As String In {"C2", "C1", "D1", "D3", "E1", "G1", "H1", "I1"}
+            CType(tb.Tools("Activities"), PopupMenuTool).Tools.AddTool(szKey)
+        Next
+        tb.Toolbars("Standard").Tools.InsertTool(0, "A5")
+        tb.EndUpdate()
+        SolveTia.ESCStaticResources.MDIComm = Me
+        g_MDIDrillDown = Me
+    End Sub
+
+    ''' <summary>
+    ''' The jobs: ID, menu, caption, privilege checked first ("" none) and what the command does
+    ''' (Nothing: the job's class is not in the build yet). IDs are those of the job list; ID_…
+    ''' are the commands the dashboard and reports ask for.
+    ''' </summary>
+    Private Sub DefineJobs()
+        J("A1", "File", "Open Company", "", Sub() SwitchCompany(OpenExistingCompany()))
+        J("A2", "File", "New Company", "", Sub() SwitchCompany(CreateCompany()))
+        J("A3", "File", "Open Sample Company", "", Sub() SwitchCompany(OpenSampleCompany()))
+        J("A4", "File", "Welcome", "", Sub() SwitchCompany(ChooseCompany(New OpenFirstTime().ShowForm())))
+        J("A5", "File", "Home", "", Sub() ShowDashboard())
+        J("A6", "File", "Configure Activities Toolbar", "", Nothing)
+        J("A7", "System", "System Setup", "System Setup", Nothing)
+        J("A8", "System", "Users and Security", "", Nothing)
+        J("A9", "System", "Account Manager Password", "", Nothing)
+        J("A10", "Help", "About", "", Nothing)
+        J("A11", "Help", "Check for Updates", "Download Updates", Nothing)
+        J("A12", "System", "Back Up Company", "", Nothing)
+        J("A13", "System", "View Database Tables", "", Sub() ShowChild(New frmViewDatabaseTables With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props)))
+        J("A14", "System", "Next Invoice Number", "", Sub() Call New NextNumber().ShowForm(Conn, "Next Invoice Number", "Invoice", 8))
+        J("A15", "System", "Monthly Maintenance", "", Nothing)
+        J("A16", "Help", "Enter License", "", Sub() EnterLicense(Conn, m_Lic))
+        J("B1", "Lists", "Customer Codes", "Enter Sort Codes", Nothing)
+        J("B2", "Lists", "Zip Codes", "", Nothing)
+        J("B3", "Lists", "Custom Fields", "Define Custom Customer Fields", Nothing)
+        J("B4", "Lists", "Dispatch Codes", "Enter Dispatch Types", Nothing)
+        J("B5", "Lists", "Dispatch Boards", "", Nothing)
+        J("B6", "Lists", "Inventory Codes", "", Nothing)
+        J("B7", "Lists", "Billing Codes", "", Nothing)
+        J("B8", "Lists", "Tasks and Tools", "", Nothing)
+        J("B9", "Lists", "Chart of Accounts and Departments", "", Nothing)
+        J("B10", "Lists", "Terms", "Setup Terms", Nothing)
+        J("B11", "Lists", "Sales Tax Codes", "Enter Tax Codes", Nothing)
+        J("B12", "Lists", "Payment Methods and Sales Sort Codes", "Enter Sales Sort Codes", Nothing)
+        J("B13", "Lists", "Employees", "Enter Employees", Nothing)
+        J("B14", "Lists", "Payroll Codes", "", Nothing)
+        J("C1", "Customers", "Customer Entry", "Enter Customers", Nothing)
+        J("C2", "Customers", "Search Customers", "", Nothing)
+        J("C3", "Customers", "Merge Customers", "Merge Customer", Nothing)
+        J("C4", "Customers", "Customer Work Space", "", Nothing)
+        J("C5", "Customers", "Customer History", "", Nothing)
+        J("C6", "Customers", "Transfer History", "", Nothing)
+        J("C7", "Customers", "Customer Equipment", "", Nothing)
+        J("C8", "Customers", "Attached Documents", "Attach Documents", Nothing)
+        J("C9", "Customers", "Caller ID", "", Nothing)
+        J("C10", "Customers", "Customer Portal Accounts", "", Nothing)
+        J("C11", "Customers", "Prospects", "", Nothing)
+        J("C12", "Customers", "Lead Generation Mailing", "", Nothing)
+        J("C13", "Customers", "Warranty Work Orders", "", Nothing)
+        J("D1", "Dispatch", "Dispatch Entry", "Dispatch Entry", Nothing)
+        J("D2", "Dispatch", "Dispatch Schedule", "", Nothing)
+        J("D3", "Dispatch", "Dispatch Board", "Electronic Dispatch Board", Nothing)
+        J("D4", "Dispatch", "Update Dispatch Status", "", Nothing)
+        J("D5", "Dispatch", "Mobile Messages", "", Sub() ShowDialogOf(New EDBViewMsg, Sub(f) f.SetConnectionObject(Conn)))
+        J("D6", "Dispatch", "Map", "", Nothing)
+        J("D7", "Dispatch", "Optimize Route", "", Nothing)
+        J("D8", "Dispatch", "Print Dispatch Tickets", "", Nothing)
+        J("D9", "Dispatch", "Agreement Sub-Tasks", "", Nothing)
+        J("D10", "Dispatch", "Jobs", "", Nothing)
+        J("D11", "Dispatch", "Online Scheduling Sync", "", Nothing)
+        J("E1", "Sales", "Sales Invoicing", "Sales Invoicing", Nothing)
+        J("E2", "Sales", "Invoice Templates", "", Nothing)
+        J("E3", "Sales", "Tender", "", Nothing)
+        J("E4", "Sales", "Charge Credit Card", "", Nothing)
+        J("E5", "Sales", "Cancel Card Payment", "", Nothing)
+        J("E6", "Sales", "Print / E-mail Invoices", "", Nothing)
+        J("E7", "Sales", "Import Mobile Invoices", "", Nothing)
+        J("E8", "Sales", "Design Printed Forms", "", Nothing)
+        J("E9", "Sales", "Point of Sale Setup", "", Sub() Call New POSSetupForm().ShowForm(m_Props))
+        J("F1", "Agreements", "Service Agreements", "Enter Service Agreements", Nothing)
+        J("F2", "Agreements", "Post Agreement Schedules", "", Nothing)
+        J("F3", "Agreements", "Post Monthly Invoices", "Post Monthly Invoices", Nothing)
+        J("F4", "Agreements", "Agreement Reserve Back-load", "", Nothing)
+        J("F5", "Agreements", "Order Agreement Parts", "", Nothing)
+        J("G1", "Receivables", "Receive Payments", "Enter Payments", Nothing)
+        J("G2", "Receivables", "Make Deposit", "", Nothing)
+        J("G3", "Receivables", "Cancel Payment or Credit", "Cancel Payments/Credits", Nothing)
+        J("G4", "Receivables", "Print Statements", "", Nothing)
+        J("G5", "Receivables", "Display Statement", "", Nothing)
+        J("G6", "Receivables", "Collection Call", "", Nothing)
+        J("G7", "Receivables", "Memorized Transactions", "", Nothing)
+        J("H1", "Purchasing", "Purchase Orders and Bills", "Enter Bills", Nothing)
+        J("H2", "Purchasing", "Receive Items", "Receive Items", Nothing)
+        J("H3", "Purchasing", "Print / E-mail Purchase Order", "", Nothing)
+        J("H4", "Purchasing", "Search Purchase Orders", "", Nothing)
+        J("H5", "Purchasing", "Order Parts", "", Nothing)
+        J("H6", "Purchasing", "Parts on Order", "", Nothing)
+        J("H7", "Purchasing", "Vendors", "", Nothing)
+        J("H8", "Purchasing", "Pay Bills", "", Nothing)
+        J("I1", "Inventory", "Inventory Items", "", Nothing)
+        J("I2", "Inventory", "Adjust Inventory", "", Nothing)
+        J("I3", "Inventory", "Warehouse Transfer", "", Nothing)
+        J("I4", "Inventory", "Job Transfer", "", Nothing)
+        J("I5", "Inventory", "Quantities by Warehouse", "", Nothing)
+        J("I6", "Inventory", "Serial Numbers", "", Nothing)
+        J("I7", "Inventory", "Import Flat Rate Price Book", "", Nothing)
+        J("I8", "Inventory", "Item Labels", "", Nothing)
+        J("I9", "Inventory", "Export to Mobile Devices", "", Nothing)
+        J("I10", "Inventory", "Import Text Files", "", Nothing)
+        J("J1", "Ledger", "Account Register", "View Account Register", Nothing)
+        J("J2", "Ledger", "General Journal", "", Nothing)
+        J("J3", "Ledger", "Journal Entry", "Enter Journal Transactions", Nothing)
+        J("J4", "Ledger", "Print Checks", "Print Checks", Nothing)
+        J("J5", "Ledger", "Reconcile Account", "Reconcile Account", Nothing)
+        J("J6", "Ledger", "Open Accounting Period", "Select Open Accounting Period", Sub() Call New LedgerOpenPeriod().ShowDialog(Conn, m_Props, LogonName))
+        J("J7", "Ledger", "Close Fiscal Year", "Close Fiscal Year", Nothing)
+        J("J8", "Ledger", "Budgets", "Enter Budgets", Nothing)
+        J("J9", "Ledger", "Pay Sales Tax", "Pay Tax", Nothing)
+        J("J10", "Ledger", "Cash Flow Accounts", "", Nothing)
+        J("K1", "Payroll", "Time Entry", "Time Entry", Nothing)
+        J("K2", "Payroll", "Time Entry from Dispatches", "Time Entry", Nothing)
+        J("K3", "Payroll", "Timesheets", "Time Sheets", Nothing)
+        J("K4", "Payroll", "Process Payroll", "View Payroll Transactions", Nothing)
+        J("K5", "Payroll", "Print Pay Stubs", "Print Payroll Check Stubs", Nothing)
+        J("K6", "Payroll", "Direct Deposit Files", "", Nothing)
+        J("K7", "Payroll", "W-2 Electronic Filing", "", Nothing)
+        J("K8", "Payroll", "Print 1099 Forms", "", Nothing)
+        J("K9", "Payroll", "Download Tax Formulas", "", Nothing)
+        J("K10", "Payroll", "Payroll Items to Accounting", "", Nothing)
+        J("L1", "Posting", "Post to QuickBooks", "", Nothing)
+        J("L2", "Posting", "Add QuickBooks Account", "", Sub() ShowDialogOf(New QBWizAddQBAcct, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
+        J("L3", "Posting", "Post to Peachtree", "", Nothing)
+        J("L4", "Posting", "Integration Log", "", Nothing)
+        J("M1", "Reports", "Saved Report Filters", "", Nothing)
+        J("M2", "Reports", "Financial Statements", "", Nothing)
+        J("M3", "Reports", "Sales Report", "", Nothing)
+        J("M4", "Reports", "Receivables Aging", "", Nothing)
+        J("M5", "Reports", "Technician Hours", "", Nothing)
+        J("M6", "Reports", "Customer List", "", Nothing)
+        J("N1", "Documents", "Word Processor", "", Nothing)
+        J("N2", "Documents", "Word Processor Templates", "Manage Customer Word Proc Templates", Nothing)
+        J("N3", "Documents", "Send E-mail", "", Nothing)
+        J("N4", "Documents", "Browse Pictures", "", Sub() Child("Browse Pictures", New ImageBrowse, Sub(w, h) w.SetParentWindow(h), Sub(w) w.SizeToParent(), Sub(w) w.ShowForm()))
+        J("N5", "Documents", "Select Picture", "", Nothing)
+        J("N6", "Documents", "Edit Picture", "", Sub() Child("Edit Picture", New ImageControl, Sub(w, h) w.SetParentWindow(h), Sub(w) w.ReSize(), Sub(w) w.ShowForm()))
+        J("O1", "", "Remote Record Requests", "", Nothing)
+        J("O2", "", "Mobile Client Classes", "", Nothing)
+        ' Commands the dashboard and the report links ask for.
+        J("ID_OpenCompany", "", "Open Company", "", Sub() RunCommand("A1"))
+        J("ID_NewCompany", "", "New Company", "", Sub() RunCommand("A2"))
+        J("ID_OpenSample", "", "Open Sample Company", "", Sub() RunCommand("A3"))
+        J("ID_Exit", "", "Exit", "", Sub() Close())
+        J("ID_About", "", "About", "", Sub() RunCommand("A10"))
+        J("ID_Backupyourdata", "", "Back Up Company", "", Sub() RunCommand("A12"))
+        J("ID_SystemSetup", "", "System Setup", "", Sub() RunCommand("A7"))
+        J("ID_SalesReport", "", "Sales Report", "", Sub() RunCommand("M3"))
+        J("ID_SalesDepartmentalSummary", "", "Departmental Sales Summary", "", Nothing)
+        J("ID_AgingReport", "", "Receivables Aging", "", Sub() RunCommand("M4"))
+        J("ID_CustomerListReport", "", "Customer List", "", Sub() RunCommand("M6"))
+        J("ID_VendorListReport", "", "Vendor List", "", Nothing)
+        J("ID_APAgingDetail", "", "Payables Aging Detail", "", Nothing)
+        J("ID_ServiceAgreementReport", "", "Service Agreement Report", "", Nothing)
+        J("Manage dESCO Account", "", "Manage Account", "", Nothing)
+    End Sub
+
+    Private Sub J(ByVal szID As String, ByVal szGroup As String, ByVal szCaption As String, ByVal szPrivilege As String, ByVal Run As Action)
+        m_Jobs(szID) = New Job With {.Group = szGroup, .Caption = szCaption, .Privilege = szPrivilege, .Run = Run}
+    End Sub
+
+#Region "Session"
+    Private ReadOnly Property Conn As SolveTia.DatabaseConnection
+        Get
+            Return m_Company.ConnectionObject
+        End Get
+    End Property
+
+    Public ReadOnly Property LogonName As String
+        Get
+            Return m_Company.User
+        End Get
+    End Property
+
+    Public ReadOnly Property LogonDate As Date
+        Get
+            Return m_Company.LogonDate
+        End Get
+    End Property
+
+    ''' <summary>The company's licence (Setup.Lic).</summary>
+    Public Shared Function ReadLicense(ByVal objConn As SolveTia.DatabaseConnection) As LansaZo
+        Dim lic As New LansaZo
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT [Lic] FROM [Setup]", objConn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        If Not rs.EOF Then lic.License = rs.Fields("Lic").Value & ""
+        rs.Close()
+        Return lic
+    End Function
+
+    ''' <summary>
+    ''' The evaluation screen: while the copy runs on its evaluation licence it continues only with
+    ''' days left ("Try now"); "License" asks for a licence code. False: the user left.
+    ''' </summary>
+    Public Function EvaluationGate(ByVal co As WelnoRix) As Boolean
+        Dim lic As LansaZo = ReadLicense(co.ConnectionObject)
+        Do
+            Dim objEval As IEvaluation = New Evaluation
+            objEval.NumberOfDaysLeft = lic.EvaluationDaysLeft
+            Select Case objEval.ShowEvaluationForm()
+                Case IEvaluation.EvaluationReturn.eContinue : Return True
+                Case IEvaluation.EvaluationReturn.eLicenseCode : EnterLicense(co.ConnectionObject, lic)
+                Case Else : Return False
+            End Select
+        Loop
+    End Function
+
+    ''' <summary>The evaluation gate, then the company becomes the open one.</summary>
+    Public Function OpenCompany(ByVal co As WelnoRix) As Boolean
+        If Not EvaluationGate(co) Then
+            co.CloseDatabase()
+            Return False
+        End If
+        SetCompany(co)
+        Return True
+    End Function
+
+    Private Sub SwitchCompany(ByVal co As WelnoRix)
+        If co Is Nothing Then Exit Sub
+        Dim old As WelnoRix = m_Company
+        If m_Dashboard IsNot Nothing Then m_Dashboard.ClearConnection()
+        If Not OpenCompany(co) Then
+            If old IsNot Nothing Then SetCompany(old)
+        ElseIf old IsNot Nothing AndAlso old IsNot co Then
+            old.CloseDatabase()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Sets up the open company: properties, licence, accounting package objects, the library's
+    ''' statics, then the dashboard.
+    ''' </summary>
+    Public Sub SetCompany(ByVal co As WelnoRix)
+        m_Company = co
+        m_Props = New ESCProperties
+        m_Props.ConnectionObject = co.ConnectionObject
+        m_Props.Load()
+        m_Lic = ReadLicense(co.ConnectionObject)
+        SolveTia.SQLControllers.SQLControllerBase.Conn = co.ConnectionObject
+        SolveTia.ESCBase.ESCBase.Properties = SolveTia.SQLControllers.PropertiesController.Load()
+        SolveTia.ESCBase.ESCBase.LocalProperties = SolveTia.Controllers.PropertiesLocalController.Load(SolveTia.Controllers.PropertiesLocalController.Filename(SolveTia.ESCBase.ESCBase.Properties.CompanyName))
+        SolveTia.ESCBase.ESCBase.LogonName = co.User
+        SolveTia.ESCBase.ESCBase.LogonDate = co.LogonDate
+        m_QB = New QBInterface
+        m_PT = New PeachtreeInt
+        If Not QBOpen(m_Props, m_QB) Then MsgBox("QuickBooks could not be opened.", MsgBoxStyle.Exclamation)
+        If Not PTOpen(m_Props, m_PT) Then MsgBox("Peachtree could not be opened.", MsgBoxStyle.Exclamation)
+        co.CleanupEDBUpdate()
+        co.AddToEDBUpdate(co.User)
+        Me.Text = m_Props.Value(ESCPropertiesBase.eProperties.propCompanyName) & " - " & co.User
+        ' Windows of the main window are shown once it is (frmMDI_Shown).
+        If Visible Then ShowDashboard()
+    End Sub
+
+    Private Sub frmMDI_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        If m_Company IsNot Nothing Then BeginInvoke(New Action(AddressOf ShowDashboard))
+    End Sub
+
+    Private Sub ShowDashboard()
+        If m_Dashboard Is Nothing Then
+            m_Dashboard = New DashboardForm
+        Else
+            m_Dashboard.ClearConnection()
+        End If
+        With m_Dashboard
+            .SetConnection(Conn)
+            .SetProperties(m_Props)
+            .SetCompany(m_Company)
+            .SetLogonName(LogonName)
+            .SetLogonDate(LogonDate)
+            .Initialize()
+            .SetParentWindow(MdiClientArea.Handle)
+            .Show()
+        End With
+    End Sub
+
+    Private ReadOnly Property MdiClientArea As MdiClient
+        Get
+            Return Controls.OfType(Of MdiClient).First
+        End Get
+    End Property
+
+    Private Sub frmMDI_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
+        If m_Dashboard IsNot Nothing Then m_Dashboard.ReSize()
+    End Sub
+
+    Private Sub frmMDI_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If m_Dashboard IsNot Nothing Then
+            m_Dashboard.Save()
+            m_Dashboard.Dispose()
+        End If
+        If m_Company IsNot Nothing Then
+            QBClose(m_Props, m_QB)
+            m_Company.CloseDatabase()
+        End If
+    End Sub
+#End Region
+
+#Region "Commands"
+    ''' <summary>Runs a command by its job ID or ID_… name; False when there is no such command.</summary>
+    Public Function RunCommand(ByVal szKey As String) As Boolean
+        Dim objJob As Job = Nothing
+        If Not m_Jobs.TryGetValue(szKey, objJob) Then Return False
+        If objJob.Run Is Nothing Then
+            MsgBox(objJob.Caption & ": this job's class is not in this build yet.", MsgBoxStyle.Information)
+        ElseIf objJob.Privilege = "" OrElse CheckPrivilege(Conn, LogonName, objJob.Privilege) Then
+            objJob.Run()
+        End If
+        Return True
+    End Function
+
+    Private Sub tb_ToolClick(ByVal sender As Object, ByVal e As ToolClickEventArgs) Handles tb.ToolClick
+        RunCommand(e.Tool.Key)
+    End Sub
+
+    Private Sub m_Dashboard_Drilldown(ByVal szDrillDown As String) Handles m_Dashboard.Drilldown
+        DrillDown(szDrillDown, False, "")
+    End Sub
+
+    ''' <summary>
+    ''' A dashboard or report link: "RunCommand:&lt;command&gt;" or "ShowHelp:&lt;topic&gt;". True when it
+    ''' was served; CloseBeforeLink asks the report to refresh afterwards.
+    ''' </summary>
+    Public Function DrillDown(ByVal szLink As String, ByRef CloseBeforeLink As Boolean, ByVal szFilter As String) As Boolean
+        Dim i As Integer = szLink.IndexOf(":"c)
+        Select Case If(i < 0, "", szLink.Substring(0, i))
+            Case "RunCommand"
+                CloseBeforeLink = RunCommand(szLink.Substring(i + 1))
+            Case "ShowHelp"
+                ShowHelp(szLink.Substring(i + 1))
+                CloseBeforeLink = False
+            Case Else
+                CloseBeforeLink = RunCommand(szLink)
+        End Select
+        Return CloseBeforeLink
+    End Function
+
+    ''' <summary>Shows a job's form as a window of the main window, after the calls it needs.</summary>
+    Private Sub ShowChild(Of T As Form)(ByVal frm As T, ByVal Setup As Action(Of T))
+        Setup(frm)
+        frm.MdiParent = Me
+        frm.Show()
+    End Sub
+
+    ''' <summary>Sets up a job's dialog class and shows it (ShowDialog unless another call is named).</summary>
+    Private Sub ShowDialogOf(Of T)(ByVal obj As T, ByVal Setup As Action(Of T), Optional ByVal Show As Action(Of T) = Nothing)
+        Setup(obj)
+        If Show Is Nothing Then CallByName(obj, "ShowDialog", CallType.Method) Else Show(obj)
+    End Sub
+
+    ''' <summary>
+    ''' A job whose window is parented into a host window: the host is a window of the main
+    ''' window; the job is told to size itself whenever the host's size changes.
+    ''' </summary>
+    Private Sub Child(Of T)(ByVal szCaption As String, ByVal obj As T, ByVal SetParentWindow As Action(Of T, IntPtr), ByVal ReSize As Action(Of T), ByVal Show As Action(Of T))
+        Dim host As New Form With {.Text = szCaption, .MdiParent = Me}
+        host.Show()
+        SetParentWindow(obj, host.Handle)
+        AddHandler host.Resize, Sub() ReSize(obj)
+        Show(obj)
+    End Sub
+#End Region
+
+#Region "IMDICommTarget"
+    Public Function InventorySearch(ByVal PartsOnly As Boolean) As SolveTia.Models.InventoryItemModel Implements IMDICommTarget.InventorySearch
+        Return Nothing
+    End Function
+
+    Public Sub PurchaseOrderHistory(ByVal PO As String) Implements IMDICommTarget.PurchaseOrderHistory
+        RunCommand("H4")
+    End Sub
+
+    Public Sub JournalList(ByVal Filters As String) Implements IMDICommTarget.JournalList
+        RunCommand("J2")
+    End Sub
+
+    ''' <summary>Asks for a licence code; a code that verifies becomes the company's licence (Setup.Lic).</summary>
+    Public Sub EnterLicense(ByVal objConn As SolveTia.DatabaseConnection, ByVal lic As ILansaZo) Implements IMDICommTarget.EnterLicense
+        Dim frm As New InputForm
+        frm.Setup("License code:", "")
+        If Not frm.Show() Then Exit Sub
+        If Not lic.VerifyLicense(frm.Text) Then
+            MsgBox("The license code was not accepted: " & lic.VerifyFailReason, MsgBoxStyle.Exclamation, "Enter License")
+            Exit Sub
+        End If
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT * FROM [Setup]", objConn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        rs.Fields("Lic").Value = lic.License
+        rs.Update()
+        rs.Close()
+    End Sub
+
+    Public Function LoadMapObject() As Object Implements IMDICommTarget.LoadMapObject
+        Return Nothing
+    End Function
+#End Region
+End Class
