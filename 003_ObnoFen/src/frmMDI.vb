@@ -57,9 +57,9 @@ Public Class frmMDI
     ''' are the commands the dashboard and reports ask for.
     ''' </summary>
     Private Sub DefineJobs()
-        J("A1", "File", "Open Company", "", Sub() SwitchCompany(OpenExistingCompany()))
-        J("A2", "File", "New Company", "", Sub() SwitchCompany(CreateCompany()))
-        J("A3", "File", "Open Sample Company", "", Sub() SwitchCompany(OpenSampleCompany()))
+        J("A1", "File", "Open Company", "", Sub() SwitchCompany(ChooseCompany(2)))
+        J("A2", "File", "New Company", "", Sub() SwitchCompany(ChooseCompany(1)))
+        J("A3", "File", "Open Sample Company", "", Sub() SwitchCompany(ChooseCompany(0)))
         J("A4", "File", "Welcome", "", Sub() SwitchCompany(ChooseCompany(New OpenFirstTime().ShowForm())))
         J("A5", "File", "Home", "", Sub() ShowDashboard())
         J("A6", "File", "Configure Activities Toolbar", "", Nothing)
@@ -267,7 +267,10 @@ Public Class frmMDI
     End Function
 
     Private Sub SwitchCompany(ByVal co As WelnoRix)
-        If co Is Nothing Then Exit Sub
+        If co Is Nothing Then
+            If LastError <> "" Then MsgBox(LastError, MsgBoxStyle.Exclamation, "Open Company")
+            Exit Sub
+        End If
         Dim old As WelnoRix = m_Company
         If m_Dashboard IsNot Nothing Then m_Dashboard.ClearConnection()
         If Not OpenCompany(co) Then

@@ -10,6 +10,8 @@ Public Module modMain
     ''' <summary>The main window: report previews hand their links to its DrillDown.</summary>
     Public g_MDIDrillDown As frmMDI
     Public g_PublicVars As New PublicVars
+    ''' <summary>Why the last company could not be opened ("" when the user cancelled).</summary>
+    Public LastError As String = ""
 
     Public Class PublicVars
         Public PreviewInstances As Integer = 0
@@ -24,7 +26,10 @@ Public Module modMain
 
         Dim co As WelnoRix = OpenLastCompany()
         If co Is Nothing Then co = ChooseCompany(New OpenFirstTime().ShowForm())
-        If co Is Nothing Then Exit Sub
+        If co Is Nothing Then
+            If LastError <> "" Then MsgBox(LastError, MsgBoxStyle.Exclamation, "Open Company")
+            Exit Sub
+        End If
         Dim frm As New frmMDI
         If Not frm.OpenCompany(co) Then Exit Sub
         Application.Run(frm)
@@ -32,6 +37,7 @@ Public Module modMain
 
     ''' <summary>The first-run choice: 0 sample, 1 new, 2 existing company; Nothing when none opened.</summary>
     Public Function ChooseCompany(ByVal iChoice As Integer) As WelnoRix
+        LastError = ""
         Select Case iChoice
             Case 0 : Return OpenSampleCompany()
             Case 1 : Return CreateCompany()
@@ -47,7 +53,7 @@ Public Module modMain
         If szDatabase.Length > 0 Then objSample.DatabaseName = szDatabase
         objSample.XMLFilename = IO.Path.Combine(modUtilsBase.EXEPath(), "ZentaVo.xml")
         If objSample.OpenSampleDatabase() Then Return Remember(objSample.Company)
-        MsgBox("The sample company could not be opened: " & objSample.ErrorDescription, MsgBoxStyle.Exclamation)
+        LastError = "The sample company could not be opened: " & objSample.ErrorDescription
         Return Nothing
     End Function
 

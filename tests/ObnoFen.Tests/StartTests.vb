@@ -1,0 +1,46 @@
+Imports System.Windows.Forms
+Imports Microsoft.Win32
+Imports Xunit
+
+''' <summary>
+''' The start as Sub Main joins it: the sample company opened as ADMIN (behind the evaluation
+''' screen), the main window set up on it, and a command of the main window.
+''' </summary>
+Public Class StartTests
+    Private Const TestDatabase As String = "obnofen_start_test"
+
+    <Fact>
+    Public Sub SampleCompanyOpensAndACommandShowsItsJobWindow()
+        Dim net As New ObnoFen.NetworkUtils With {.Server = New ObnoFen.NetworkUtils().DefaultServerInstance, .WindowsAuthenticate = True}
+        Dim conn As New SolveTia.DatabaseConnection
+        conn.Open(net.ConnectionString("", True))
+        conn.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
+        Dim szLast As String = Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", "Database", "")
+        Try
+            Dim co As ObnoFen.WelnoRix = ObnoFen.modMain.OpenSampleCompany(TestDatabase)
+            Assert.NotNull(co)
+            Assert.Equal("ADMIN", co.User)
+            Assert.Equal(TestDatabase, Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", "Database", ""))
+
+            Using frm As New ObnoFen.frmMDI
+                frm.SetCompany(co)
+                frm.Show()
+                Application.DoEvents()
+                Assert.Same(frm, SolveTia.ESCStaticResources.MDIComm)
+                Assert.Same(co.ConnectionObject, SolveTia.SQLControllers.SQLControllerBase.Conn)
+                Assert.Equal("Sample Heating and Air", SolveTia.ESCBase.ESCBase.Properties.CompanyName)
+
+                Assert.True(frm.RunCommand("A13"))
+                Dim child As Form = Assert.Single(frm.MdiChildren, Function(f) TypeOf f Is ObnoFen.frmViewDatabaseTables)
+                Assert.True(child.Visible)
+                Assert.False(frm.RunCommand("no such command"))
+                frm.Close()
+            End Using
+            Assert.False(co.Opened)
+        Finally
+            Registry.SetValue("HKEY_CURRENT_USER\Software\ESC", "Database", If(szLast, ""))
+            conn.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
+            conn.Close()
+        End Try
+    End Sub
+End Class
