@@ -478,7 +478,8 @@ Partial Public Class frmQualification
                         ' The labor rate label is set only on a successful load; otherwise it
                         ' keeps its earlier text.
                         If .Load(l_objloc.LaborID) Then
-                            lblLaborRate.Text = Format(.Rate, "###0.00")
+                            ' LaborRate keeps the labor rate in its property qf.
+                            lblLaborRate.Text = Format(.qf, "###0.00")
                         End If
                     End With
                     objLaborRate = Nothing

@@ -368,7 +368,7 @@ Partial Class frmQualification
         '
         Me.fgInvoice.AllowEditing = False
         Me.fgInvoice.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.Inset
-        Me.fgInvoice.ColumnInfo = resources.GetString("fgInvoice.ColumnInfo")
+        Me.fgInvoice.ColumnInfo = "11,1,0,0,0,85,Columns:0{Width:10;}" & vbTab & "1{Name:""Date"";Caption:""Date"";Width:80;Style:""DataType:System.DateTime;Format:d;"";}" & vbTab & "2{Name:""Invoice"";Caption:""Invoice"";Width:70;}" & vbTab & "3{Name:""Type"";Caption:""Type"";Width:60;}" & vbTab & "4{Name:""Amount"";Caption:""Amount"";Width:80;Style:""DataType:System.Double;Format:N2;TextAlign:RightCenter;"";}" & vbTab & "5{Name:""OnHold"";Caption:""Hold"";Width:40;Style:""DataType:System.Boolean;"";}" & vbTab & "6{Name:""BilledPercent"";Caption:""Billed %"";Width:60;Style:""DataType:System.Double;Format:N0;TextAlign:RightCenter;"";}" & vbTab & "7{Name:""QuoteStatus"";Caption:""Quote status"";Width:80;}" & vbTab & "8{Name:""QuoteRef"";Caption:""Quote"";Width:70;}" & vbTab & "9{Name:""Salesperson"";Caption:""Salesperson"";Width:120;}" & vbTab & "10{Name:""FormName"";Caption:""Form"";Width:90;}"
         Me.fgInvoice.ContextMenuStrip = Me.menuInvoice
         Me.fgInvoice.ExtendLastCol = True
         Me.fgInvoice.FocusRect = C1.Win.C1FlexGrid.FocusRectEnum.None
@@ -466,7 +466,7 @@ Partial Class frmQualification
         Me.fgSort.AllowEditing = False
         Me.fgSort.AllowSorting = C1.Win.C1FlexGrid.AllowSortingEnum.None
         Me.fgSort.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.Inset
-        Me.fgSort.ColumnInfo = resources.GetString("fgSort.ColumnInfo")
+        Me.fgSort.ColumnInfo = "2,0,0,0,0,85,Columns:0{Name:""Sort"";Caption:""Sort"";Width:50;Visible:False;}" & vbTab & "1{Name:""SortDesc"";Caption:""Sort code"";Width:200;}"
         Me.fgSort.EditOptions = 125
         Me.fgSort.HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never
         Me.fgSort.KeyActionEnter = C1.Win.C1FlexGrid.KeyActionEnum.None
@@ -915,7 +915,7 @@ Partial Class frmQualification
         Me.fgContacts.AllowEditing = False
         Me.fgContacts.AllowSorting = C1.Win.C1FlexGrid.AllowSortingEnum.None
         Me.fgContacts.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.Inset
-        Me.fgContacts.ColumnInfo = resources.GetString("fgContacts.ColumnInfo")
+        Me.fgContacts.ColumnInfo = "4,0,0,0,0,85,Columns:0{Name:""Contact"";Caption:""Contact"";Width:140;}" & vbTab & "1{Name:""Phone"";Caption:""Phone"";Width:100;}" & vbTab & "2{Name:""Extension"";Caption:""Ext."";Width:50;}" & vbTab & "3{Name:""EMail"";Caption:""E-mail"";Width:160;}"
         Me.fgContacts.ContextMenuStrip = Me.mnuCopyLocContact
         Me.fgContacts.Dock = System.Windows.Forms.DockStyle.Fill
         Me.fgContacts.ExtendLastCol = True

@@ -265,4 +265,26 @@ Public Class CustomersDispatchTests
         Assert.Contains(szDispatch, lst.Dispatches().Cast(Of String)())
     End Sub
 
+    <Fact>
+    Public Sub TheCustomerWorkSpaceShowsACallersCustomerAndItsCalls()
+        Dim host As New Form With {.Size = New Drawing.Size(1000, 700)}
+        host.Show()
+        Dim ws As New ObnoFen.Qualification
+        ws.SetPropertiesObject(F.Props)
+        ws.LogonName = "ADMIN"
+        ws.LogonDate = Today
+        ws.SetParentWindow(host)
+        ws.Show()
+        Application.DoEvents()
+        ws.LoadCustomer("0000002", "00002")
+        Application.DoEvents()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("0000002", ws.CustNo)
+        Assert.Equal("00002", ws.LocNo)
+        Dim lst As ObnoFen.ctlDispatchList = Find(Of ObnoFen.ctlDispatchList)(ws.Form, "ctlDispatchList")
+        Assert.Contains("0000102", lst.Dispatches().Cast(Of String)())
+        ws.Close()
+        host.Close()
+    End Sub
+
 End Class
