@@ -239,7 +239,7 @@ Public Class JobClass
         End Get
     End Property
 
-    Shadows ReadOnly Property JobID(ByVal Index As Integer) As Integer
+    Default Shadows ReadOnly Property JobID(ByVal Index As Integer) As Integer
         Get
             Try
                 JobID = aJobs(Index).JobID

@@ -30,7 +30,7 @@ Public Class TechClass
 		End Set
 	End Property
 
-	Shadows Property ID(ByVal Index As Integer) As String
+	Default Shadows Property ID(ByVal Index As Integer) As String
 		Get
 			ID = aTechs(Index).ID
 		End Get

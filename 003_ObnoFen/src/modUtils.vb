@@ -96,7 +96,7 @@ Public Module modUtils
     ''' Perceived brightness 0-255 (below about 130 light text reads better).
     ''' </summary>
     Public Function Brightness(ByVal Clr As Color) As Integer
-        Return CInt(Math.Sqrt(Clr.R * Clr.R * 0.241 + Clr.G * Clr.G * 0.691 + Clr.B * Clr.B * 0.068))
+        Return CInt(Math.Sqrt(CDbl(Clr.R) * Clr.R * 0.241 + CDbl(Clr.G) * Clr.G * 0.691 + CDbl(Clr.B) * Clr.B * 0.068))
     End Function
     ''' <summary>
     ''' The items of an untyped list as a typed sequence.
