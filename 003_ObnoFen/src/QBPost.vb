@@ -44,7 +44,7 @@ Public Class QBPost
     ''' </summary>
     Private Function ValidateAccount(ByVal Account As String, ByVal xxok As Boolean, ByVal Dept As String, ByRef ReturnAcct As String) As Boolean
 
-        Dim obj As New ESCAcctInt
+        Dim obj As New AccountValidator
 
         obj.SetConnection(m_objProperties.ConnectionObject)
         Return obj.ValidateAccount(Account, xxok, Dept, ReturnAcct)
@@ -94,7 +94,7 @@ Public Class QBPost
 
         ' Always returns a date. On any failure it returns dt unchanged and raises Notify, so a
         ' bad term never stops the post.
-        Dim term As SolveTia.TermsCalculate
+        Dim term As TermsCalculate
 
         term = TermsCalculate.Create(m_objProperties.ConnectionObject, Terms)
         If Not term Is Nothing Then

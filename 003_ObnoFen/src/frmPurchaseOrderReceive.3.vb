@@ -15,7 +15,7 @@ Partial Friend Class frmPurchaseOrderReceive
 
         Dim rsItems As SolveTia.Recordset
         Dim AcctObj As IJournalEntry
-        Dim NameValue As CNameValue
+        Dim NameValue As AccountValidator
         Dim NetDue As Date
         Dim DiscountDate As Date
         Dim DiscountAmount As Double
@@ -26,7 +26,7 @@ Partial Friend Class frmPurchaseOrderReceive
         ' close.
         If Not CheckPrivilege(m_Conn, m_szUser, "Enter Bills", False) Then Exit Sub
 
-        NameValue = New CNameValue
+        NameValue = New AccountValidator
         NameValue.SetConnection(m_Conn)
 
         rsItems = New SolveTia.Recordset
@@ -118,7 +118,7 @@ Partial Friend Class frmPurchaseOrderReceive
                 End With
                 .AddJournalLine(Dept, szAccount, Amt, szDept, szJob, szClass, CostTypeID, strMemo, dblUnits, IJournalEntry.ClearedEnum.eClearedOpen, szNote, IJournalEntry.AccrualTypeEnum.eNone, "", VendAdd, #1/1/1962#, "", 0, "", #1/1/1962#, "", 0, 0, "", "")
                 .ValueString(IJournalEntry.JournalFieldsEnum.eAccrualVendor, 0) = Vendor
-                .ValueInt(IJournalEntry.JournalFieldsEnum.eAccrualType, 0) = IJournalEntry.AccrualTypeEnum.eAPBill
+                .ValueInt(IJournalEntry.JournalFieldsEnum.eAccrualType, 0) = IJournalEntry.AccrualTypeEnum.eAccountsPayable
                 'NOW ADD THE ITEMS TO THE BILL
 
                 Dim dblTotal As Double = 0
