@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using SolveTia.Exceptions;
 using SolveTia.Models;
 using SolveTia.SQLControllers;
@@ -114,6 +115,27 @@ namespace SolveTia.Tests
             Assert.True(back.Items[0].Material);
             Assert.Equal("City", back.Items[1].Name);
             Assert.Equal(1.5m, back.Items[1].Rate);
+        }
+
+        [Fact]
+        public void ListsFilterAndSortOnTheColumnsTheirMembersName()
+        {
+            foreach (var t in new[] { "LB", "LA", "LC" })
+                TaskController.Add(new TaskModel { Name = t, Description = "list " + t, Time = "30", Active = t != "LC" });
+            Assert.Equal(new[] { "LA", "LB" }, TaskController.List(false).Select(t => t.Name).Where(n => n.StartsWith("L")));
+
+            foreach (var e in new[] { "L1 Blake", "L2 Avery", "L3 Casey" })
+                EmployeeController.Add(new EmployeeModel { ID = e.Substring(0, 2), Name = "List " + e.Substring(3), Active = e[1] != '3' });
+            var criteria = new SQLControllerListCriteriaModel();
+            criteria.Filter.Add(new SQLControllerListFilterField { Field = BaseModel.SchemaValueEnum.Employee_Active, ValueLBound = true });
+            criteria.Filter.Add(new SQLControllerListFilterField { Field = BaseModel.SchemaValueEnum.Employee_Name, ValueLBound = "List ", CompareMethod = SQLControllerListFilterField.CompareMethodEnum.Partial });
+            criteria.Sort.Add(new SQLControllerListSortField { Field = BaseModel.SchemaValueEnum.Employee_Name });
+            Assert.Equal(new[] { "L2", "L1" }, EmployeeController.List(criteria).Select(e => e.ID));
+
+            TaxCodeController.Add(new TaxCodeModel { Name = "ZONE" });
+            TaxCodeController.Add(new TaxCodeModel { Name = "AREA" });
+            var codes = TaxCodeController.List().Select(c => c.Name).ToList();
+            Assert.True(codes.IndexOf("AREA") < codes.IndexOf("ZONE"));
         }
 
         [Fact]

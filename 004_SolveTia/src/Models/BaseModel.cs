@@ -35,7 +35,15 @@ namespace SolveTia.Models
             { "Customer_Active", "CustomerInactive" }, { "CustomerLocation_Active", "LocationInactive" },
             { "Employee_ID", "EmpNo" }, { "EmployeePay_ID", "EmpNo" }, { "EmployeeRaise_ID", "EmpNo" }, { "PRDirectDeposit_ID", "EmpNo" },
             { "Employee_IsUnassignedTech", "Unassign" }, { "Task_Active", "TaskInactive" },
-            { "Vendor_Active", "VendorInactive" }, { "VendorLocation_Active", "LocInactive" }, { "InvoiceSort_Active", "SortCodeInactive" }
+            { "Vendor_Active", "VendorInactive" }, { "VendorLocation_Active", "LocInactive" }, { "InvoiceSort_Active", "SortCodeInactive" },
+            { "AgreementEstimateItem_Agreement", "AgrmtNo" }, { "AgreementInvoiceItem_Agreement", "AgrmtNo" }, { "AgreementScheduleItem_Agreement", "AgrmtNo" },
+            { "AgreementTask_Agreement", "AgrmtNo" }, { "AgreementTaskPart_Agreement", "AgrmtNo" }, { "AgreementTaskTool_Agreement", "AgrmtNo" },
+            { "AgreementScheduleItem_TaskIndex", "TaskNo" }, { "DispatchStatusCode_Name", "Code" }, { "Employee_Name", "EmpName" },
+            { "EquipmentLocation_Name", "Location" }, { "EquipmentMfg_Name", "Mfg" }, { "EquipmentType_Name", "EqType" },
+            { "InventoryReceived_DateReceived", "RecDate" }, { "InventoryReceived_PurchaseOrder", "PONum" }, { "InventoryTransaction_Counter", "Count" },
+            { "InventoryTransaction_TransDate", "Date" }, { "InventoryTransaction_TransTime", "Time" }, { "InvoiceEmployee_Counter", "Count" },
+            { "InvoiceItem_LineCounter", "Count" }, { "InvoiceSort_Name", "Code" }, { "ReportViewFilter_Index", "FilterIndex" },
+            { "Task_Name", "Task" }, { "TaxCode_Name", "Code" }, { "VendorLocation_Name", "LocName" }, { "Warehouse_Name", "WH" }
         };
 
         /// <summary>
