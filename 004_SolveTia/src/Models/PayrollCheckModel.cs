@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 
 namespace SolveTia.Models
 {
@@ -14,17 +15,30 @@ namespace SolveTia.Models
         public string EmployeeName { get { return _EmployeeName; } set { _EmployeeName = value; NotifyPropertyChanged("EmployeeName"); } }
         private string _EmployeeNumber;
         public string EmployeeNumber { get { return _EmployeeNumber; } set { _EmployeeNumber = value; NotifyPropertyChanged("EmployeeNumber"); } }
-        private decimal _GrossAmount;
-        public decimal GrossAmount { get { return _GrossAmount; } set { _GrossAmount = value; NotifyPropertyChanged("GrossAmount"); } }
-        private decimal _NetAmount;
-        public decimal NetAmount { get { return _NetAmount; } set { _NetAmount = value; NotifyPropertyChanged("NetAmount"); } }
-        private int _PayPeriods;
-        public int PayPeriods { get { return _PayPeriods; } set { _PayPeriods = value; NotifyPropertyChanged("PayPeriods"); } }
+        /// <summary>The earnings reported as gross wages.</summary>
+        public decimal GrossAmount { get { return Math.Round(Earnings.Where(e => e.ReportingType == PayrollEarningModel.PRReportingType.GrossWages).Sum(e => e.Amount), 2); } }
+        /// <summary>Earnings and taxes not posted to a company account; deductions and taxes are negative.</summary>
+        public decimal NetAmount { get { return Math.Round(Earnings.Where(e => string.IsNullOrEmpty(e.CompanyAccountID)).Sum(e => e.Amount) + Taxes.Where(t => string.IsNullOrEmpty(t.CompanyAccountID)).Sum(t => t.Amount), 2); } }
+        /// <summary>Checks a year for the pay period type; any other type counts as one.</summary>
+        public int PayPeriods
+        {
+            get
+            {
+                switch (PayPeriodType)
+                {
+                    case PayrollEarningModel.PRPayPeriodType.Weekly: return 52;
+                    case PayrollEarningModel.PRPayPeriodType.Biweekly: return 26;
+                    case PayrollEarningModel.PRPayPeriodType.Semimonthly: return 24;
+                    case PayrollEarningModel.PRPayPeriodType.Monthly: return 12;
+                    default: return 1;
+                }
+            }
+        }
         private PayrollEarningModel.PRPayPeriodType _PayPeriodType;
         public PayrollEarningModel.PRPayPeriodType PayPeriodType { get { return _PayPeriodType; } set { _PayPeriodType = value; NotifyPropertyChanged("PayPeriodType"); } }
         private List<PayrollTaxModel> _Taxes = new List<PayrollTaxModel>();
         public List<PayrollTaxModel> Taxes { get { return _Taxes; } set { _Taxes = value; NotifyPropertyChanged("Taxes"); } }
-        private decimal _TotalHours;
-        public decimal TotalHours { get { return _TotalHours; } set { _TotalHours = value; NotifyPropertyChanged("TotalHours"); } }
+        /// <summary>The quantity of every wage item, whatever its pay type.</summary>
+        public decimal TotalHours { get { return Earnings.Where(e => e.PayItemType == PayrollEarningModel.PRItemType.Wage).Sum(e => e.Quantity); } }
     }
 }

@@ -39,8 +39,15 @@ namespace SolveTia.Models
             PerCheck
         }
 
+        /// <summary>The stored Employee.PayPeriodType codes, as the payroll setup report reads them.</summary>
         public enum PRPayPeriodType
         {
+            None = 0,
+            Weekly = 1,
+            Biweekly = 2,
+            Semimonthly = 3,
+            Monthly = 4,
+            Yearly = 6
         }
 
         public enum PRPayType

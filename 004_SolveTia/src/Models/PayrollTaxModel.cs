@@ -6,10 +6,11 @@ namespace SolveTia.Models
     [Serializable]
     public class PayrollTaxModel : BaseModel
     {
+        /// <summary>The stored MaritalStatus codes: 0 single, 1 married.</summary>
         public enum PRMaritalStatus
         {
-            StatusMarried,
-            StatusSingle
+            StatusSingle = 0,
+            StatusMarried = 1
         }
 
         public enum PRTaxBase
