@@ -49,7 +49,7 @@ namespace SolveTia.Models
         /// <summary>
         /// The database name of a schema member: a table member gives its table, Table_Column its
         /// column (views: the rest of the name with "_" as spaces). A bool filter on an X_Active
-        /// member is inverted by the caller, since the column holds "inactive".
+        /// member is inverted by SQLControllerBase.BuildFilter, since the column holds "inactive".
         /// </summary>
         public static string DBNameFromSchemaValue(SchemaValueEnum value)
         {
