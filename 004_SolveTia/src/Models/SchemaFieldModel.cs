@@ -12,7 +12,8 @@ namespace SolveTia.Models
             Date,
             Decimal,
             Integer,
-            Memo
+            Memo,
+            Text
         }
 
         private string _Description;
