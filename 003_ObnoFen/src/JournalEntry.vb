@@ -575,10 +575,10 @@ Public Class JournalEntry
     End Sub
 
     ''' <summary>
-    ''' The unemployment reporting types (SUI and the state unemployment items).
+    ''' The unemployment reporting types, as SolveTia's report filter lists them (FUTA and SUI).
     ''' </summary>
     Public Sub ReturnPRRptTypeUnemployment(ByRef Names() As String, ByRef Values() As Integer) Implements IJournalEntry.ReturnPRRptTypeUnemployment
-        Dim lst As New List(Of SolveTia.Models.PayrollEarningModel.PRReportingType) From {SolveTia.Models.PayrollEarningModel.PRReportingType.CoPaidSUI, SolveTia.Models.PayrollEarningModel.PRReportingType.TXWA_Unemployment}
+        Dim lst As New List(Of SolveTia.Models.PayrollEarningModel.PRReportingType) From {SolveTia.Models.PayrollEarningModel.PRReportingType.FUTA, SolveTia.Models.PayrollEarningModel.PRReportingType.CoPaidSUI}
         ReDim Names(lst.Count - 1)
         ReDim Values(lst.Count - 1)
         For i As Integer = 0 To lst.Count - 1

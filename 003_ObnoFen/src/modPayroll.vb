@@ -33,8 +33,8 @@ Public Class PayrollTax
 
     Private m_AppliesTo As Collection
 
-    Private m_TaxBase As modPayrollEnum.PRTaxBase
-    Private m_TaxMethod As modPayrollEnum.PRTaxMethod
+    Private m_TaxBase As Models.PayrollTaxModel.PRTaxBase
+    Private m_TaxMethod As Models.PayrollTaxModel.PRTaxMethod
     Private m_Formula As String
     Private m_DeductionAmount As Double
     Private m_Percent As Double
@@ -68,7 +68,7 @@ Public Class PayrollTax
 
     Private m_Allowances As Int32
     Private m_SecAllowances As Int32
-    Private m_MaritalStatus As modPayrollEnum.PRMaritalStatus
+    Private m_MaritalStatus As Models.PayrollTaxModel.PRMaritalStatus
 
     Private m_AddlWithholding As Double
 
@@ -81,8 +81,8 @@ Public Class PayrollTax
         m_PayItemName = ""
         m_AppliesTo = New Collection
 
-        m_TaxBase = modPayrollEnum.PRTaxBase.GrossPay
-        m_TaxMethod = modPayrollEnum.PRTaxMethod.Percentage
+        m_TaxBase = Models.PayrollTaxModel.PRTaxBase.GrossPay
+        m_TaxMethod = Models.PayrollTaxModel.PRTaxMethod.Percentage
         m_Formula = ""
         m_DeductionAmount = 0
         m_Percent = 0
@@ -116,7 +116,7 @@ Public Class PayrollTax
 
         m_Allowances = 0
         m_SecAllowances = 0
-        m_MaritalStatus = modPayrollEnum.PRMaritalStatus.StatusSingle
+        m_MaritalStatus = Models.PayrollTaxModel.PRMaritalStatus.StatusSingle
 
         m_AddlWithholding = 0
     End Sub
@@ -275,8 +275,8 @@ Public Class PayrollTax
         End Get
     End Property
 
-    Public Property MaritalStatus() As modPayrollEnum.PRMaritalStatus
-        Set(ByVal Value As modPayrollEnum.PRMaritalStatus)
+    Public Property MaritalStatus() As Models.PayrollTaxModel.PRMaritalStatus
+        Set(ByVal Value As Models.PayrollTaxModel.PRMaritalStatus)
             m_MaritalStatus = Value
         End Set
 
@@ -285,8 +285,8 @@ Public Class PayrollTax
         End Get
     End Property
 
-    Public Property TaxBase() As modPayrollEnum.PRTaxBase
-        Set(ByVal Value As modPayrollEnum.PRTaxBase)
+    Public Property TaxBase() As Models.PayrollTaxModel.PRTaxBase
+        Set(ByVal Value As Models.PayrollTaxModel.PRTaxBase)
             m_TaxBase = Value
         End Set
 
@@ -295,8 +295,8 @@ Public Class PayrollTax
         End Get
     End Property
 
-    Public Property TaxMethod() As modPayrollEnum.PRTaxMethod
-        Set(ByVal Value As modPayrollEnum.PRTaxMethod)
+    Public Property TaxMethod() As Models.PayrollTaxModel.PRTaxMethod
+        Set(ByVal Value As Models.PayrollTaxModel.PRTaxMethod)
             m_TaxMethod = Value
         End Set
 
@@ -378,7 +378,7 @@ Public Class PayrollTax
 
         '   Calculate base amount
         Select Case m_TaxBase
-            Case modPayrollEnum.PRTaxBase.AnnualIncome
+            Case Models.PayrollTaxModel.PRTaxBase.AnnualIncome
                 '   Have to calculate PayItemID based on annual income
                 Call AddToLog("        Calculating tax based on annual income")
 
@@ -392,7 +392,7 @@ Public Class PayrollTax
                     Call AddToLog("            Adding taxable income from " + PayItem.PayItemName + " for " + Format(_Amount, "######0.00"))
                 Next
 
-            Case modPayrollEnum.PRTaxBase.GrossPay
+            Case Models.PayrollTaxModel.PRTaxBase.GrossPay
                 '   Calculate based on gross pay
                 Call AddToLog("            Calculating tax based on gross pay")
 
@@ -501,7 +501,7 @@ Public Class PayrollTax
 
             If (IgnoreLimits = False) Then
                 '   ESC-377 only apply this tax adjustment logic if there is not on going additional withholding
-                If (m_TaxMethod = modPayrollEnum.PRTaxMethod.Percentage) And (Not (m_TaxableYTD = 0) And (m_AddlWithholding = 0)) Then
+                If (m_TaxMethod = Models.PayrollTaxModel.PRTaxMethod.Percentage) And (Not (m_TaxableYTD = 0) And (m_AddlWithholding = 0)) Then
                     '   Put in barrier to prevent weird amounts due to split earnings
 
                     '   Recalculate taxable taking into account year to date
@@ -549,7 +549,7 @@ Public Class PayrollTax
 
         '   If out base is annual we now need to divide by pay periods to get
         '   the taxable amount for this particular pay period
-        If (m_TaxBase = modPayrollEnum.PRTaxBase.AnnualIncome) Then
+        If (m_TaxBase = Models.PayrollTaxModel.PRTaxBase.AnnualIncome) Then
             ' This turns the annualised taxable amount back into the amount for this pay period.
             ' With 26 periods, 26000 becomes 1000. A PayPeriods of zero gives Infinity or NaN
             ' rather than an error, because the division is done in Double.
@@ -572,21 +572,21 @@ Public Class PayrollTax
         End If
 
         Select Case m_TaxMethod
-            Case modPayrollEnum.PRTaxMethod.Percentage
+            Case Models.PayrollTaxModel.PRTaxMethod.Percentage
                 ' TaxPercent is a whole percentage, so 6.2 means 6.2%.
                 _Amount = TaxableAmount * (m_Percent / 100)
 
                 If (Log = True) Then
                     Call AddToLog("        Calculated tax based on " + m_Percent.ToString + "%: " + Format(_Amount, "######0.00"))
                 End If
-            Case modPayrollEnum.PRTaxMethod.Hours
+            Case Models.PayrollTaxModel.PRTaxMethod.Hours
                 ' For the Hours method, TaxPercent is an amount per hour and not a percentage.
                 _Amount = m_TaxableHours * m_Percent
 
                 If (Log = True) Then
                     Call AddToLog("        Calculated hourly tax based on " + m_Percent.ToString + ": " + Format(_Amount, "######0.00"))
                 End If
-            Case modPayrollEnum.PRTaxMethod.Formula
+            Case Models.PayrollTaxModel.PRTaxMethod.Formula
                 Dim Calculation As New PayrollCalculateTaxFormula
 
                 Calculation.MaritalStatus = m_MaritalStatus
@@ -613,7 +613,7 @@ Public Class PayrollTax
                 End If
         End Select
 
-        If (m_TaxBase = modPayrollEnum.PRTaxBase.AnnualIncome) Then
+        If (m_TaxBase = Models.PayrollTaxModel.PRTaxBase.AnnualIncome) Then
             _Amount = _Amount / PayPeriods
         End If
 
@@ -722,7 +722,7 @@ Public Class PayrollCalculateTaxFormula
     Private m_dblMedicareYTD As Double = 0
     Private m_dblMedicareAdditionalYTD As Double = 0
 
-    Private m_eMaritalStatus As modPayrollEnum.PRMaritalStatus = modPayrollEnum.PRMaritalStatus.StatusSingle
+    Private m_eMaritalStatus As Models.PayrollTaxModel.PRMaritalStatus = Models.PayrollTaxModel.PRMaritalStatus.StatusSingle
     Private m_iAllowances As Int32 = 0
     Private m_iSecAllowances As Int32 = 0
     Private m_szFormula As String = ""
@@ -821,8 +821,8 @@ Public Class PayrollCalculateTaxFormula
         End Get
     End Property
 
-    Public Property MaritalStatus() As modPayrollEnum.PRMaritalStatus
-        Set(ByVal Value As modPayrollEnum.PRMaritalStatus)
+    Public Property MaritalStatus() As Models.PayrollTaxModel.PRMaritalStatus
+        Set(ByVal Value As Models.PayrollTaxModel.PRMaritalStatus)
             m_eMaritalStatus = Value
         End Set
 
@@ -853,9 +853,9 @@ Public Class PayrollCalculateTaxFormula
 
         ' Any marital status other than married is passed to the formula as "S".
         Select Case (m_eMaritalStatus)
-            Case modPayrollEnum.PRMaritalStatus.StatusSingle
+            Case Models.PayrollTaxModel.PRMaritalStatus.StatusSingle
                 _ms = "S"
-            Case modPayrollEnum.PRMaritalStatus.StatusMarried
+            Case Models.PayrollTaxModel.PRMaritalStatus.StatusMarried
                 _ms = "M"
         End Select
 

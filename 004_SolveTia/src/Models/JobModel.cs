@@ -5,14 +5,17 @@ namespace SolveTia.Models
     [Serializable]
     public class JobModel : BaseModel
     {
+        /// <summary>The stored Jobs.JobStatus codes, as the desktop program's modJobEnum has them.</summary>
         public enum JobStatusEnum
         {
-            eStatusClosed
+            eStatusOpen = 0,
+            eStatusPending = 100,
+            eStatusClosed = 200
         }
 
         public enum JobTypeEnum
         {
-            Warranty
+            Warranty = 100
         }
 
         private bool _Active;

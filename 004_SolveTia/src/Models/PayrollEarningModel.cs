@@ -6,17 +6,20 @@ namespace SolveTia.Models
     [Serializable]
     public class PayrollEarningModel : BaseModel
     {
+        /// <summary>The stored PRPayItem.AddDeductType codes.</summary>
         public enum PRAdditionDeductionType
         {
-            FlatAmount,
-            Hours,
-            PercentGross,
-            PercentNet,
-            Quantity
+            FlatAmount = 0,
+            PercentGross = 1,
+            PercentNet = 2,
+            Hours = 3,
+            Quantity = 4
         }
 
         /// <summary>
-        /// The stored PRPayItem.ItemType codes: wages 100, additions and deductions 200-400, taxes 500-700.
+        /// The stored PRPayItem.ItemType codes: wages 100, additions and deductions 200-400, taxes 500-700
+        /// (the pay item lists select them so). The desktop program's names (Tax, CompanyPaidTax,
+        /// Reimbursement, CompanyPaidBenefit) are the same codes.
         /// </summary>
         public enum PRItemType
         {
@@ -25,18 +28,23 @@ namespace SolveTia.Models
             Addition = 200,
             Deduction = 300,
             CompanyContribution = 400,
+            CompanyPaidBenefit = 400,
             FederalTax = 500,
+            Tax = 500,
             StateTax = 600,
-            OtherTax = 700
+            CompanyPaidTax = 600,
+            OtherTax = 700,
+            Reimbursement = 700
         }
 
+        /// <summary>The stored PRPayItem.LimitType codes.</summary>
         public enum PRLimitType
         {
-            Annual,
-            DecliningBalance,
-            LowerLimit,
-            None,
-            PerCheck
+            None = 0,
+            Annual = 1,
+            DecliningBalance = 2,
+            LowerLimit = 3,
+            PerCheck = 4
         }
 
         /// <summary>The stored Employee.PayPeriodType codes, as the payroll setup report reads them.</summary>
@@ -50,88 +58,101 @@ namespace SolveTia.Models
             Yearly = 6
         }
 
+        /// <summary>
+        /// The stored PRPayItem.PayType codes of wage items; flat amounts are 140, which the timesheet's
+        /// wage item list leaves out (they are paid from the employee's setup, not from time entries).
+        /// </summary>
         public enum PRPayType
         {
-            Bonus,
-            Commission,
-            FlatAmount,
-            Hourly,
-            None,
-            Salary
+            None = 0,
+            Hourly = 110,
+            Salary = 120,
+            Commission = 130,
+            FlatAmount = 140,
+            Bonus = 150
         }
 
+        /// <summary>The stored PRPayItem.PayTypeSub codes (the wage item's category).</summary>
         public enum PRPayTypeSub
         {
-            None,
-            Overtime,
-            Regular,
-            Sick,
-            Vacation
+            None = 0,
+            Regular = 1,
+            Overtime = 2,
+            Sick = 3,
+            Vacation = 4
         }
 
+        /// <summary>
+        /// The stored PRPayItem.ReportingType codes. Fixed by the code that tests them: taxes in the 300s
+        /// (FICA 330 with the company's 340, Medicare 350 with 351 and 355, federal income tax 320 with
+        /// 180, FUTA 370, company SUI 380), the check summary's 10, 50 and 60. Wages are Compensation
+        /// (the pay item's rule), which is what the gross pay sums, so GrossWages and CalendarYear (the
+        /// flat amount wages) are that code; FederalTaxes is the federal income tax. PRRT* are the tax
+        /// payment kinds of the pay-taxes form.
+        /// </summary>
         public enum PRReportingType
         {
-            AdoptionBenefits,
-            AdvanceEIC,
-            CafeteriaPlan,
-            CalendarYear,
-            CoPaidDepCare,
-            CoPaidFICA,
-            CoPaidMedSavings,
-            CoPaidMedicare,
-            CoPaidOtherTax,
-            CoPaidSUI,
-            Compensation,
-            DependantCareFSA,
-            Elective457b,
-            FICA,
-            FUTA,
-            FedIncomeTax,
-            FederalTaxes,
-            FringeBenefits,
-            GrossWages,
-            HSA,
-            LocalIncomeTax,
-            MedCareFlexSpend,
-            Medicare,
-            MedicareAdditional,
-            NonQualPlanDist,
-            NonTaxSickPay,
-            None,
-            OneTimeDistribution,
-            Other,
-            OtherMovingExpenses,
-            OtherTax,
-            PRRTAdvanceEIC,
-            PRRTFUTA,
-            PRRTFederalDeposit,
-            PRRTLocalTax,
-            PRRTNone,
-            PRRTOtherTax,
-            PRRTSDI,
-            PRRTSUI,
-            PRRTSecondaryLocalTax,
-            PRRTStateTax,
-            PremiumOnlyPlan,
-            QualMovingExpense,
-            Roth401k,
-            Roth403b,
-            Roth457b,
-            SCorpPaidMedPremium,
-            SDI,
-            SEC457Contribution,
-            SecondaryLocTax,
-            SimpleIRA,
-            SimpleIRACodeS,
-            StateIncomeTax,
-            TXWA_Unemployment,
-            TXWA_WorkerBenefit,
-            TaxableGrpTrmLife,
-            UnionBenefit,
-            d401k,
-            d403b,
-            d408k6SEP,
-            d501c18d
+            None = 0,
+            Compensation = 10,
+            GrossWages = 10,
+            CalendarYear = 10,
+            Other = 50,
+            NonTaxSickPay = 60,
+            AdoptionBenefits = 100,
+            CafeteriaPlan = 101,
+            CoPaidDepCare = 102,
+            CoPaidMedSavings = 103,
+            DependantCareFSA = 104,
+            Elective457b = 105,
+            FringeBenefits = 106,
+            HSA = 107,
+            MedCareFlexSpend = 108,
+            NonQualPlanDist = 109,
+            OneTimeDistribution = 110,
+            OtherMovingExpenses = 111,
+            PremiumOnlyPlan = 112,
+            QualMovingExpense = 113,
+            Roth401k = 114,
+            Roth403b = 115,
+            Roth457b = 116,
+            SCorpPaidMedPremium = 117,
+            SEC457Contribution = 118,
+            SimpleIRA = 119,
+            SimpleIRACodeS = 120,
+            TaxableGrpTrmLife = 121,
+            UnionBenefit = 122,
+            d401k = 123,
+            d403b = 124,
+            d408k6SEP = 125,
+            d501c18d = 126,
+            AdvanceEIC = 180,
+            FedIncomeTax = 320,
+            FederalTaxes = 320,
+            FICA = 330,
+            CoPaidFICA = 340,
+            Medicare = 350,
+            MedicareAdditional = 351,
+            CoPaidMedicare = 355,
+            SDI = 360,
+            FUTA = 370,
+            CoPaidSUI = 380,
+            StateIncomeTax = 390,
+            LocalIncomeTax = 400,
+            SecondaryLocTax = 410,
+            OtherTax = 420,
+            CoPaidOtherTax = 430,
+            TXWA_Unemployment = 440,
+            TXWA_WorkerBenefit = 450,
+            PRRTNone = 0,
+            PRRTFederalDeposit = 910,
+            PRRTStateTax = 920,
+            PRRTLocalTax = 930,
+            PRRTSecondaryLocalTax = 940,
+            PRRTOtherTax = 950,
+            PRRTSDI = 960,
+            PRRTFUTA = 970,
+            PRRTSUI = 980,
+            PRRTAdvanceEIC = 990
         }
 
         private string _AccountID;

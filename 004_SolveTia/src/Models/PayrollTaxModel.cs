@@ -13,18 +13,20 @@ namespace SolveTia.Models
             StatusMarried = 1
         }
 
+        /// <summary>The stored PRPayItem.TaxBase codes.</summary>
         public enum PRTaxBase
         {
-            AnnualIncome,
-            GrossPay
+            GrossPay = 0,
+            AnnualIncome = 1
         }
 
+        /// <summary>The stored PRPayItem.TaxMethod codes.</summary>
         public enum PRTaxMethod
         {
-            Formula,
-            Hours,
-            PercentGross,
-            Percentage
+            Percentage = 0,
+            Formula = 1,
+            Hours = 2,
+            PercentGross = 3
         }
 
         private string _AccountID;
