@@ -98,6 +98,13 @@ namespace ADODB
                 .Any(x => x.Name.Equals(column, StringComparison.OrdinalIgnoreCase) && (x.DataType == "datetime" || x.DataType == "date" || x.DataType == "timestamp"));
         }
 
+        /// <summary>Whether a column of the tables named is a boolean (SMALLINT, SQL Server's bit).</summary>
+        public bool IsBoolean(string column, ICollection<string> inTables)
+        {
+            return Tables.Where(t => inTables.Contains(t.Key)).SelectMany(t => t.Value.Cols)
+                .Any(x => x.Name.Equals(column, StringComparison.OrdinalIgnoreCase) && x.DataType == "smallint");
+        }
+
         static bool IsTextType(string t) { return t.Contains("char") || t.Contains("text"); }
 
         /// <summary>OLE DB's DBTYPE code and length for a MariaDB column type.</summary>

@@ -110,6 +110,7 @@ namespace ADODB
             t = Plus(t, c, tables);
             SelectAliases(t);
             Top(t);
+            BooleanOrder(t, c, tables);
             t = UpdateFrom(t);
             if (W(sig[0], "DELETE") && sig.Count > 2 && sig[1].Kind != K.Op && W(sig[2], "WHERE"))
                 t.Insert(t.IndexOf(sig[1]), new Tok(K.Word, "FROM "));
@@ -380,6 +381,38 @@ namespace ADODB
                 }
                 t.Insert(end, new Tok(K.Word, " LIMIT " + count + " "));
                 t.RemoveRange(i, after - i);
+            }
+        }
+
+        /// <summary>
+        /// ORDER BY a boolean column: SQL Server's bit puts 0 before 1, the SMALLINT here -1 before 0,
+        /// so the direction of such a key is turned round.
+        /// </summary>
+        static void BooleanOrder(List<Tok> t, Connection c, HashSet<string> tables)
+        {
+            for (int o = 0; o < t.Count; o++)
+            {
+                int by = Next(t, o + 1);
+                if (!W(t[o], "ORDER") || by >= t.Count || !W(t[by], "BY")) continue;
+                int depth = 0, start = by + 1;
+                for (int i = start; i <= t.Count; i++)
+                {
+                    bool end = i == t.Count || (depth == 0 && (W(t[i], "LIMIT") || W(t[i], "UNION") || W(t[i], "FOR"))) || (O(t[i], ")") && depth == 0);
+                    if (i < t.Count && O(t[i], "(")) depth++;
+                    else if (i < t.Count && O(t[i], ")") && depth > 0) depth--;
+                    if (!end && !(depth == 0 && O(t[i], ","))) continue;
+                    var key = Enumerable.Range(start, i - start).Where(k => t[k].Kind != K.Space).ToList();
+                    int dir = key.Count > 1 && (W(t[key[key.Count - 1]], "ASC") || W(t[key[key.Count - 1]], "DESC")) ? key[key.Count - 1] : -1;
+                    if (dir >= 0) key.RemoveAt(key.Count - 1);
+                    var col = key.Select(k => t[k]).ToList();
+                    if (col.Count > 0 && IsColumn(col) && c.Schema.IsBoolean(col[col.Count - 1].Text, tables))
+                    {
+                        if (dir >= 0) t[dir] = new Tok(K.Word, W(t[dir], "DESC") ? "ASC" : "DESC");
+                        else { t.Insert(key[key.Count - 1] + 1, new Tok(K.Word, " DESC")); i++; }
+                    }
+                    if (end) break;
+                    start = i + 1;
+                }
             }
         }
 

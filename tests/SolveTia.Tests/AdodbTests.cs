@@ -199,6 +199,9 @@ namespace SolveTia.Tests
             rs.MoveNext();
             Assert.True(rs.EOF);
             rs.Close();
+            // Sorted as SQL Server's bit: false before true.
+            Assert.Equal("B", Scalar("SELECT TOP 1 [Code] FROM [Item] ORDER BY [Active], [Code]"));
+            Assert.Equal("A", Scalar("SELECT TOP 1 I.[Code] FROM [Item] I ORDER BY I.[Active] DESC, [Code]"));
             rs.Open("SELECT * FROM [Item] WHERE [Code] = 'B'", m_Conn, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic);
             Assert.True(rs.Fields["Active"].Value == 0);
             rs.Edit();
