@@ -7,24 +7,25 @@ namespace SolveTia.Models
     [Serializable]
     public class ChartOfAccountModel : BaseModel
     {
+        /// <summary>The stored COA.Category1099 codes: 0 not reported, then the 1099's boxes in the order the category list shows them.</summary>
         public enum Category1099Enum
         {
-            CropInsuranceProceeds,
-            ExcessGoldenParachutePayments,
-            FederalIncomeTaxWithheld,
-            FishingBoatProceeds,
-            ForeignTaxPaid,
-            GrossProceedsPaidToAnAttorney,
-            MedicalAndHealthCarePayments,
-            None,
-            NonemployeeCompensation,
-            OtherIncome,
-            PayerMadeDirectSales,
-            Rents,
-            Royalties,
-            Section409ADeferrals,
-            Section409AIncome,
-            SubstitutePaymentsInLieuOfDividendsOrInterest
+            None = 0,
+            Rents = 1,
+            Royalties = 2,
+            OtherIncome = 3,
+            FederalIncomeTaxWithheld = 4,
+            FishingBoatProceeds = 5,
+            MedicalAndHealthCarePayments = 6,
+            NonemployeeCompensation = 7,
+            SubstitutePaymentsInLieuOfDividendsOrInterest = 8,
+            PayerMadeDirectSales = 9,
+            CropInsuranceProceeds = 10,
+            ForeignTaxPaid = 11,
+            ExcessGoldenParachutePayments = 12,
+            GrossProceedsPaidToAnAttorney = 13,
+            Section409ADeferrals = 14,
+            Section409AIncome = 15
         }
 
         /// <summary>
