@@ -7,8 +7,15 @@ Imports Microsoft.Win32
 ''' or sample company is this machine's database server (NetworkUtils' default).
 ''' </summary>
 Public Module modMain
+    ''' <summary>The main window: report previews hand their links to its DrillDown.</summary>
+    Public g_MDIDrillDown As frmMDI
+    Public g_PublicVars As New PublicVars
     ''' <summary>Why the last company could not be opened ("" when the user cancelled).</summary>
     Public LastError As String = ""
+
+    Public Class PublicVars
+        Public PreviewInstances As Integer = 0
+    End Class
 
     <STAThread()>
     Public Sub Main()
