@@ -18,7 +18,7 @@ Public Class StartTests
         Dim szLast As String = Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", "Database", "")
         Try
             Dim co As ObnoFen.WelnoRix = ObnoFen.modMain.OpenSampleCompany(TestDatabase)
-            Assert.NotNull(co)
+            Assert.True(co IsNot Nothing, ObnoFen.modMain.LastError)
             Assert.Equal("ADMIN", co.User)
             Assert.Equal(TestDatabase, Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", "Database", ""))
 
