@@ -17,6 +17,8 @@ Public Class frmMDI
     Private m_QB As QBInterface
     Private m_PT As PeachtreeInt
     Private WithEvents m_Dashboard As DashboardForm
+    Private m_Map As MapPointForm
+    Private m_CallerID As CallerID
     Private m_Jobs As New Dictionary(Of String, Job)(StringComparer.OrdinalIgnoreCase)
 
     Private Class Job
@@ -65,17 +67,17 @@ Public Class frmMDI
         J("A6", "File", "Configure Activities Toolbar", "", Nothing)
         J("A7", "System", "System Setup", "System Setup", Nothing)
         J("A8", "System", "Users and Security", "", Nothing)
-        J("A9", "System", "Account Manager Password", "", Nothing)
+        J("A9", "System", "Account Manager Password", "", Sub() Call New AccountManagerPassword With {.PropertiesObj = m_Props}.Show())
         J("A10", "Help", "About", "", Nothing)
-        J("A11", "Help", "Check for Updates", "Download Updates", Nothing)
-        J("A12", "System", "Back Up Company", "", Nothing)
+        J("A11", "Help", "Check for Updates", "Download Updates", Sub() CheckForUpdates())
+        J("A12", "System", "Back Up Company", "", Sub() Call New BackupSchedule With {.ConnectionObject = Conn, .Server = m_Company.Server, .Database = m_Company.Database}.ShowForm())
         J("A13", "System", "View Database Tables", "", Sub() ShowChild(New frmViewDatabaseTables With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props)))
         J("A14", "System", "Next Invoice Number", "", Sub() Call New NextNumber().ShowForm(Conn, "Next Invoice Number", "Invoice", 8))
         J("A15", "System", "Monthly Maintenance", "", Nothing)
         J("A16", "Help", "Enter License", "", Sub() EnterLicense(Conn, m_Lic))
         J("B1", "Lists", "Customer Codes", "Enter Sort Codes", Nothing)
-        J("B2", "Lists", "Zip Codes", "", Nothing)
-        J("B3", "Lists", "Custom Fields", "Define Custom Customer Fields", Nothing)
+        J("B2", "Lists", "Import Zip Codes", "", Sub() ImportZipCodes())
+        J("B3", "Lists", "Custom Customer Fields", "Define Custom Customer Fields", Sub() Call New CustomDefine With {.ConnectionObject = Conn, .TableName = "Customer"}.ShowForm())
         J("B4", "Lists", "Dispatch Codes", "Enter Dispatch Types", Nothing)
         J("B5", "Lists", "Dispatch Boards", "", Nothing)
         J("B6", "Lists", "Inventory Codes", "", Nothing)
@@ -88,29 +90,29 @@ Public Class frmMDI
         J("B13", "Lists", "Employees", "Enter Employees", Nothing)
         J("B14", "Lists", "Payroll Codes", "", Nothing)
         J("C1", "Customers", "Customer Entry", "Enter Customers", Nothing)
-        J("C2", "Customers", "Search Customers", "", Nothing)
+        J("C2", "Customers", "Search Customers", "", Sub() PickCustomer())
         J("C3", "Customers", "Merge Customers", "Merge Customer", Nothing)
         J("C4", "Customers", "Customer Work Space", "", Nothing)
         J("C5", "Customers", "Customer History", "", Nothing)
-        J("C6", "Customers", "Transfer History", "", Nothing)
+        J("C6", "Customers", "Transfer History", "", Sub() Dialog(New HistoryTransfer, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
         J("C7", "Customers", "Customer Equipment", "", Nothing)
-        J("C8", "Customers", "Attached Documents", "Attach Documents", Nothing)
-        J("C9", "Customers", "Caller ID", "", Nothing)
-        J("C10", "Customers", "Customer Portal Accounts", "", Nothing)
-        J("C11", "Customers", "Prospects", "", Nothing)
+        J("C8", "Customers", "Attached Documents", "Attach Documents", Sub() CustomerDocuments(PickCustomer()))
+        J("C9", "Customers", "Caller ID", "", Sub() StartCallerID())
+        J("C10", "Customers", "Customer Portal Settings", "", Sub() Call New FormSetupFrontOffice With {.PropertiesObject = m_Props}.Show())
+        J("C11", "Customers", "Prospects", "", Sub() Info("Prospects are kept by ProspectRecord; their list screen is not part of this program."))
         J("C12", "Customers", "Lead Generation Mailing", "", Nothing)
         J("C13", "Customers", "Warranty Work Orders", "", Nothing)
         J("D1", "Dispatch", "Dispatch Entry", "Dispatch Entry", Nothing)
         J("D2", "Dispatch", "Dispatch Schedule", "", Nothing)
         J("D3", "Dispatch", "Dispatch Board", "Electronic Dispatch Board", Nothing)
         J("D4", "Dispatch", "Update Dispatch Status", "", Nothing)
-        J("D5", "Dispatch", "Mobile Messages", "", Sub() ShowDialogOf(New EDBViewMsg, Sub(f) f.SetConnectionObject(Conn)))
-        J("D6", "Dispatch", "Map", "", Nothing)
+        J("D5", "Dispatch", "Mobile Messages", "", Sub() Dialog(New EDBViewMsg, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.ShowDialog()))
+        J("D6", "Dispatch", "Map", "Enable Maps", Sub() CType(LoadMapObject(), MapPointForm).ShowForm())
         J("D7", "Dispatch", "Optimize Route", "", Nothing)
         J("D8", "Dispatch", "Print Dispatch Tickets", "", Nothing)
         J("D9", "Dispatch", "Agreement Sub-Tasks", "", Nothing)
-        J("D10", "Dispatch", "Jobs", "", Nothing)
-        J("D11", "Dispatch", "Online Scheduling Sync", "", Nothing)
+        J("D10", "Dispatch", "Jobs", "", Sub() Info("Jobs are kept by JobRecord and closed by JobClose from the invoices and dispatches that name them."))
+        J("D11", "Dispatch", "Online Scheduling Sync", "", Sub() Info("FizzProcess sends customers and visits to the online scheduling service from dispatching."))
         J("E1", "Sales", "Sales Invoicing", "Sales Invoicing", Nothing)
         J("E2", "Sales", "Invoice Templates", "", Nothing)
         J("E3", "Sales", "Tender", "", Nothing)
@@ -123,71 +125,96 @@ Public Class frmMDI
         J("F1", "Agreements", "Service Agreements", "Enter Service Agreements", Nothing)
         J("F2", "Agreements", "Post Agreement Schedules", "", Nothing)
         J("F3", "Agreements", "Post Monthly Invoices", "Post Monthly Invoices", Nothing)
-        J("F4", "Agreements", "Agreement Reserve Back-load", "", Nothing)
-        J("F5", "Agreements", "Order Agreement Parts", "", Nothing)
-        J("G1", "Receivables", "Receive Payments", "Enter Payments", Nothing)
+        J("F4", "Agreements", "Agreement Reserve Back-load", "", Sub() Dialog(New AgreementReserveBackload With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
+        J("F5", "Agreements", "Order Agreement Parts", "", Sub() OrderParts(Function(f) f.OrderAgreementParts()))
+        J("G1", "Receivables", "Receive Payments", "Enter Payments", Sub() Child("Receive Payments", Function(h)
+                                                                                                     Dim w As New ReceivablesPayments With {.LogonName = LogonName, .LogonDate = LogonDate}
+                                                                                                     w.SetProperties(m_Props) : w.SetLicenseObject(m_Lic) : w.ShowForm() : w.SetParentWindow(h)
+                                                                                                     Return AddressOf w.ReSize
+                                                                                                 End Function))
         J("G2", "Receivables", "Make Deposit", "", Nothing)
-        J("G3", "Receivables", "Cancel Payment or Credit", "Cancel Payments/Credits", Nothing)
+        J("G3", "Receivables", "Cancel Payment or Credit", "Cancel Payments/Credits", Sub() CancelPayment(PickCustomer()))
         J("G4", "Receivables", "Print Statements", "", Nothing)
         J("G5", "Receivables", "Display Statement", "", Nothing)
         J("G6", "Receivables", "Collection Call", "", Nothing)
         J("G7", "Receivables", "Memorized Transactions", "", Nothing)
         J("H1", "Purchasing", "Purchase Orders and Bills", "Enter Bills", Nothing)
-        J("H2", "Purchasing", "Receive Items", "Receive Items", Nothing)
+        J("H2", "Purchasing", "Receive Items", "Receive Items", Sub() Child("Receive Items", Function(h)
+                                                                                             Dim w As New PurchaseOrderReceive With {.CurrentUser = LogonName, .LogonDate = LogonDate}
+                                                                                             w.SetConnection(Conn) : w.SetProperties(m_Props) : w.SetQuickBooksObject(m_QB) : w.SetPeachtreeObject(m_PT)
+                                                                                             w.ShowForm() : w.SetParentWindow(h)
+                                                                                             Return AddressOf w.ReSize
+                                                                                         End Function))
         J("H3", "Purchasing", "Print / E-mail Purchase Order", "", Nothing)
-        J("H4", "Purchasing", "Search Purchase Orders", "", Nothing)
-        J("H5", "Purchasing", "Order Parts", "", Nothing)
+        J("H4", "Purchasing", "Search Purchase Orders", "", Sub() Dialog(New PurchaseOrderSearch, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
+        J("H5", "Purchasing", "Order Parts", "", Sub() OrderParts(Function(f) f.AddReorderParts(Conn) >= 0))
         J("H6", "Purchasing", "Parts on Order", "", Nothing)
-        J("H7", "Purchasing", "Vendors", "", Nothing)
-        J("H8", "Purchasing", "Pay Bills", "", Nothing)
+        J("H7", "Purchasing", "Vendors", "", Sub() Info("Vendors are kept by VendorRecord; their entry screen is not part of this program."))
+        J("H8", "Purchasing", "Pay Bills", "", Sub() Dialog(New PayablesPayBills With {.CurrentUser = LogonName, .LogonDate = LogonDate, .PayToDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("I1", "Inventory", "Inventory Items", "", Nothing)
-        J("I2", "Inventory", "Adjust Inventory", "", Nothing)
-        J("I3", "Inventory", "Warehouse Transfer", "", Nothing)
-        J("I4", "Inventory", "Job Transfer", "", Nothing)
+        J("I2", "Inventory", "Adjust Inventory", "", Sub() Dialog(New InventoryAdjustment With {.LogonName = LogonName, .SelectedDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
+        J("I3", "Inventory", "Warehouse Transfer", "", Sub() Dialog(New InventoryWarehouseTransfer With {.SelectedDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
+        J("I4", "Inventory", "Job Transfer", "", Sub() Dialog(New clsInventoryJobTransfer, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
         J("I5", "Inventory", "Quantities by Warehouse", "", Nothing)
         J("I6", "Inventory", "Serial Numbers", "", Nothing)
-        J("I7", "Inventory", "Import Flat Rate Price Book", "", Nothing)
+        J("I7", "Inventory", "Import Flat Rate Price Book", "", Sub() Dialog(New ImportCallahanRoachFRP With {.LogonName = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("I8", "Inventory", "Item Labels", "", Nothing)
-        J("I9", "Inventory", "Export to Mobile Devices", "", Nothing)
+        J("I9", "Inventory", "Export to Mobile Devices", "", Sub() Dialog(New ExportMobileInventory, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
         J("I10", "Inventory", "Import Text Files", "", Nothing)
         J("J1", "Ledger", "Account Register", "View Account Register", Nothing)
-        J("J2", "Ledger", "General Journal", "", Nothing)
+        J("J2", "Ledger", "General Journal", "", Sub() Child("General Journal", Function(h)
+                                                                                  Dim w As New LedgerJournalView With {.CurrentUser = LogonName, .LogonDate = LogonDate}
+                                                                                  w.SetConnectionObject(Conn) : w.SetProperties(m_Props) : w.SetParentWindow(h) : w.ShowForm()
+                                                                                  Return AddressOf w.ReSize
+                                                                              End Function))
         J("J3", "Ledger", "Journal Entry", "Enter Journal Transactions", Nothing)
         J("J4", "Ledger", "Print Checks", "Print Checks", Nothing)
-        J("J5", "Ledger", "Reconcile Account", "Reconcile Account", Nothing)
+        J("J5", "Ledger", "Reconcile Account", "Reconcile Account", Sub() Dialog(New LedgerReconcile With {.CurrentUser = LogonName, .StatementDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("J6", "Ledger", "Open Accounting Period", "Select Open Accounting Period", Sub() Call New LedgerOpenPeriod().ShowDialog(Conn, m_Props, LogonName))
-        J("J7", "Ledger", "Close Fiscal Year", "Close Fiscal Year", Nothing)
-        J("J8", "Ledger", "Budgets", "Enter Budgets", Nothing)
-        J("J9", "Ledger", "Pay Sales Tax", "Pay Tax", Nothing)
-        J("J10", "Ledger", "Cash Flow Accounts", "", Nothing)
+        J("J7", "Ledger", "Close Fiscal Year", "Close Fiscal Year", Sub() Call New LedgerCloseFiscalYear().ShowDialog(Conn, m_Props, LogonName))
+        J("J8", "Ledger", "Budgets", "Enter Budgets", Sub() Call New LedgerBudget().ShowDialog(Conn, LogonName))
+        J("J9", "Ledger", "Pay Sales Tax", "Pay Tax", Sub() Dialog(New LedgerPaySalesTax With {.CurrentUser = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
+        J("J10", "Ledger", "Cash Flow Accounts", "", Sub() Info("The cash-flow accounts (CashFlowAccounts) are set in the cash-flow report."))
         J("K1", "Payroll", "Time Entry", "Time Entry", Nothing)
-        J("K2", "Payroll", "Time Entry from Dispatches", "Time Entry", Nothing)
-        J("K3", "Payroll", "Timesheets", "Time Sheets", Nothing)
+        J("K2", "Payroll", "Time Entry from Dispatches", "Time Entry", Sub() Dialog(New PayrollTimeEntryFlow With {.StartDate = LogonDate.AddDays(-6), .EndDate = LogonDate}, Sub(f) f.SetConnection(Conn, LogonName), Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
+        J("K3", "Payroll", "Timesheets", "Time Sheets", Sub() Call New PayrollTimesheetForm().ShowDialog(Conn, m_Props, LogonName))
         J("K4", "Payroll", "Process Payroll", "View Payroll Transactions", Nothing)
         J("K5", "Payroll", "Print Pay Stubs", "Print Payroll Check Stubs", Nothing)
-        J("K6", "Payroll", "Direct Deposit Files", "", Nothing)
-        J("K7", "Payroll", "W-2 Electronic Filing", "", Nothing)
+        J("K6", "Payroll", "Direct Deposit Files", "", Sub() Info("Direct-deposit (ACH and prenote) files are written by payroll processing."))
+        J("K7", "Payroll", "W-2 Electronic Filing", "", Sub() Info("The W-2 electronic filing file is written from the payroll year's records."))
         J("K8", "Payroll", "Print 1099 Forms", "", Nothing)
-        J("K9", "Payroll", "Download Tax Formulas", "", Nothing)
+        J("K9", "Payroll", "Download Tax Formulas", "", Sub() Info("Download: " & New PayrollDownloadFormulas With {.ConnectionObject = Conn}.DownloadFormulas().ToString))
         J("K10", "Payroll", "Payroll Items to Accounting", "", Nothing)
-        J("L1", "Posting", "Post to QuickBooks", "", Nothing)
-        J("L2", "Posting", "Add QuickBooks Account", "", Sub() ShowDialogOf(New QBWizAddQBAcct, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
-        J("L3", "Posting", "Post to Peachtree", "", Nothing)
+        J("L1", "Posting", "Post to QuickBooks", "", Sub() Dialog(New frmQuickBooksPost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.ShowDialog()))
+        J("L2", "Posting", "Add QuickBooks Account", "", Sub() Dialog(New QBWizAddQBAcct, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
+        J("L3", "Posting", "Post to Peachtree", "", Sub() Dialog(New frmPeachtreePost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.InitializeForm(), Sub(f) f.ShowDialog()))
         J("L4", "Posting", "Integration Log", "", Nothing)
         J("M1", "Reports", "Saved Report Filters", "", Nothing)
-        J("M2", "Reports", "Financial Statements", "", Nothing)
-        J("M3", "Reports", "Sales Report", "", Nothing)
-        J("M4", "Reports", "Receivables Aging", "", Nothing)
-        J("M5", "Reports", "Technician Hours", "", Nothing)
-        J("M6", "Reports", "Customer List", "", Nothing)
-        J("N1", "Documents", "Word Processor", "", Nothing)
-        J("N2", "Documents", "Word Processor Templates", "Manage Customer Word Proc Templates", Nothing)
-        J("N3", "Documents", "Send E-mail", "", Nothing)
-        J("N4", "Documents", "Browse Pictures", "", Sub() Child("Browse Pictures", New ImageBrowse, Sub(w, h) w.SetParentWindow(h), Sub(w) w.SizeToParent(), Sub(w) w.ShowForm()))
-        J("N5", "Documents", "Select Picture", "", Nothing)
-        J("N6", "Documents", "Edit Picture", "", Sub() Child("Edit Picture", New ImageControl, Sub(w, h) w.SetParentWindow(h), Sub(w) w.ReSize(), Sub(w) w.ShowForm()))
+        J("M2", "Reports", "Balance Sheet", "", Sub() Report(New ReportBalanceSheet))
+        J("M3", "Reports", "Sales Report", "", Sub() Report(New ReportSales With {.ReportType = ReportSales.eSalesReportType.eSalesReportNormal}))
+        J("M4", "Reports", "Receivables Aging", "", Sub() Report(New ReportRecAging))
+        J("M5", "Reports", "Technician Hours", "", Sub() Report(New ReportTechHours))
+        J("M6", "Reports", "Customer List", "", Sub() Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.CustomerList}))
+        J("N1", "Documents", "Word Processor", "", Sub() Child("Word Processor", Function(h)
+                                                                                    Dim w As New WordProcessor With {.CurrentUser = LogonName}
+                                                                                    w.SetConnection(Conn) : w.SetProperties(m_Props) : w.Initialize(h)
+                                                                                    Return AddressOf w.SizeToParent
+                                                                                End Function))
+        J("N2", "Documents", "Word Processor Templates", "Manage Customer Word Proc Templates", Sub() Call New WPTemplates With {.ConnectionObject = Conn}.ShowTemplatesDialog())
+        J("N3", "Documents", "Send E-mail", "", Sub() Dialog(New EmailSend With {.LogonName = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
+        J("N4", "Documents", "Browse Pictures", "", Sub() Child("Browse Pictures", Function(h)
+                                                                                      Dim w As New ImageBrowse
+                                                                                      w.SetParentWindow(h) : w.ShowForm()
+                                                                                      Return AddressOf w.SizeToParent
+                                                                                  End Function))
+        J("N5", "Documents", "Select Picture", "", Sub() Dialog(New ImageSelect, Sub(f) f.SetProperties(m_Props), Sub(f) f.Init(""), Sub(f) f.ShowDialog()))
+        J("N6", "Documents", "Edit Picture", "", Sub() Child("Edit Picture", Function(h)
+                                                                                Dim w As New ImageControl
+                                                                                w.SetParentWindow(h) : w.ShowForm()
+                                                                                Return AddressOf w.ReSize
+                                                                            End Function))
         J("O1", "", "Remote Record Requests", "", Nothing)
-        J("O2", "", "Mobile Client Classes", "", Nothing)
+        J("O2", "", "Mobile Client Classes", "", Sub() Info("The mobile client uses these classes itself."))
         ' Commands the dashboard and the report links ask for.
         J("ID_OpenCompany", "", "Open Company", "", Sub() RunCommand("A1"))
         J("ID_NewCompany", "", "New Company", "", Sub() RunCommand("A2"))
@@ -197,13 +224,13 @@ Public Class frmMDI
         J("ID_Backupyourdata", "", "Back Up Company", "", Sub() RunCommand("A12"))
         J("ID_SystemSetup", "", "System Setup", "", Sub() RunCommand("A7"))
         J("ID_SalesReport", "", "Sales Report", "", Sub() RunCommand("M3"))
-        J("ID_SalesDepartmentalSummary", "", "Departmental Sales Summary", "", Nothing)
+        J("ID_SalesDepartmentalSummary", "", "Departmental Sales Summary", "", Sub() Report(New ReportSales With {.ReportType = ReportSales.eSalesReportType.eSalesReportDeptSum}))
         J("ID_AgingReport", "", "Receivables Aging", "", Sub() RunCommand("M4"))
         J("ID_CustomerListReport", "", "Customer List", "", Sub() RunCommand("M6"))
-        J("ID_VendorListReport", "", "Vendor List", "", Nothing)
-        J("ID_APAgingDetail", "", "Payables Aging Detail", "", Nothing)
-        J("ID_ServiceAgreementReport", "", "Service Agreement Report", "", Nothing)
-        J("Manage dESCO Account", "", "Manage Account", "", Nothing)
+        J("ID_VendorListReport", "", "Vendor List", "", Sub() Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.VendorList}))
+        J("ID_APAgingDetail", "", "Payables Aging Detail", "", Sub() Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.APAgingDetail}))
+        J("ID_ServiceAgreementReport", "", "Service Agreement Report", "", Sub() Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.ServiceAgreementReport}))
+        J("Manage dESCO Account", "", "Manage Account", "", Sub() Info("The vendor-account screens (008_ValvaRio) are WPF windows, which don't run under Mono."))
     End Sub
 
     Private Sub J(ByVal szID As String, ByVal szGroup As String, ByVal szCaption As String, ByVal szPrivilege As String, ByVal Run As Action)
@@ -396,22 +423,110 @@ Public Class frmMDI
         frm.Show()
     End Sub
 
-    ''' <summary>Sets up a job's dialog class and shows it (ShowDialog unless another call is named).</summary>
-    Private Sub ShowDialogOf(Of T)(ByVal obj As T, ByVal Setup As Action(Of T), Optional ByVal Show As Action(Of T) = Nothing)
-        Setup(obj)
-        If Show Is Nothing Then CallByName(obj, "ShowDialog", CallType.Method) Else Show(obj)
+    ''' <summary>Creates a job's dialog class and makes its calls in order, the last one showing it.</summary>
+    Private Sub Dialog(Of T)(ByVal obj As T, ByVal ParamArray Calls() As Action(Of T))
+        For Each c As Action(Of T) In Calls
+            c(obj)
+        Next
     End Sub
 
     ''' <summary>
     ''' A job whose window is parented into a host window: the host is a window of the main
-    ''' window; the job is told to size itself whenever the host's size changes.
+    ''' window; Show parents the job into it and returns what sizes the job to it, run whenever the
+    ''' host's size changes. The host closes with the job's window.
     ''' </summary>
-    Private Sub Child(Of T)(ByVal szCaption As String, ByVal obj As T, ByVal SetParentWindow As Action(Of T, IntPtr), ByVal ReSize As Action(Of T), ByVal Show As Action(Of T))
+    Private Sub Child(ByVal szCaption As String, ByVal Show As Func(Of IntPtr, Action))
         Dim host As New Form With {.Text = szCaption, .MdiParent = Me}
         host.Show()
-        SetParentWindow(obj, host.Handle)
-        AddHandler host.Resize, Sub() ReSize(obj)
-        Show(obj)
+        Dim ReSize As Action = Show(host.Handle)
+        ReSize()
+        AddHandler host.Resize, Sub() ReSize()
+        AddHandler host.ControlRemoved, Sub() If host.Controls.Count = 0 Then host.Close()
+    End Sub
+
+    Private Sub Report(Of T As ReportInterface)(ByVal objReport As T)
+        objReport.SetProperties(m_Props)
+        objReport.LogonName = LogonName
+        objReport.LogonDate = LogonDate
+        objReport.ShowForm()
+    End Sub
+
+    Private Sub Info(ByVal szText As String)
+        MsgBox(szText, MsgBoxStyle.Information)
+    End Sub
+
+    ''' <summary>The customer search; the customer chosen ("" when cancelled).</summary>
+    Private Function PickCustomer() As String
+        Dim objSearch As New CustSearch
+        If Not objSearch.Show(Conn, m_Props) Then Return ""
+        Return objSearch.CustomerNumber
+    End Function
+
+    Private Sub CustomerDocuments(ByVal szCustNo As String)
+        If szCustNo = "" Then Exit Sub
+        Child("Attached Documents - " & szCustNo, Function(h)
+                                                       Dim w As New AttachedDocuments With {.ConnectionObject = Conn, .PropertiesObject = m_Props, .User = LogonName,
+                                                           .Source = AttachedDocuments.AttachedSource.Customer, .CustNo = szCustNo,
+                                                           .CanAddDocuments = True, .CanOpenDocuments = True, .CanModifyDocuments = True,
+                                                           .CanEditDocuments = CheckPrivilege(Conn, LogonName, "Edit Attached Documents", True),
+                                                           .CanDeleteDocuments = CheckPrivilege(Conn, LogonName, "Delete Attached Documents", True)}
+                                                       w.SetParentWindow(h) : w.LoadDocuments() : w.ShowAttachedDocumentsWindow()
+                                                       Return AddressOf w.ReSize
+                                                   End Function)
+    End Sub
+
+    Private Sub CancelPayment(ByVal szCustNo As String)
+        If szCustNo = "" Then Exit Sub
+        Dim objCancel As New ReceivableCancel
+        objCancel.ExtLoad(szCustNo)
+        objCancel.ShowDialog(Conn, m_Props, LogonName, LogonDate.ToShortDateString)
+    End Sub
+
+    Private Sub OrderParts(ByVal AddParts As Func(Of PurchaseOrderFlow, Boolean))
+        Dim objFlow As New PurchaseOrderFlow
+        objFlow.Initialize(m_Props, LogonName, LogonDate, "", "", m_PT, m_QB)
+        If AddParts(objFlow) Then objFlow.ShowDialog()
+        objFlow.Dispose()
+    End Sub
+
+    ''' <summary>Caller ID (a licence feature): the line set in this workstation's settings, its pop-up window.</summary>
+    Private Sub StartCallerID()
+        If Not m_Lic.FeatureCallerID Then
+            Info("Caller ID is not part of this license.")
+            Exit Sub
+        End If
+        Dim lp As SolveTia.Models.PropertiesLocalUserModel = SolveTia.ESCBase.ESCBase.LocalProperties
+        m_CallerID = New CallerID With {.ShowForm = True}
+        If lp.CallerIDIPAddr <> "" Then
+            m_CallerID.IPAddress = lp.CallerIDIPAddr : m_CallerID.TCPIPPort = lp.CallerIDTCPPort
+        ElseIf lp.CallerIDTAPIDevice <> "" Then
+            m_CallerID.TAPIDevice = lp.CallerIDTAPIDevice
+        Else
+            m_CallerID.Port = lp.CallerIDComPort : m_CallerID.BaudRate = lp.CallerIDBaudRate
+        End If
+        If Not m_CallerID.Start() Then Info("Caller ID could not be started: " & m_CallerID.PortError)
+    End Sub
+
+    ''' <summary>Asks the update service for a newer version of the program and offers to install it.</summary>
+    Private Sub CheckForUpdates()
+        Dim objUpdate As New UpdateESC
+        Dim szVersion As String = Application.ProductVersion
+        If Not objUpdate.Initialize(m_Lic.Customer, szVersion) Then
+            Info(objUpdate.ErrorDescription)
+        ElseIf objUpdate.IsNewerVersion(szVersion, objUpdate.ESCVersion) Then
+            If MsgBox("Version " & objUpdate.ESCVersion & " is available. Download and apply it?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes AndAlso objUpdate.LaunchUpdater() Then RunCommand("ID_Exit")
+        Else
+            Info("This is the latest version.")
+        End If
+    End Sub
+
+    Private Sub ImportZipCodes()
+        Dim frm As New InputForm
+        frm.Setup("Import the zip codes of the state:", "")
+        If Not frm.Show() Then Exit Sub
+        Dim objImport As New ZipCodeImport With {.DisplayProgress = True}
+        objImport.SetConnection(Conn)
+        objImport.Import(frm.Text)
     End Sub
 #End Region
 
@@ -444,8 +559,13 @@ Public Class frmMDI
         rs.Close()
     End Sub
 
+    ''' <summary>The one map window that the dispatch screens share.</summary>
     Public Function LoadMapObject() As Object Implements IMDICommTarget.LoadMapObject
-        Return Nothing
+        If m_Map Is Nothing Then
+            m_Map = New MapPointForm
+            m_Map.SetProperties(m_Props)
+        End If
+        Return m_Map
     End Function
 #End Region
 End Class
