@@ -164,7 +164,7 @@ Public Class frmMDI
         J("J1", "Ledger", "Account Register", "View Account Register", Nothing)
         J("J2", "Ledger", "General Journal", "", Sub() Child("General Journal", Function(h)
                                                                                   Dim w As New LedgerJournalView With {.CurrentUser = LogonName, .LogonDate = LogonDate}
-                                                                                  w.SetConnectionObject(Conn) : w.SetProperties(m_Props) : w.SetParentWindow(h) : w.ShowForm()
+                                                                                  w.SetConnectionObject(Conn) : w.SetProperties(m_Props) : w.ShowForm() : w.SetParentWindow(h)
                                                                                   Return AddressOf w.ReSize
                                                                               End Function))
         J("J3", "Ledger", "Journal Entry", "Enter Journal Transactions", Nothing)
@@ -436,7 +436,7 @@ Public Class frmMDI
     ''' host's size changes. The host closes with the job's window.
     ''' </summary>
     Private Sub Child(ByVal szCaption As String, ByVal Show As Func(Of IntPtr, Action))
-        Dim host As New Form With {.Text = szCaption, .MdiParent = Me}
+        Dim host As New Form With {.Text = szCaption, .MdiParent = Me, .WindowState = FormWindowState.Maximized}
         host.Show()
         Dim ReSize As Action = Show(host.Handle)
         ReSize()

@@ -178,6 +178,7 @@ Module modAPI
 	Public Function SetParent(ByVal hWndChild As IntPtr, ByVal hWndNewParent As IntPtr) As Integer
 		Dim c As Control = Control.FromHandle(hWndChild)
 		Dim p As Control = Control.FromHandle(hWndNewParent)
+		If c Is Nothing OrElse p Is Nothing Then Return 0
 		If TypeOf c Is Form AndAlso TypeOf p Is MdiClient Then
 			CType(c, Form).MdiParent = p.FindForm() ' an MDI client holds only MDI children here
 			Return 1
