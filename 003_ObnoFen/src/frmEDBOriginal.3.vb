@@ -205,7 +205,7 @@ Partial Public Class frmEDBOriginal
                     .FillBillLocation()
                     .FillAgreementSubtasks()
                     ' The history field flags are combined by adding them.
-                    .FillHistory(ESCDispHistorydFields.eCoverageEnd + ESCDispHistorydFields.eIncludeBillCode)
+                    .FillHistory(8)
                     .FillTools()
                 End If
             End With
