@@ -531,12 +531,17 @@ Public Class frmMDI
 #End Region
 
 #Region "IMDICommTarget"
+    ''' <summary>The part search (parts only, or every item); the item chosen, Nothing when cancelled.</summary>
     Public Function InventorySearch(ByVal PartsOnly As Boolean) As SolveTia.Models.InventoryItemModel Implements IMDICommTarget.InventorySearch
-        Return Nothing
+        Dim box As New TextBox
+        Call New SearchSupport With {.ConnectionObject = Conn, .PropertiesObject = m_Props}.PartSearch("", If(PartsOnly, "[Type] = 'P'", ""), box)
+        If box.Text = "" Then Return Nothing
+        Return SolveTia.SQLControllers.InventoryController.LoadByPartName(box.Text)
     End Function
 
+    ''' <summary>A purchase order's lines with what was received and billed (the purchase order detail report).</summary>
     Public Sub PurchaseOrderHistory(ByVal PO As String) Implements IMDICommTarget.PurchaseOrderHistory
-        RunCommand("H4")
+        Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.PurchaseOrderDetail})
     End Sub
 
     Public Sub JournalList(ByVal Filters As String) Implements IMDICommTarget.JournalList
