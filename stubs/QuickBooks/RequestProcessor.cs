@@ -174,9 +174,51 @@ namespace QBXMLRP2Lib
                 if (parent != null) ret.Add(new XElement("Sublevel", full.Count(ch => ch == ':')));
                 foreach (XElement c in add.Elements().Where(c => c.Name != "Name")) ret.Add(AsRet(c));
             }
+            if (type == "Invoice" || type == "CreditMemo") AddSalesTax(ret);
             _company.Add(ret);
             changed = true;
             return Add(Status(rsName, rq, 0, null), new XElement(ret));
+        }
+
+        // The company's figures of a sale: its lines' subtotal and the tax on the lines whose sales
+        // tax code is taxable, at the header's sales tax item's rate (a group's: its items' rates added).
+        private void AddSalesTax(XElement ret)
+        {
+            decimal subtotal = 0, taxable = 0;
+            foreach (XElement line in ret.Elements().Where(e => e.Name.LocalName.EndsWith("LineRet")))
+            {
+                decimal amount = Dec(line.Element("Amount"));
+                subtotal += amount;
+                XElement code = Find("SalesTaxCode", line.Element("SalesTaxCodeRef"));
+                if (code != null && (string)code.Element("IsTaxable") == "true") taxable += amount;
+            }
+            decimal rate = Rate(ret.Element("ItemSalesTaxRef"));
+            ret.Add(new XElement("Subtotal", subtotal.ToString("0.00", CultureInfo.InvariantCulture)),
+                new XElement("SalesTaxPercentage", rate.ToString("0.#####", CultureInfo.InvariantCulture)),
+                new XElement("SalesTaxTotal", Math.Round(taxable * rate / 100, 2).ToString("0.00", CultureInfo.InvariantCulture)));
+        }
+
+        private static decimal Dec(XElement e)
+        {
+            decimal d;
+            return e != null && decimal.TryParse((string)e, NumberStyles.Any, CultureInfo.InvariantCulture, out d) ? d : 0;
+        }
+
+        // The stored list element a reference (ListID and/or FullName) names.
+        private XElement Find(string type, XElement reference)
+        {
+            if (reference == null) return null;
+            string id = (string)reference.Element("ListID"), name = (string)reference.Element("FullName");
+            return Stored(type).FirstOrDefault(r => id != null ? (string)r.Element("ListID") == id
+                : string.Equals((string)r.Element("FullName") ?? (string)r.Element("Name"), name, StringComparison.OrdinalIgnoreCase));
+        }
+
+        private decimal Rate(XElement reference)
+        {
+            XElement item = Find("ItemSalesTax", reference);
+            if (item != null) return Dec(item.Element("TaxRate"));
+            XElement group = Find("ItemSalesTaxGroup", reference);
+            return group == null ? 0 : group.Elements("ItemSalesTaxRef").Sum(r => Rate(r));
         }
 
         private XElement ModObject(XElement rq, string rsName, string type, ref bool changed)

@@ -66,13 +66,14 @@ Public Module UI
         tmr.Start()
     End Sub
 
-    ''' <summary>Answers OK to every message box shown from now on and keeps its title; Stop ends it.</summary>
+    ''' <summary>Answers OK to every message box shown from now on and keeps its title and text; Stop ends it.</summary>
     Public Function AnswerMessages(ByVal Seen As List(Of String)) As Timer
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                      If f.Visible AndAlso f.GetType().Name.Contains("MessageBox") Then
-                                         Seen.Add(f.Text)
+                                         Dim text As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                         Seen.Add(f.Text & ": " & If(text Is Nothing, "", CStr(text.GetValue(f))))
                                          f.DialogResult = DialogResult.OK
                                          f.Close()
                                      End If
@@ -81,6 +82,11 @@ Public Module UI
         tmr.Start()
         Return tmr
     End Function
+
+    ''' <summary>Activates a shown window as a window manager would (a bare X server has none to do it).</summary>
+    Public Sub Activate(ByVal f As Form)
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {EventArgs.Empty})
+    End Sub
 
     Public Function Ctl(Of T As Control)(ByVal Parent As Control, ByVal Name As String) As T
         Return CType(Parent.Controls.Find(Name, True)(0), T)
@@ -208,7 +214,7 @@ Public Class ListsTests
                                     End Sub)
         Assert.Equal(DialogResult.OK, frm.ShowDialog())
         answer.Stop()
-        Assert.Equal(New String() {"Done"}, messages.ToArray())
+        Assert.Equal(New String() {"Done: Restore is complete"}, messages.ToArray())
 
         Assert.True(target.OpenDatabase(), target.ErrorDescription)
         Dim rs As New SolveTia.Recordset
@@ -262,7 +268,90 @@ Public Class ListsTests
         wp.ShowDialog(letter)
         answer.Stop()
         ' Closing the filled letter asks whether to save it.
-        Assert.Equal(New String() {"Close"}, messages.ToArray())
+        Assert.Equal(New String() {"Close: Do you wish to save your changes?"}, messages.ToArray())
         Assert.StartsWith("Dear Mark Johnson," & vbLf & "Thank you", text)
+    End Sub
+    <Fact>
+    Public Sub InvoicesPostedToQuickBooksAreRecorded()
+        Dim acct As SolveTia.ESCPropertiesBase.eProperties = SolveTia.ESCPropertiesBase.eProperties.propAcctPackageInt
+        Dim saved As String = m_Co.Props.Value(acct)
+        m_Co.Props.set_ValueStr(acct, "4")
+        Try
+            ' The QuickBooks company as its user keeps it: the chart of accounts and the taxable sales tax code.
+            Dim xml As New ObnoFen.QBXML
+            xml.SetProperties(m_Co.Props)
+            Dim rp As New QBXMLRP2Lib.RequestProcessor
+            rp.OpenConnection("", "setup")
+            Dim ticket As String = rp.BeginSession(SolveTia.ESCBase.ESCBase.LocalProperties.QuickBooksPath, 1)
+            Dim coa As New SolveTia.Recordset
+            coa.Open("SELECT [Desc] FROM COA", m_Co.Conn)
+            Do While Not coa.EOF
+                rp.ProcessRequest(ticket, xml.HeaderFooter(xml.AccountAdd("1", CStr(coa.Fields("Desc").Value), "", "", "Income", "", "", "", "", 0, "")))
+                coa.MoveNext()
+            Loop
+            coa.Close()
+            rp.ProcessRequest(ticket, xml.HeaderFooter(xml.SalesTaxCodeAdd("1", "Tax", True, True, "Taxable")))
+            rp.EndSession(ticket)
+            rp.CloseConnection()
+
+            ' The company's side: the tax agency as the vendor of its tax lines.
+            Dim agency As ObnoFen.VendorRecord = ObnoFen.VendorRecord.Create(m_Co.Conn)
+            agency.Clear()
+            agency.Vendor = "900"
+            agency.Company = "State Comptroller"
+            Assert.True(agency.Save())
+            For Each code As String In New String() {"TX", "CO7"}
+                Dim tax As New ObnoFen.TaxCode
+                tax.SetConnection(m_Co.Conn)
+                If Not tax.Load(code) Then Continue For
+                For i As Integer = 0 To tax.Items.Count - 1
+                    If tax.Items(i).Rate <> 0 Then
+                        tax.Items(i).Vendor = "900"
+                        tax.Items(i).Name = code & " tax " & (i + 1)
+                    End If
+                Next
+                Assert.True(tax.Save(), tax.ErrorMessage)
+            Next
+
+            ' The main window's QuickBooks session, as it makes it.
+            Dim qb As New ObnoFen.QBInterface
+            qb.SetProperties(m_Co.Props)
+            Dim frm As New ObnoFen.frmQuickBooksPost
+            frm.SetProperties(m_Co.Props)
+            frm.SetQuickbooksObject(qb)
+            frm.LogonName = "ADMIN"
+            frm.LogonDate = Today
+            frm.InitializeForm()
+            Dim messages As New List(Of String)
+            Dim answer As Timer = AnswerMessages(messages)
+            WhenShown("frmQuickBooksPost", Sub(f)
+                                               Ctl(Of TextBox)(f, "txtFinPeriod").Text = ""
+                                               Ctl(Of TextBox)(f, "txtFromInvoice").Text = "0001001"
+                                               Ctl(Of TextBox)(f, "txtToInvoice").Text = "0001001"
+                                               WhenShown("frmQuickBooksPostProgress", AddressOf Activate)
+                                               Click(f, "cmdOK")
+                                           End Sub)
+            frm.ShowDialog()
+            answer.Stop()
+            Assert.True(messages.Count = 0, String.Join(" | ", messages))
+
+            Dim rs As New SolveTia.Recordset
+            rs.Open("SELECT Post, TxnID FROM Sales WHERE Invoice = '0001001'", m_Co.Conn)
+            Assert.Equal("P", CStr(rs.Fields("Post").Value))
+            Dim txn As String = CStr(rs.Fields("TxnID").Value)
+            rs.Close()
+            ' The invoice and the journal entry of the part's cost, as posted.
+            Assert.Matches("^Invoice:[0-9A-F]+-\d+;JournalEntry:[0-9A-F]+-\d+;$", txn)
+            rs.Open("SELECT ListID FROM Customer WHERE CustNo = '0000001'", m_Co.Conn)
+            Dim customerID As String = CStr(rs.Fields("ListID").Value)
+            rs.Close()
+            Dim company As XElement = XElement.Load(SolveTia.ESCBase.ESCBase.LocalProperties.QuickBooksPath & ".xml")
+            Dim invoice As XElement = company.Elements("InvoiceRet").Single(Function(i) txn.Contains(CStr(i.Element("TxnID"))))
+            Assert.Equal("0001001", CStr(invoice.Element("RefNumber")))
+            Assert.Equal(customerID, CStr(invoice.Element("CustomerRef").Element("ListID")))
+            Assert.Equal("3.71", CStr(invoice.Element("SalesTaxTotal")))
+        Finally
+            m_Co.Props.set_ValueStr(acct, saved)
+        End Try
     End Sub
 End Class
