@@ -15,7 +15,7 @@ Partial Public Class SalesRecord
     Private m_Mode As SalesRecordStateEnum
 
     Private m_Properties As ESCProperties
-    Private m_OriginInv As List(Of SalesLedRecord)
+    Private m_OriginInv As New List(Of SalesLedRecord)
     Private m_DisableLoadEquipment As Boolean
     Private m_OriginType As String
     Private m_OriginPeriod As String

@@ -12,7 +12,25 @@ Partial Public Class SalesRecord
     Public Overrides Sub SetPropertiesObject(ByVal PropObj As Object)
         MyBase.SetPropertiesObject(PropObj)
         m_Properties = CType(PropObj, ESCProperties)
+        AppliedCredits = New RecRecordPayments
+        AppliedCredits.SetProperties(m_Properties)
     End Sub
+
+    ''' <summary>
+    ''' The customer's fields, and the open credits that can be applied to the sale.
+    ''' </summary>
+    Public Shadows Sub FillCustomerFields()
+        MyBase.FillCustomerFields()
+        FillAppliedCredits()
+    End Sub
+
+    Public Overrides Function Load() As Boolean
+        If Not MyBase.Load() Then Return False
+        ' The lines as loaded: saving tells of equipment posted by a line since removed.
+        m_OriginInv = New List(Of SalesLedRecord)(Items)
+        FillAppliedCredits()
+        Return True
+    End Function
 
     ''' <summary>
     ''' A line of the invoice by its position; the invoicing screens read the invoice's lines this way.

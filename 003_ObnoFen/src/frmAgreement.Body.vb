@@ -376,7 +376,7 @@ Partial Public Class frmAgreement
             Dim szNotes As String = .Notes
             .Dispose()
             Dim szProduct As String = ""
-            Dim rs As SolveTia.Recordset = ParamOpen(m_Prop.ConnectionObject, LockTypeEnum.adLockReadOnly, "SELECT [Part] FROM [Inven] WHERE [SalesType] = 'Agreement' ORDER BY [Part]")
+            Dim rs As SolveTia.Recordset = ParamOpen(m_Prop.ConnectionObject, LockTypeEnum.adLockReadOnly, "SELECT [Part] FROM [Inven] WHERE [SalesType] = 'A' ORDER BY [Part]")
             If Not rs.EOF Then szProduct = rs.Fields("Part").Value & ""
             rs.Close()
             Dim dblAmount As Double = Math.Round(m_Agreement.ContractAmount / m_Agreement.ContractPeriod / Periods, 2)
@@ -784,7 +784,8 @@ Partial Public Class frmAgreement
 
     Private Sub FieldChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkActive.CheckedChanged, dteBeginInv.ValueChanged, dteContractDate.ValueChanged,
             dteExpireDate.ValueChanged, dteLastInvoiced.ValueChanged, dteLastPaid.ValueChanged, dteLastServiced.ValueChanged, dteRenewDate.ValueChanged, tbType.TextChanged,
-            tbNotes.TextChanged, tbUsageLabel.TextChanged, tbUsageLabel2.TextChanged
+            tbNotes.TextChanged, tbUsageLabel.TextChanged, tbUsageLabel2.TextChanged, tbContractAmt.TextChanged, tbEstMarkup.TextChanged, tbOpenBal.TextChanged,
+            tbOpenBal2.TextChanged, tbUnitOverage.TextChanged, tbUnitOverage2.TextChanged, tbUsage.TextChanged, tbUsage2.TextChanged, tbJob.TextChanged
         Changed()
     End Sub
 
@@ -792,13 +793,9 @@ Partial Public Class frmAgreement
         Changed()
     End Sub
 
-    Private Sub AmountValidating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles tbContractAmt.Validating, tbEstMarkup.Validating, tbOpenBal.Validating,
-            tbOpenBal2.Validating, tbUnitOverage.Validating, tbUnitOverage2.Validating, tbUsage.Validating, tbUsage2.Validating, tbJob.Validating
-        Changed()
-        If sender Is tbContractAmt Then
-            m_Agreement.ContractAmount = tbContractAmt.Value
-            RefreshEstimateGrid()
-        End If
+    Private Sub tbContractAmt_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles tbContractAmt.Validating
+        m_Agreement.ContractAmount = tbContractAmt.Value
+        RefreshEstimateGrid()
     End Sub
 
     Private Sub frmAgreement_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing

@@ -59,6 +59,7 @@
         Me.txtZip.Width = 80
         Me.cbPayMethod.Width = 150
         Me.txtAmount.Width = 100
+        Me.txtAmount.Digits = 2
         Me.ctlChargeRecur.Location = New System.Drawing.Point(440, 12)
         Me.ctlChargeRecur.Name = "ctlChargeRecur"
         Me.ctlChargeRecur.Size = New System.Drawing.Size(522, 158)

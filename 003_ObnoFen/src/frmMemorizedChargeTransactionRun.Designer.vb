@@ -35,6 +35,7 @@
         Me.lblAmount.Size = New System.Drawing.Size(80, 18)
         Me.lblAmount.Text = "Amount"
         Me.txtAmount.Location = New System.Drawing.Point(100, 88)
+        Me.txtAmount.Digits = 2
         Me.txtAmount.Name = "txtAmount"
         Me.txtAmount.Size = New System.Drawing.Size(100, 20)
         Me.lblDate.Location = New System.Drawing.Point(12, 120)

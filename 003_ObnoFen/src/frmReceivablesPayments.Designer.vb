@@ -120,6 +120,7 @@
         Me.lblAmount.Size = New System.Drawing.Size(54, 18)
         Me.lblAmount.Text = "Amount"
         Me.txtAmount.Location = New System.Drawing.Point(262, 66)
+        Me.txtAmount.Digits = 2
         Me.txtAmount.Name = "txtAmount"
         Me.txtAmount.Size = New System.Drawing.Size(110, 20)
         Me.txtAmount.TabIndex = 4

@@ -29,6 +29,7 @@ Partial Public Class frmSalesInvoicing
         m_Prop = Prop
         tbCustomer.SetProperties(m_Prop)
         ctlBalances.SetProperties(m_Prop)
+        ctlBillAddress.SetConnection(m_Prop.ConnectionObject)
         For Each cb As ctlADOFillCombo In New ctlADOFillCombo() {cbForm, cbLocation, cbBillTo, cbSalesPerson, cbSortCode, cbTerms, cbPriceCode, cbAgreement, cbTaxCode, cbDepartment, cbClerk, cbStatus, cbReasonLost}
             cb.SetConnection(m_Prop.ConnectionObject)
         Next
@@ -663,7 +664,7 @@ Partial Public Class frmSalesInvoicing
             .Invoice = m_Invoice.Invoice
             .Dispatch = m_Invoice.Dispatch
             .Source = ctlAttachedDocuments.AttachedSource.Invoice
-            .Fill()
+            .LoadDocuments()
         End With
     End Sub
 
