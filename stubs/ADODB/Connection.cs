@@ -157,12 +157,14 @@ namespace ADODB
         internal List<Rowset> Query(string sql, List<MySqlParameter> args, out int affected)
         {
             var sets = new List<Rowset>();
-            using (var cmd = NewCommand(sql, args))
-            using (var rd = cmd.ExecuteReader())
-            {
-                do { if (rd.FieldCount > 0) sets.Add(Rowset.Read(rd)); } while (rd.NextResult());
-                affected = rd.RecordsAffected;
-            }
+            // One call at a time on a connection, as COM serialises calls from other threads.
+            lock (Db)
+                using (var cmd = NewCommand(sql, args))
+                using (var rd = cmd.ExecuteReader())
+                {
+                    do { if (rd.FieldCount > 0) sets.Add(Rowset.Read(rd)); } while (rd.NextResult());
+                    affected = rd.RecordsAffected;
+                }
             return sets;
         }
 

@@ -387,7 +387,7 @@ namespace ADODB
 
         int Exec(MySqlCommand cmd)
         {
-            try { return cmd.ExecuteNonQuery(); }
+            try { lock (cmd.Connection) return cmd.ExecuteNonQuery(); }
             catch (MySqlException ex) { throw Err.From(ex, conn); }
         }
 

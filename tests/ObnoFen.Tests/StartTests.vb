@@ -34,6 +34,11 @@ Public Class StartTests
                 Dim child As Form = Assert.Single(frm.MdiChildren, Function(f) TypeOf f Is ObnoFen.frmViewDatabaseTables)
                 Assert.True(child.Visible)
                 Assert.False(frm.RunCommand("no such command"))
+                ' The dashboard builds its panels on a 250 ms timer; let it fire before the window closes.
+                Dim tStart As Date = Now
+                Do While (Now - tStart).TotalMilliseconds < 500
+                    Application.DoEvents()
+                Loop
                 frm.Close()
             End Using
             Assert.False(co.Opened)
