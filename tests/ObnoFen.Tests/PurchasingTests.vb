@@ -23,8 +23,13 @@ Public Class PurchasingCompanyFixture
         Sample.XMLFilename = IO.Path.Combine(ObnoFen.modUtilsBase.EXEPath(), "ZentaVo.xml")
         If Not Sample.OpenSampleDatabase() Then Throw New Exception(Sample.ErrorDescription)
         Me.Conn.Execute("UPDATE [Inven] SET [Type] = 'I', [PartType] = 'Stock', [SalesType] = 'Material' WHERE [Part] IN ('FLTR-1625', 'CAP-355', 'TSTAT-P')")
-        Me.Conn.Execute("INSERT INTO [Vendor] ([Vendor], [Company], [FirstName], [VendorInactive]) VALUES ('V1', 'Filter Supply', '', 0)")
-        Me.Conn.Execute("INSERT INTO [VendorLocations] ([Vendor], [LocName], [ListID]) VALUES ('V1', 'Main office', 'V1-1')")
+        ' Vendor 100 as the vendor record saves it (with its one location).
+        Dim v As New ObnoFen.VendorRecord
+        v.SetConnection(Me.Conn)
+        v.Clear()
+        v.Vendor = "100"
+        v.Company = "Filter Supply"
+        If Not v.Save() Then Throw New Exception(v.ErrorDescription)
 
         Props = New SolveTia.ESCProperties With {.ConnectionObject = Me.Conn}
         Props.Load()
@@ -103,18 +108,32 @@ Public Class PurchasingTests
         Dim filters As Double = m_Co.OnHand("FLTR-1625", "MAIN")
         Dim caps As Double = m_Co.OnHand("CAP-355", "MAIN")
 
-        ' The order, as the purchase order form writes it.
-        Dim po As ObnoFen.IPurchaseOrder = New ObnoFen.PurchaseOrder
-        po.SetConnection(m_Co.Conn)
-        po.SetProperties(m_Co.Props)
-        po.AddTransaction(ObnoFen.IPurchaseOrder.TransType.ePurchaseOrder)
-        po.HeaderPO = "P-0001"
-        po.HeaderVendor = "V1"
-        po.HeaderVendorLoc = "V1-1"
-        po.HeaderDate = #3/15/2024#
-        po.AddLine("FLTR-1625", "Air filter", 10, 3.5, 35, 0, "", "", "", ItemID("FLTR-1625"), ObnoFen.IJournalEntry.CostTypeEnum.eTypeMaterial, "", ObnoFen.IPurchaseOrder.EntryType.eItem, "", "", "")
-        po.AddLine("CAP-355", "Capacitor", 5, 9, 45, 0, "", "", "", ItemID("CAP-355"), ObnoFen.IJournalEntry.CostTypeEnum.eTypeMaterial, "", ObnoFen.IPurchaseOrder.EntryType.eItem, "", "", "")
-        Assert.True(po.UpdateTransaction(), po.ErrorDescription)
+        ' The order, entered on the purchase order form as PurchaseOrderForm sets it up, and saved.
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        Dim ord As New ObnoFen.frmPurchaseOrder
+        ord.SetConnection(m_Co.Conn)
+        ord.CurrentUser = "ADMIN"
+        ord.LogonDate = #3/15/2024#
+        ord.SetProperties(m_Co.Props)
+        ord.TransMode = ObnoFen.IPurchaseOrder.TransType.ePurchaseOrder
+        ord.Show()
+        Application.DoEvents()
+        ord.cbVendor.Value = "100"
+        ord.cbVendorLoc.SelectedIndex = 0
+        EditCell(ord, ord.fgJournal, 1, "Item", "FLTR-1625")
+        EditCell(ord, ord.fgJournal, 1, "Units", 10)
+        EditCell(ord, ord.fgJournal, 1, "Price", 3.5)
+        EditCell(ord, ord.fgJournal, 2, "Item", "CAP-355")
+        EditCell(ord, ord.fgJournal, 2, "Units", 5)
+        EditCell(ord, ord.fgJournal, 2, "Price", 9)
+        Assert.Equal("80.00", ord.lblTotal.Text)
+        ord.ToolbarCommand("Save")
+        answer.Stop()
+        Assert.Empty(seen)
+        Dim poNumber As String = ord.LastSavedTransaction
+        Assert.NotEqual("", poNumber)
+        ord.Dispose()
 
         ' Received as PurchaseOrderReceive.EditTransaction sets its form up: receive all, save.
         Dim frm As New ObnoFen.frmPurchaseOrderReceive
@@ -122,7 +141,7 @@ Public Class PurchasingTests
         frm.SetProperties(m_Co.Props)
         frm.CurrentUser = "ADMIN"
         frm.LogonDate = #3/20/2024#
-        frm.EditTransaction("P-0001")
+        frm.EditTransaction(poNumber)
         frm.CloseOnSave = True
         frm.Show()
         Application.DoEvents()
@@ -136,7 +155,7 @@ Public Class PurchasingTests
         Dim stored As New ObnoFen.PurchaseOrder
         stored.SetConnection(m_Co.Conn)
         stored.SetProperties(m_Co.Props)
-        Assert.True(stored.EditTransaction("P-0001"))
+        Assert.True(stored.EditTransaction(poNumber))
         Assert.Equal(10.0, CDbl(stored.Value(ObnoFen.IPurchaseOrder.POFieldsEnum.eReceived, 0)))
         Assert.Equal("C", stored.HeaderStatus)
         frm.Dispose()
