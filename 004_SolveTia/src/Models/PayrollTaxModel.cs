@@ -6,24 +6,27 @@ namespace SolveTia.Models
     [Serializable]
     public class PayrollTaxModel : BaseModel
     {
+        /// <summary>The stored MaritalStatus codes: 0 single, 1 married.</summary>
         public enum PRMaritalStatus
         {
-            StatusMarried,
-            StatusSingle
+            StatusSingle = 0,
+            StatusMarried = 1
         }
 
+        /// <summary>The stored PRPayItem.TaxBase codes.</summary>
         public enum PRTaxBase
         {
-            AnnualIncome,
-            GrossPay
+            GrossPay = 0,
+            AnnualIncome = 1
         }
 
+        /// <summary>The stored PRPayItem.TaxMethod codes.</summary>
         public enum PRTaxMethod
         {
-            Formula,
-            Hours,
-            PercentGross,
-            Percentage
+            Percentage = 0,
+            Formula = 1,
+            Hours = 2,
+            PercentGross = 3
         }
 
         private string _AccountID;
