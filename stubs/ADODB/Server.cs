@@ -1,8 +1,8 @@
 // Stands in for ADODB (ActiveX Data Objects) and SQL Server: the SQL Server commands MariaDB has no
 // counterpart for, carried out against MariaDB: the system procedures the code asks (sp_who,
 // sp_who2, sp_databases, sp_helpdb, sp_helpdevice, xp_msver), the catalogue queries, EXEC of the
-// project's procedures, ALTER DATABASE, and BACKUP/RESTORE DATABASE as a dump to / load from the
-// file named.
+// project's procedures, ALTER DATABASE, BACKUP/RESTORE DATABASE as a dump to / load from the
+// file named, and DBCC CHECKDB as CHECK TABLE of each table (a repair option rebuilds the damaged ones).
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -49,6 +49,8 @@ namespace ADODB
                 Restore(c, m.Groups[1].Value, FilePath(m.Groups[2].Value), m.Groups[3].Success ? int.Parse(m.Groups[3].Value) : 1);
                 return new List<Rowset>();
             }
+            if ((m = Regex.Match(s, @"^DBCC\s+CHECKDB\s*\(\s*'?\[?([^'\]\s,)]+)\]?'?\s*(?:,\s*(\w+)\s*)?\)", I)).Success)
+                return new List<Rowset> { CheckDb(c, m.Groups[1].Value, m.Groups[2].Value) };
             // MariaDB has no single-user mode; the restore replaces the database whole.
             if (Regex.IsMatch(s, @"^ALTER\s+DATABASE\b", I)) return new List<Rowset>();
             // The procedures the code calls are carried out by Procedures; their T-SQL texts are not kept.
@@ -201,6 +203,36 @@ namespace ADODB
             if (v is DateTime d) return "'" + d.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) + "'";
             if (v is TimeSpan ts) return "'" + ts.ToString() + "'";
             return Convert.ToString(v, CultureInfo.InvariantCulture);
+        }
+
+        /// <summary>DBCC CHECKDB ... WITH TABLERESULTS: a message row per damaged table and the summary.</summary>
+        static Rowset CheckDb(Connection c, string db, string option)
+        {
+            var r = Rowset.Make("Error", typeof(int), "Level", typeof(int), "MessageText", typeof(string), "ObjectName", typeof(string));
+            bool repair = option.StartsWith("REPAIR", StringComparison.OrdinalIgnoreCase);
+            int errors = 0;
+            var tables = c.Query("SELECT TABLE_NAME FROM information_schema.TABLES WHERE TABLE_SCHEMA = @db AND TABLE_TYPE = 'BASE TABLE' ORDER BY TABLE_NAME",
+                new List<MySqlParameter> { new MySqlParameter("@db", db) }, out _)[0];
+            foreach (var t in tables.Rows)
+            {
+                string name = Convert.ToString(t[0]);
+                string q = "`" + db.Replace("`", "``") + "`.`" + name.Replace("`", "``") + "`";
+                bool bad = false;
+                foreach (var x in One(c, "CHECK TABLE " + q)[0].Rows)
+                    if (!(Convert.ToString(x[2]) == "status" && Convert.ToString(x[3]) == "OK") && Convert.ToString(x[2]) != "note")
+                    {
+                        bad = true;
+                        r.Add(8928, 16, Convert.ToString(x[3]), name);
+                    }
+                if (bad && repair)
+                {
+                    One(c, "ALTER TABLE " + q + " FORCE");
+                    r.Add(8954, 10, "The table was rebuilt.", name);
+                }
+                else if (bad) errors++;
+            }
+            r.Add(8989, 10, "CHECKDB found 0 allocation errors and " + errors + " consistency errors in database '" + db + "'.", db);
+            return r;
         }
 
         /// <summary>The backup sets of a file: name and date of each.</summary>
