@@ -78,6 +78,7 @@ Public Class frmCustomForms
             Case ICustomForms.CustomFormType.ePayroll : fms.CreateDefaultPayrollCheck(Design)
             Case ICustomForms.CustomFormType.eDeposit : fms.CreateDefaultDepositTicket(Design)
             Case ICustomForms.CustomFormType.eForm1099 : fms.CreateDefault1099(Design)
+            Case ICustomForms.CustomFormType.eDispatch : fms.CreateDefaultDispatch(Design)
         End Select
     End Sub
 
