@@ -95,32 +95,32 @@ Public Class frmMDI
         J("C4", "Customers", "Customer Work Space", "", Nothing)
         J("C5", "Customers", "Customer History", "", Nothing)
         J("C6", "Customers", "Transfer History", "", Sub() Dialog(New HistoryTransfer, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
-        J("C7", "Customers", "Customer Equipment", "", Nothing)
+        J("C7", "Customers", "Customer Equipment", "", Sub() ShowChild(New frmEquipmentEntry, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetDefaultCustomer(PickCustomer())))
         J("C8", "Customers", "Attached Documents", "Attach Documents", Sub() CustomerDocuments(PickCustomer()))
         J("C9", "Customers", "Caller ID", "", Sub() StartCallerID())
         J("C10", "Customers", "Customer Portal Settings", "", Sub() Call New FormSetupFrontOffice With {.PropertiesObject = m_Props}.Show())
         J("C11", "Customers", "Prospects", "", Sub() Info("Prospects are kept by ProspectRecord; their list screen is not part of this program."))
-        J("C12", "Customers", "Lead Generation Mailing", "", Nothing)
-        J("C13", "Customers", "Warranty Work Orders", "", Nothing)
+        J("C12", "Customers", "Lead Generation Mailing", "", Sub() Dialog(New LeadGenSend, Sub(f) f.Init(Conn, ILeadGenSend.FormTypeEnum.EmailAndMerge), Sub(f) f.ShowForm()))
+        J("C13", "Customers", "Warranty Work Orders", "", Sub() WarrantyWorkOrders())
         J("D1", "Dispatch", "Dispatch Entry", "Dispatch Entry", Nothing)
         J("D2", "Dispatch", "Dispatch Schedule", "", Nothing)
         J("D3", "Dispatch", "Dispatch Board", "Electronic Dispatch Board", Nothing)
         J("D4", "Dispatch", "Update Dispatch Status", "", Nothing)
         J("D5", "Dispatch", "Mobile Messages", "", Sub() Dialog(New EDBViewMsg, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.ShowDialog()))
         J("D6", "Dispatch", "Map", "Enable Maps", Sub() CType(LoadMapObject(), MapPointForm).ShowForm())
-        J("D7", "Dispatch", "Optimize Route", "", Nothing)
+        J("D7", "Dispatch", "Optimize Route", "", Sub() Info("The route assistant starts from a dispatch in Dispatch Entry (its job and address)."))
         J("D8", "Dispatch", "Print Dispatch Tickets", "", Nothing)
         J("D9", "Dispatch", "Agreement Sub-Tasks", "", Nothing)
         J("D10", "Dispatch", "Jobs", "", Sub() Info("Jobs are kept by JobRecord and closed by JobClose from the invoices and dispatches that name them."))
         J("D11", "Dispatch", "Online Scheduling Sync", "", Sub() Info("FizzProcess sends customers and visits to the online scheduling service from dispatching."))
         J("E1", "Sales", "Sales Invoicing", "Sales Invoicing", Nothing)
         J("E2", "Sales", "Invoice Templates", "", Nothing)
-        J("E3", "Sales", "Tender", "", Nothing)
+        J("E3", "Sales", "Tender", "", Sub() Info("The tender screen takes the payment of the invoice open in Sales Invoicing."))
         J("E4", "Sales", "Charge Credit Card", "", Nothing)
         J("E5", "Sales", "Cancel Card Payment", "", Nothing)
         J("E6", "Sales", "Print / E-mail Invoices", "", Nothing)
         J("E7", "Sales", "Import Mobile Invoices", "", Nothing)
-        J("E8", "Sales", "Design Printed Forms", "", Nothing)
+        J("E8", "Sales", "Design Printed Forms", "", Sub() Dialog(New CustomForms, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.SetLicense(m_Lic), Sub(f) f.ShowForm()))
         J("E9", "Sales", "Point of Sale Setup", "", Sub() Call New POSSetupForm().ShowForm(m_Props))
         J("F1", "Agreements", "Service Agreements", "Enter Service Agreements", Nothing)
         J("F2", "Agreements", "Post Agreement Schedules", "", Nothing)
@@ -158,7 +158,7 @@ Public Class frmMDI
         J("I5", "Inventory", "Quantities by Warehouse", "", Nothing)
         J("I6", "Inventory", "Serial Numbers", "", Nothing)
         J("I7", "Inventory", "Import Flat Rate Price Book", "", Sub() Dialog(New ImportCallahanRoachFRP With {.LogonName = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
-        J("I8", "Inventory", "Item Labels", "", Nothing)
+        J("I8", "Inventory", "Item Labels", "", Sub() Dialog(New LabelConfigure, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("I9", "Inventory", "Export to Mobile Devices", "", Sub() Dialog(New ExportMobileInventory, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
         J("I10", "Inventory", "Import Text Files", "", Nothing)
         J("J1", "Ledger", "Account Register", "View Account Register", Nothing)
@@ -175,7 +175,7 @@ Public Class frmMDI
         J("J8", "Ledger", "Budgets", "Enter Budgets", Sub() Call New LedgerBudget().ShowDialog(Conn, LogonName))
         J("J9", "Ledger", "Pay Sales Tax", "Pay Tax", Sub() Dialog(New LedgerPaySalesTax With {.CurrentUser = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("J10", "Ledger", "Cash Flow Accounts", "", Sub() Info("The cash-flow accounts (CashFlowAccounts) are set in the cash-flow report."))
-        J("K1", "Payroll", "Time Entry", "Time Entry", Nothing)
+        J("K1", "Payroll", "Time Entry", "Time Entry", Sub() Call New PayrollTimeEntryForm().AddNew(m_Props, LogonName))
         J("K2", "Payroll", "Time Entry from Dispatches", "Time Entry", Sub() Dialog(New PayrollTimeEntryFlow With {.StartDate = LogonDate.AddDays(-6), .EndDate = LogonDate}, Sub(f) f.SetConnection(Conn, LogonName), Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
         J("K3", "Payroll", "Timesheets", "Time Sheets", Sub() Call New PayrollTimesheetForm().ShowDialog(Conn, m_Props, LogonName))
         J("K4", "Payroll", "Process Payroll", "View Payroll Transactions", Nothing)
@@ -417,8 +417,10 @@ Public Class frmMDI
     End Function
 
     ''' <summary>Shows a job's form as a window of the main window, after the calls it needs.</summary>
-    Private Sub ShowChild(Of T As Form)(ByVal frm As T, ByVal Setup As Action(Of T))
-        Setup(frm)
+    Private Sub ShowChild(Of T As Form)(ByVal frm As T, ByVal ParamArray Calls() As Action(Of T))
+        For Each c As Action(Of T) In Calls
+            c(frm)
+        Next
         frm.MdiParent = Me
         frm.Show()
     End Sub
@@ -518,6 +520,13 @@ Public Class frmMDI
         Else
             Info("This is the latest version.")
         End If
+    End Sub
+
+    ''' <summary>Warranty work orders: the mails in the service's mailbox become dispatches (results shown).</summary>
+    Private Sub WarrantyWorkOrders()
+        Dim objAHS As New AmericanHomeShield With {.ConnectionObject = Conn, .PropertiesObject = m_Props, .LogonName = LogonName, .LogonDate = LogonDate}
+        If Not (objAHS.GetEmails() AndAlso objAHS.ProcessEmails()) Then Info(objAHS.ErrorMessage)
+        objAHS.Close()
     End Sub
 
     Private Sub ImportZipCodes()
