@@ -18,7 +18,7 @@ Public Class StartTests
         Dim szLast As String = Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", "Database", "")
         Try
             Dim co As ObnoFen.WelnoRix = ObnoFen.modMain.OpenSampleCompany(TestDatabase)
-            Assert.NotNull(co)
+            Assert.True(co IsNot Nothing, ObnoFen.modMain.LastError)
             Assert.Equal("ADMIN", co.User)
             Assert.Equal(TestDatabase, Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", "Database", ""))
 
@@ -34,6 +34,11 @@ Public Class StartTests
                 Dim child As Form = Assert.Single(frm.MdiChildren, Function(f) TypeOf f Is ObnoFen.frmViewDatabaseTables)
                 Assert.True(child.Visible)
                 Assert.False(frm.RunCommand("no such command"))
+                ' The dashboard builds its panels on a 250 ms timer; let it fire before the window closes.
+                Dim tStart As Date = Now
+                Do While (Now - tStart).TotalMilliseconds < 500
+                    Application.DoEvents()
+                Loop
                 frm.Close()
             End Using
             Assert.False(co.Opened)
