@@ -71,8 +71,8 @@ Partial Friend Class frmEmployee
         gridWage.Cols("PayItem").Editor = m_WageItem
         gridAddDed.Cols("PayItem").Editor = m_AddDedItem
         gridTax.Cols("PayItem").Editor = m_TaxItem
-        cbMarital.AddNameValue("Single", CStr(CInt(modPayrollEnum.PRMaritalStatus.StatusSingle)), False)
-        cbMarital.AddNameValue("Married", CStr(CInt(modPayrollEnum.PRMaritalStatus.StatusMarried)), False)
+        cbMarital.AddNameValue("Single", CStr(CInt(SolveTia.Models.PayrollTaxModel.PRMaritalStatus.StatusSingle)), False)
+        cbMarital.AddNameValue("Married", CStr(CInt(SolveTia.Models.PayrollTaxModel.PRMaritalStatus.StatusMarried)), False)
         For Each p As modPayrollEnum.PRPayPeriodType In [Enum].GetValues(GetType(modPayrollEnum.PRPayPeriodType))
             cbPayPeriod.AddNameValue(p.ToString, CStr(CInt(p)), False)
         Next

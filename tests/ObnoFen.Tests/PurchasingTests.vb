@@ -251,6 +251,39 @@ Public Class PurchasingTests
         Assert.Equal(10.0, p.Quantities.GetList.Single().ReorderQuantity)
     End Sub
 
+    ''' <summary>
+    ''' An employee added from the employee list (frmSetupLists' Add New). The sample company's licence has
+    ''' no payroll: the list's check stops there and the employee's payroll tab can't be changed.
+    ''' </summary>
+    <Fact>
+    Public Sub EmployeeAddedWithPayrollStoppedAtTheLicence()
+        Dim lic As ObnoFen.LansaZo = ObnoFen.frmMDI.ReadLicense(m_Co.Conn)
+        Assert.False(lic.FeaturePayroll)
+        Dim lists As New ObnoFen.frmSetupLists
+        lists.LogonName = "ADMIN"
+        lists.SetLicense(lic)
+        lists.Format(m_Co.Conn, m_Co.Props, ObnoFen.FormSetupLists.ListTypeEnum.Employee)
+        lists.Show()
+        Application.DoEvents()
+        Dim payrollLocked As Boolean = False
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        UI.WhenShown("frmEmployee", Sub(f)
+                                        Dim emp As ObnoFen.frmEmployee = f
+                                        payrollLocked = emp.tabPayroll.Controls.Cast(Of Control)().All(Function(c) Not c.Enabled)
+                                        emp.tbFirstName.Text = "Pat"
+                                        emp.tbLastName.Text = "Lee"
+                                        emp.cmdOK.PerformClick()
+                                        If emp.Visible Then emp.DialogResult = DialogResult.Cancel
+                                    End Sub)
+        lists.GetType().GetMethod("AddNew", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lists, Nothing)
+        lists.Dispose()
+        answer.Stop()
+        Assert.Empty(seen)
+        Assert.True(payrollLocked)
+        Assert.Equal(1, CInt(ObnoFen.modSQLParams.ScalarParams(m_Co.Conn, 0, "SELECT COUNT(*) FROM [Employee] WHERE [EmpName] = ?", "Pat Lee")))
+    End Sub
+
     Private Function ItemAccount(ByVal Account As String) As String
         Dim nv As New ObnoFen.JournalRelationalNameValue
         nv.SetConnection(m_Co.Conn, "test")
