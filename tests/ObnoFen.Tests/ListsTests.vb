@@ -354,4 +354,87 @@ Public Class ListsTests
             m_Co.Props.set_ValueStr(acct, saved)
         End Try
     End Sub
+    <Fact>
+    Public Sub SystemSetupPagesSaveTheCompanySettings()
+        ' frmSetupESC itself hosts the WPF 1099 page, which Mono can't load; its pages are driven
+        ' as the form drives them: loaded, edited, saved into the properties, which are saved.
+        Dim props As New SolveTia.ESCProperties With {.ConnectionObject = m_Co.Conn}
+        props.Load()
+        Dim company As New ObnoFen.ctlSetupCompany With {.UpdateSystemProperties = True}
+        Dim email As New ObnoFen.ctlSetupEmail With {.UpdateSystemProperties = True}
+        Dim accounting As New ObnoFen.ctlSetupAccounting With {.UpdateSystemProperties = True}
+        company.SetProperties(props)
+        email.SetProperties(props)
+        accounting.SetLicence(New ObnoFen.LansaZo)
+        accounting.SetProperties(props)
+        Ctl(Of TextBox)(company, "txtCompanyName").Text = "Zenta Heating and Air"
+        Ctl(Of TextBox)(email, "txtSMTPServer").Text = "127.0.0.1"
+        Ctl(Of TextBox)(email, "txtPort").Text = "2525"
+        company.Save()
+        email.Save()
+        accounting.Save()
+        Assert.True(props.Validate(), props.ErrorDescription)
+        props.Save()
+
+        Dim saved As New SolveTia.ESCProperties With {.ConnectionObject = m_Co.Conn}
+        saved.Load()
+        Assert.Equal("Zenta Heating and Air", saved.Value(SolveTia.ESCPropertiesBase.eProperties.propCompanyName))
+        Assert.Equal("127.0.0.1", saved.Value(SolveTia.ESCPropertiesBase.eProperties.propSMTPServer))
+        Assert.Equal("2525", saved.Value(SolveTia.ESCPropertiesBase.eProperties.propSMTPPort))
+        Assert.Equal(m_Co.Props.Value(SolveTia.ESCPropertiesBase.eProperties.propAcctPackageInt), saved.Value(SolveTia.ESCPropertiesBase.eProperties.propAcctPackageInt))
+    End Sub
+    <Fact>
+    Public Sub LookupListDialogsSaveTheirRows()
+        Dim zip As ObnoFen.frmZipCode = Shown(New ObnoFen.frmZipCode)
+        zip.AddNew(m_Co.Conn)
+        Ctl(Of TextBox)(zip, "txtZip").Text = "30301"
+        Ctl(Of TextBox)(zip, "txtCity").Text = "Atlanta"
+        Ctl(Of TextBox)(zip, "txtState").Text = "GA"
+        Click(zip, "btnOK")
+        Assert.Equal(DialogResult.OK, zip.DialogResult)
+
+        Dim rate As ObnoFen.frmLaborRate = Shown(New ObnoFen.frmLaborRate)
+        rate.AddNew(m_Co.Conn)
+        Ctl(Of TextBox)(rate, "txtName").Text = "Commercial"
+        Ctl(Of TextBox)(rate, "txtLabor").Text = "95"
+        Click(rate, "btnOK")
+        Assert.Equal(DialogResult.OK, rate.DialogResult)
+
+        Dim sort As ObnoFen.frmSalesSortCodes = Shown(New ObnoFen.frmSalesSortCodes)
+        sort.AddNew(m_Co.Props)
+        Ctl(Of TextBox)(sort, "txtSortCode").Text = "RES"
+        Ctl(Of TextBox)(sort, "txtDescription").Text = "Residential"
+        Click(sort, "btnOK")
+        Assert.Equal(DialogResult.OK, sort.DialogResult)
+
+        ' A user with one right, given through the rights tree.
+        Dim user As ObnoFen.frmUserInformation = Shown(New ObnoFen.frmUserInformation)
+        user.SetConnection(m_Co.Conn)
+        user.SetProperties(m_Co.Props)
+        user.SetCompany(m_Co.Company)
+        user.AddNew()
+        Ctl(Of TextBox)(user, "txtUser").Text = "JANE"
+        Ctl(Of TextBox)(user, "txtPassword").Text = "pw"
+        Ctl(Of TextBox)(user, "txtConfirm").Text = "pw"
+        Dim tree As TreeView = Ctl(Of TreeView)(user, "tvSecurity")
+        Dim right As TreeNode = tree.Nodes.Cast(Of TreeNode)().SelectMany(Function(g) g.Nodes.Cast(Of TreeNode)()).SelectMany(Function(c) c.Nodes.Cast(Of TreeNode)()).First(Function(n) n.Text = "Enter Customers")
+        right.Checked = True
+        Click(user, "btnOK")
+        Assert.Equal(DialogResult.OK, user.DialogResult)
+
+        Dim check = Function(sql As String) As String
+                        Dim rs As New SolveTia.Recordset
+                        rs.Open(sql, m_Co.Conn)
+                        Dim v As String = If(rs.EOF, "", CStr(rs.Fields(0).Value))
+                        rs.Close()
+                        Return v
+                    End Function
+        Assert.Equal("GA", check("SELECT State FROM ZipCodes WHERE Zip = '30301' AND City = 'Atlanta'"))
+        Assert.Equal("95", check("SELECT Labor FROM CustLaborRate WHERE Name = 'Commercial'"))
+        Assert.Equal("Residential", check("SELECT [Desc] FROM SlSort WHERE Code = 'RES'"))
+        Assert.Equal("pw", check("SELECT Password FROM Users WHERE [User] = 'JANE'"))
+        Dim sec As New ObnoFen.Security With {.ConnectionObject = m_Co.Conn, .LogonName = "JANE"}
+        Assert.True(sec.CheckPrivilege("Enter Customers", True))
+        Assert.False(sec.CheckPrivilege("Enter Dispatch Types", True))
+    End Sub
 End Class
