@@ -200,7 +200,12 @@ Public Class frmEmailSend
         End Get
     End Property
 
+    ''' <summary>A company setting; a caller that set no properties gets the open company's.</summary>
     Private Function Setting(ByVal p As ESCPropertiesBase.eProperties) As Object
+        If m_objProperties Is Nothing Then
+            m_objProperties = New ESCProperties With {.ConnectionObject = If(m_objConn, SolveTia.SQLControllers.SQLControllerBase.Conn)}
+            m_objProperties.Load()
+        End If
         Return m_objProperties.Value(p)
     End Function
 
