@@ -36,8 +36,8 @@ Partial Public Class DispatchBoards
         m_dWeeklyEndDate = Today.AddDays(6)
         m_szScheduleFrom = "8:00 AM"
         m_szScheduleTo = "5:00 PM"
-        m_iScheduleIncrement = 60
-        m_iIncrementSize = 60
+        m_iScheduleIncrement = DispatchBoardSetup.eBoardSchedIncrements.Hour
+        m_iIncrementSize = DispatchBoardSetup.eBoardZoomLevels.p100
         m_iHorzSplit = pnlLeft.Width
         SchType = eSchType.eTypeDispath
         m_eDblClickBehavior = eDoubleClickBehavior.eRecall
@@ -130,7 +130,7 @@ Partial Public Class DispatchBoards
         End Set
     End Property
 
-    ''' <summary>Minutes per time slot of the ghant view (0 means an hour).</summary>
+    ''' <summary>The time slot of the ghant view: DispatchBoardSetup.eBoardSchedIncrements (0 an hour, 1 half an hour, 2 a quarter).</summary>
     Public Property ScheduleIncrement() As Integer
         Get
             Return m_iScheduleIncrement
@@ -140,7 +140,7 @@ Partial Public Class DispatchBoards
         End Set
     End Property
 
-    ''' <summary>Width in pixels of a time slot of the ghant view (0 means 60).</summary>
+    ''' <summary>The zoom of the ghant view: DispatchBoardSetup.eBoardZoomLevels (0 100%, 1 150%, 2 200%, 3 300%).</summary>
     Public Property IncrementSize() As Integer
         Get
             Return m_iIncrementSize
@@ -352,9 +352,28 @@ Partial Public Class DispatchBoards
         Next
     End Sub
 
+    ''' <summary>Minutes of a time slot.</summary>
+    Private Function SlotMinutes() As Integer
+        Select Case m_iScheduleIncrement
+            Case DispatchBoardSetup.eBoardSchedIncrements.HalfHour : Return 30
+            Case DispatchBoardSetup.eBoardSchedIncrements.QuarterHour : Return 15
+            Case Else : Return 60
+        End Select
+    End Function
+
+    ''' <summary>Pixels of a time slot: 60 at 100%, more at the larger zooms.</summary>
+    Private Function SlotWidth() As Integer
+        Select Case m_iIncrementSize
+            Case DispatchBoardSetup.eBoardZoomLevels.p150 : Return 90
+            Case DispatchBoardSetup.eBoardZoomLevels.p200 : Return 120
+            Case DispatchBoardSetup.eBoardZoomLevels.p300 : Return 180
+            Case Else : Return 60
+        End Select
+    End Function
+
     Private Sub FillGhant()
-        Dim iIncrement As Integer = If(m_iScheduleIncrement > 0, m_iScheduleIncrement, 60)
-        Dim iWidth As Integer = If(m_iIncrementSize > 0, m_iIncrementSize, 60)
+        Dim iIncrement As Integer = SlotMinutes()
+        Dim iWidth As Integer = SlotWidth()
         Dim dFrom As Date = CDate(m_szScheduleFrom)
         Dim dTo As Date = CDate(m_szScheduleTo)
         m_objGhant.ClearSchedule()
@@ -381,7 +400,7 @@ Partial Public Class DispatchBoards
 
     Private Sub FillMonth()
         m_objMonth.CalendarDate = m_dCurrentDate
-        Dim iIncrement As Integer = If(m_iScheduleIncrement > 0, m_iScheduleIncrement, 60)
+        Dim iIncrement As Integer = SlotMinutes()
         Dim dSlot As Date = CDate(m_szScheduleFrom)
         Dim dTo As Date = CDate(m_szScheduleTo)
         Do While dSlot < dTo

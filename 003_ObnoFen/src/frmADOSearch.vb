@@ -64,7 +64,7 @@ Public Class frmADOSearch
 
     Private Sub FillResults()
         Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = m_objConn
+        cmd.ActiveConnection = m_objConn.BaseConnection
         Dim szWhere As String = m_szWhere
         If m_szSearchField.Length > 0 AndAlso tbSearch.Text.Length > 0 Then
             szWhere = If(szWhere.Length > 0, "(" & szWhere & ") AND ", "") & m_szSearchField & " LIKE ?"
@@ -72,7 +72,7 @@ Public Class frmADOSearch
         End If
         cmd.CommandText = m_szSelect & If(szWhere.Length > 0, " WHERE " & szWhere, "") & If(m_szOrderBy.Length > 0, " ORDER BY " & m_szOrderBy, "")
         Dim rs As New SolveTia.Recordset
-        rs.Open(cmd, Nothing, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        rs.Open(cmd, cmd.ActiveConnection, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         m_lstFieldNames.Clear()
         For i As Integer = 0 To rs.Fields.Count - 1
             m_lstFieldNames.Add(rs.Fields(i).Name)

@@ -246,7 +246,8 @@ Partial Public Class frmEDBOriginal
                                 DTime = objStringFormat.CombineDateTime(CDate(oDate), sTime)
                             End If
                         End If
-                        bPOReceived = .Fields("POReceived").Value
+                        ' A line written without a PO mark (NULL) has no parts received.
+                        bPOReceived = Not IsDBNull(.Fields("POReceived").Value) AndAlso CBool(.Fields("POReceived").Value)
                     Else
                         'Past Jobs
                         Try

@@ -97,6 +97,8 @@ namespace ADODB
         {
             // The catalogue lists every database's columns; SQL Server's lists the current one's.
             tsql = Regex.Replace(tsql, @"\binformation_schema\.columns\s+WHERE\s+(?!.*\btable_schema\b)", "information_schema.columns WHERE table_schema = DATABASE() AND ", RegexOptions.IgnoreCase | RegexOptions.Singleline);
+            // Table hints (WITH (INDEX(PrimaryKey)), WITH (NOLOCK)) only steer SQL Server's plan.
+            tsql = Regex.Replace(tsql, @"\s+WITH\s*\(\s*(INDEX\s*\([^)]*\)|NOLOCK|READUNCOMMITTED|ROWLOCK|UPDLOCK)(\s*,\s*(INDEX\s*\([^)]*\)|NOLOCK|READUNCOMMITTED|ROWLOCK|UPDLOCK))*\s*\)", "", RegexOptions.IgnoreCase);
             var t = Lex(tsql.Trim());
             while (t.Count > 0 && (t[t.Count - 1].Kind == K.Space || O(t[t.Count - 1], ";"))) t.RemoveAt(t.Count - 1);
             var sig = t.Where(x => x.Kind != K.Space).ToList();

@@ -19,6 +19,8 @@ namespace ADODB
             try
             {
                 if (v is bool b && t != typeof(string)) v = b ? -1 : 0;
+                // An enum is stored as its number (a VB enum is an integer to ADO), in a text column too.
+                if (v.GetType().IsEnum) v = Convert.ToInt64(v);
                 if (t == typeof(string)) return v is string ? v : Convert.ToString(v, CultureInfo.CurrentCulture);
                 if (t == typeof(byte[])) return v is string s ? System.Text.Encoding.UTF8.GetBytes(s) : v;
                 if (v is string str)

@@ -25,24 +25,35 @@ Public Class CallerIDTests
         Ended.Add(szPhoneNumber)
     End Sub
 
+    ''' <summary>The TeleTools line control of the monitor's TAPI form (the stand-in's etLine behind the wrapper).</summary>
+    Private Function Line() As Object
+        Const Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        ' Both are WithEvents members, which VB makes properties.
+        Dim tapi As Object = GetType(ObnoFen.CallerID).GetProperty("m_objTAPI", Flags).GetValue(Monitor)
+        Dim ax As Object = tapi.GetType().GetProperty("etLine1", Flags).GetValue(tapi)
+        Dim t As Type = ax.GetType()
+        Do Until t.GetField("ocx", Flags) IsNot Nothing
+            t = t.BaseType
+        Loop
+        Return t.GetField("ocx", Flags).GetValue(ax)
+    End Function
+
     <Fact>
     Public Sub AnIncomingCallOnTheTAPILineIsReceivedWithItsNumber()
-        ' The call the line stand-in feeds once its device opens and the message loop runs.
-        Environment.SetEnvironmentVariable("ETTT37_INCOMING_CALL", "(555) 555-0102|ACME DENTAL")
+        Monitor = New ObnoFen.CallerID With {.ShowForm = False}
         Try
-            Monitor = New ObnoFen.CallerID With {.ShowForm = False}
             Monitor.EnableTAPI()
             Assert.Contains("Stand-in TAPI line 1", Monitor.TAPIDeviceList)
             Monitor.TAPIDevice = "Stand-in TAPI line 1"
             Assert.True(Monitor.Start())
             Assert.True(Monitor.TAPIRunning)
 
-            WaitFor(Function() Ended.Count > 0)
+            ' The call rings on the open line (answered, then hung up).
+            Line().FeedIncomingCall("(555) 555-0102", "ACME DENTAL", True)
             Assert.Equal({"Stand-in TAPI line 1|Acme Dental|5555550102"}, Received)
             Assert.Equal({"5555550102"}, Ended)
         Finally
-            Environment.SetEnvironmentVariable("ETTT37_INCOMING_CALL", Nothing)
-            If Monitor IsNot Nothing Then Monitor.Dispose()
+            Monitor.Dispose()
         End Try
     End Sub
 

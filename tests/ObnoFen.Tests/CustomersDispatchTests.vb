@@ -239,4 +239,52 @@ Public Class CustomersDispatchTests
         host.Close()
     End Sub
 
+    <Fact>
+    Public Sub TheBoardWindowShowsACallAndChangesItsStatus()
+        ' A board of the two technicians, set up as the board setup saves it.
+        Dim setup As New ObnoFen.DispatchBoardSetup
+        setup.SetConnection(F.Conn)
+        setup.Name = "MAIN"
+        setup.Master = True
+        setup.SchedFrom = "08:00 AM"
+        setup.SchedTo = "06:00 PM"
+        setup.LeftSideTechs.Add(New ObnoFen.DispatchBoardSetup.BoardTech("900", "Carol Office"))
+        setup.RightSideTechs.Add(New ObnoFen.DispatchBoardSetup.BoardTech("101", "Bob Smith"))
+        setup.RightSideTechs.Add(New ObnoFen.DispatchBoardSetup.BoardTech("102", "Alice Jones"))
+        Assert.True(setup.Save(), setup.ErrorMessage)
+        Dim loaded As New ObnoFen.DispatchBoardSetup
+        loaded.SetConnection(F.Conn)
+        Assert.True(loaded.Load("MAIN"), loaded.ErrorMessage)
+        Assert.Equal(2, loaded.RightSideTechs.Count)
+
+        Dim frm As New ObnoFen.frmEDBOriginal
+        frm.SetProperties(F.Props)
+        frm.LogonName = "ADMIN"
+        frm.LogonDate = #1/16/2024#
+        frm.InitializeForm()
+        frm.Show()
+        Application.DoEvents()
+        ' The dispatch board view picked (as its tool does): the calls of the day are loaded.
+        frm.ToolbarCommand("DISPATCHBOARD")
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+
+        Dim board As ObnoFen.DispatchBoards = Find(Of ObnoFen.DispatchBoards)(frm, "objEDB")
+        Dim iJob As Integer = -1
+        For i As Integer = 0 To board.Jobs.Count - 1
+            If board.Jobs.Name(i) = "0000102" Then iJob = i
+        Next
+        Assert.True(iJob >= 0, "0000102 is not on the board (" & board.Jobs.Count & " calls, " & board.Techs.ListCount & " techs, screen " & CStr(frm.GetType().GetField("m_szSelectedScreen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)) & ", date " & Find(Of Control)(frm, "CurrentDate").Text & ")")
+
+        ' Picked on the board: shown in the details; its status set to On Site and saved.
+        frm.FillFields(iJob)
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("0000102", Find(Of Label)(frm, "DispatchNo").Text)
+        Assert.Equal("0000002", Find(Of Label)(frm, "Customer").Text)
+        Find(Of ObnoFen.ctlADOFillCombo)(frm, "Status").Value = "On Site"
+        frm.ToolbarCommand("SAVE")
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("On Site", F.Scalar("SELECT [Status] FROM [DispTech] WHERE [Dispatch] = '0000102'"))
+        frm.Close()
+    End Sub
+
 End Class
