@@ -257,15 +257,17 @@ Public Class CustomersDispatchTests
         Assert.True(loaded.Load("MAIN"), loaded.ErrorMessage)
         Assert.Equal(2, loaded.RightSideTechs.Count)
 
-        Dim frm As New ObnoFen.frmEDBOriginal
-        frm.SetProperties(F.Props)
-        frm.LogonName = "ADMIN"
-        frm.LogonDate = #1/16/2024#
-        frm.InitializeForm()
-        frm.Show()
+        ' Opened as a host opens the board (the WinForms board here, where WPF cannot be hosted).
+        Dim edb As New ObnoFen.DispatchBoardForm
+        edb.SetProperties(F.Props)
+        edb.LogonName = "ADMIN"
+        edb.LogonDate = #1/16/2024#
+        edb.InitializeForm()
+        edb.Show()
         Application.DoEvents()
+        Dim frm As ObnoFen.frmEDBOriginal = Assert.IsType(Of ObnoFen.frmEDBOriginal)(edb.Form)
         ' The dispatch board view picked (as its tool does): the calls of the day are loaded.
-        frm.ToolbarCommand("DISPATCHBOARD")
+        edb.ToolbarCommand("DISPATCHBOARD")
         Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
 
         Dim board As ObnoFen.DispatchBoards = Find(Of ObnoFen.DispatchBoards)(frm, "objEDB")
