@@ -25,7 +25,6 @@ Public Class StartTests
             Using frm As New ObnoFen.frmMDI
                 frm.SetCompany(co)
                 frm.Show()
-                Application.DoEvents()
                 Assert.Same(frm, SolveTia.ESCStaticResources.MDIComm)
                 Assert.Same(co.ConnectionObject, SolveTia.SQLControllers.SQLControllerBase.Conn)
                 Assert.Equal("Sample Heating and Air", SolveTia.ESCBase.ESCBase.Properties.CompanyName)
@@ -37,7 +36,6 @@ Public Class StartTests
                 ' The dashboard builds its panels on a 250 ms timer; let it fire before the window closes.
                 Dim tStart As Date = Now
                 Do While (Now - tStart).TotalMilliseconds < 500
-                    Application.DoEvents()
                 Loop
                 frm.Close()
             End Using
