@@ -127,10 +127,10 @@ Public Class frmMDI
         J("F3", "Agreements", "Post Monthly Invoices", "Post Monthly Invoices", Nothing)
         J("F4", "Agreements", "Agreement Reserve Back-load", "", Sub() Dialog(New AgreementReserveBackload With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("F5", "Agreements", "Order Agreement Parts", "", Sub() OrderParts(Function(f) f.OrderAgreementParts()))
-        J("G1", "Receivables", "Receive Payments", "Enter Payments", Sub() Child("Receive Payments", Function(h)
+        J("G1", "Receivables", "Receive Payments", "Enter Payments", Sub() Child("Receive Payments", "Save|Clear|Auto Apply|Help|Exit", Function(h)
                                                                                                      Dim w As New ReceivablesPayments With {.LogonName = LogonName, .LogonDate = LogonDate}
                                                                                                      w.SetProperties(m_Props) : w.SetLicenseObject(m_Lic) : w.ShowForm() : w.SetParentWindow(h)
-                                                                                                     Return AddressOf w.ReSize
+                                                                                                     Return w
                                                                                                  End Function))
         J("G2", "Receivables", "Make Deposit", "", Nothing)
         J("G3", "Receivables", "Cancel Payment or Credit", "Cancel Payments/Credits", Sub() CancelPayment(PickCustomer()))
@@ -138,17 +138,22 @@ Public Class frmMDI
         J("G5", "Receivables", "Display Statement", "", Nothing)
         J("G6", "Receivables", "Collection Call", "", Nothing)
         J("G7", "Receivables", "Memorized Transactions", "", Nothing)
-        J("H1", "Purchasing", "Purchase Orders and Bills", "Enter Bills", Nothing)
-        J("H2", "Purchasing", "Receive Items", "Receive Items", Sub() Child("Receive Items", Function(h)
+        J("H1", "Purchasing", "Purchase Orders and Bills", "Enter Bills", Sub() Child("Purchase Orders and Bills", "Save|Clear|Delete|Print|Email|Save and Receive Items|Save and Create Bill|Print Barcodes|Scan Barcodes|History|Help|Exit", Function(h)
+                                                                                                                 Dim w As New PurchaseOrderForm With {.CurrentUser = LogonName, .LogonDate = LogonDate}
+                                                                                                                 w.SetConnection(Conn) : w.SetProperties(m_Props) : w.SetQuickBooksObject(m_QB) : w.SetPeachtreeObject(m_PT)
+                                                                                                                 w.ShowForm() : w.SetParentWindow(h)
+                                                                                                                 Return w
+                                                                                                             End Function))
+        J("H2", "Purchasing", "Receive Items", "Receive Items", Sub() Child("Receive Items", "", Function(h)
                                                                                              Dim w As New PurchaseOrderReceive With {.CurrentUser = LogonName, .LogonDate = LogonDate}
                                                                                              w.SetConnection(Conn) : w.SetProperties(m_Props) : w.SetQuickBooksObject(m_QB) : w.SetPeachtreeObject(m_PT)
                                                                                              w.ShowForm() : w.SetParentWindow(h)
-                                                                                             Return AddressOf w.ReSize
+                                                                                             Return w
                                                                                          End Function))
-        J("H3", "Purchasing", "Print / E-mail Purchase Order", "", Nothing)
+        J("H3", "Purchasing", "Print / E-mail Purchase Order", "", Sub() Info("A purchase order is printed or e-mailed from its window (Purchase Orders and Bills)."))
         J("H4", "Purchasing", "Search Purchase Orders", "", Sub() Dialog(New PurchaseOrderSearch, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("H5", "Purchasing", "Order Parts", "", Sub() OrderParts(Function(f) f.AddReorderParts(Conn) >= 0))
-        J("H6", "Purchasing", "Parts on Order", "", Nothing)
+        J("H6", "Purchasing", "Parts on Order", "", Sub() Dialog(New PartsOnOrder, Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowDialog(Conn, m_Props, LogonName, "", "")))
         J("H7", "Purchasing", "Vendors", "", Sub() Info("Vendors are kept by VendorRecord; their entry screen is not part of this program."))
         J("H8", "Purchasing", "Pay Bills", "", Sub() Dialog(New PayablesPayBills With {.CurrentUser = LogonName, .LogonDate = LogonDate, .PayToDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("I1", "Inventory", "Inventory Items", "", Nothing)
@@ -162,10 +167,10 @@ Public Class frmMDI
         J("I9", "Inventory", "Export to Mobile Devices", "", Sub() Dialog(New ExportMobileInventory, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
         J("I10", "Inventory", "Import Text Files", "", Nothing)
         J("J1", "Ledger", "Account Register", "View Account Register", Nothing)
-        J("J2", "Ledger", "General Journal", "", Sub() Child("General Journal", Function(h)
+        J("J2", "Ledger", "General Journal", "", Sub() Child("General Journal", "", Function(h)
                                                                                   Dim w As New LedgerJournalView With {.CurrentUser = LogonName, .LogonDate = LogonDate}
                                                                                   w.SetConnectionObject(Conn) : w.SetProperties(m_Props) : w.ShowForm() : w.SetParentWindow(h)
-                                                                                  Return AddressOf w.ReSize
+                                                                                  Return w
                                                                               End Function))
         J("J3", "Ledger", "Journal Entry", "Enter Journal Transactions", Nothing)
         J("J4", "Ledger", "Print Checks", "Print Checks", Nothing)
@@ -195,23 +200,23 @@ Public Class frmMDI
         J("M4", "Reports", "Receivables Aging", "", Sub() Report(New ReportRecAging))
         J("M5", "Reports", "Technician Hours", "", Sub() Report(New ReportTechHours))
         J("M6", "Reports", "Customer List", "", Sub() Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.CustomerList}))
-        J("N1", "Documents", "Word Processor", "", Sub() Child("Word Processor", Function(h)
+        J("N1", "Documents", "Word Processor", "", Sub() Child("Word Processor", "", Function(h)
                                                                                     Dim w As New WordProcessor With {.CurrentUser = LogonName}
                                                                                     w.SetConnection(Conn) : w.SetProperties(m_Props) : w.Initialize(h)
-                                                                                    Return AddressOf w.SizeToParent
+                                                                                    Return w
                                                                                 End Function))
         J("N2", "Documents", "Word Processor Templates", "Manage Customer Word Proc Templates", Sub() Call New WPTemplates With {.ConnectionObject = Conn}.ShowTemplatesDialog())
         J("N3", "Documents", "Send E-mail", "", Sub() Dialog(New EmailSend With {.LogonName = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
-        J("N4", "Documents", "Browse Pictures", "", Sub() Child("Browse Pictures", Function(h)
+        J("N4", "Documents", "Browse Pictures", "", Sub() Child("Browse Pictures", "", Function(h)
                                                                                       Dim w As New ImageBrowse
                                                                                       w.SetParentWindow(h) : w.ShowForm()
-                                                                                      Return AddressOf w.SizeToParent
+                                                                                      Return w
                                                                                   End Function))
         J("N5", "Documents", "Select Picture", "", Sub() Dialog(New ImageSelect, Sub(f) f.SetProperties(m_Props), Sub(f) f.Init(""), Sub(f) f.ShowDialog()))
-        J("N6", "Documents", "Edit Picture", "", Sub() Child("Edit Picture", Function(h)
+        J("N6", "Documents", "Edit Picture", "", Sub() Child("Edit Picture", "", Function(h)
                                                                                 Dim w As New ImageControl
                                                                                 w.SetParentWindow(h) : w.ShowForm()
-                                                                                Return AddressOf w.ReSize
+                                                                                Return w
                                                                             End Function))
         J("O1", "", "Remote Record Requests", "", Nothing)
         J("O2", "", "Mobile Client Classes", "", Sub() Info("The mobile client uses these classes itself."))
@@ -434,16 +439,26 @@ Public Class frmMDI
 
     ''' <summary>
     ''' A job whose window is parented into a host window: the host is a window of the main
-    ''' window; Show parents the job into it and returns what sizes the job to it, run whenever the
-    ''' host's size changes. The host closes with the job's window.
+    ''' window; Show parents the job into it and returns the job's class, whose ReSize (or
+    ''' SizeToParent) runs whenever the host's size changes. A job that hides its own toolbar gets
+    ''' the host's: its commands ("Save|Print|…") go to its ToolbarCommand. The host closes with
+    ''' the job's window.
     ''' </summary>
-    Private Sub Child(ByVal szCaption As String, ByVal Show As Func(Of IntPtr, Action))
+    Private Sub Child(ByVal szCaption As String, ByVal szCommands As String, ByVal Show As Func(Of IntPtr, Object))
         Dim host As New Form With {.Text = szCaption, .MdiParent = Me, .WindowState = FormWindowState.Maximized}
+        Dim area As New Panel With {.Dock = DockStyle.Fill}
+        host.Controls.Add(area)
+        Dim bar As New ToolStrip
+        If szCommands <> "" Then host.Controls.Add(bar)
         host.Show()
-        Dim ReSize As Action = Show(host.Handle)
-        ReSize()
-        AddHandler host.Resize, Sub() ReSize()
-        AddHandler host.ControlRemoved, Sub() If host.Controls.Count = 0 Then host.Close()
+        Dim w As Object = Show(area.Handle)
+        Dim szReSize As String = If(TypeOf w Is WordProcessor OrElse TypeOf w Is ImageBrowse, "SizeToParent", "ReSize")
+        For Each szKey As String In szCommands.Split({"|"c}, StringSplitOptions.RemoveEmptyEntries)
+            bar.Items.Add(szKey, Nothing, Sub() CallByName(w, "ToolbarCommand", CallType.Method, szKey))
+        Next
+        CallByName(w, szReSize, CallType.Method)
+        AddHandler area.Resize, Sub() CallByName(w, szReSize, CallType.Method)
+        AddHandler area.ControlRemoved, Sub() If area.Controls.Count = 0 Then host.Close()
     End Sub
 
     Private Sub Report(Of T As ReportInterface)(ByVal objReport As T)
@@ -466,14 +481,14 @@ Public Class frmMDI
 
     Private Sub CustomerDocuments(ByVal szCustNo As String)
         If szCustNo = "" Then Exit Sub
-        Child("Attached Documents - " & szCustNo, Function(h)
+        Child("Attached Documents - " & szCustNo, "", Function(h)
                                                        Dim w As New AttachedDocuments With {.ConnectionObject = Conn, .PropertiesObject = m_Props, .User = LogonName,
                                                            .Source = AttachedDocuments.AttachedSource.Customer, .CustNo = szCustNo,
                                                            .CanAddDocuments = True, .CanOpenDocuments = True, .CanModifyDocuments = True,
                                                            .CanEditDocuments = CheckPrivilege(Conn, LogonName, "Edit Attached Documents", True),
                                                            .CanDeleteDocuments = CheckPrivilege(Conn, LogonName, "Delete Attached Documents", True)}
                                                        w.SetParentWindow(h) : w.LoadDocuments() : w.ShowAttachedDocumentsWindow()
-                                                       Return AddressOf w.ReSize
+                                                       Return w
                                                    End Function)
     End Sub
 
