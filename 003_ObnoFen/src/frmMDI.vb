@@ -358,6 +358,10 @@ Public Class frmMDI
             .SetParentWindow(MdiClientArea.Handle)
             .Show()
         End With
+        ' In the MDI client the dashboard is a window of the main window: it fills the client area.
+        For Each frm As Form In MdiChildren.OfType(Of frmDashboard)()
+            frm.WindowState = FormWindowState.Maximized
+        Next
     End Sub
 
     Private ReadOnly Property MdiClientArea As MdiClient
