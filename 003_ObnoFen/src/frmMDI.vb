@@ -19,6 +19,7 @@ Public Class frmMDI
     Private WithEvents m_Dashboard As DashboardForm
     Private m_Map As MapPointForm
     Private m_CallerID As CallerID
+    Private WithEvents m_Activities As New ActivitiesToolbar
     Private m_Jobs As New Dictionary(Of String, Job)(StringComparer.OrdinalIgnoreCase)
 
     Private Class Job
@@ -49,6 +50,9 @@ Public Class frmMDI
         Next
         tb.Toolbars("Standard").Tools.InsertTool(0, "A5")
         tb.EndUpdate()
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\RENBEDOR").Close()
+        m_Activities.Toolbar = tb
+        m_Activities.InitializeToolbar()
         SolveTia.ESCStaticResources.MDIComm = Me
         g_MDIDrillDown = Me
     End Sub
@@ -64,16 +68,19 @@ Public Class frmMDI
         J("A3", "File", "Open Sample Company", "", Sub() SwitchCompany(ChooseCompany(0)))
         J("A4", "File", "Welcome", "", Sub() SwitchCompany(ChooseCompany(New OpenFirstTime().ShowForm())))
         J("A5", "File", "Home", "", Sub() ShowDashboard())
-        J("A6", "File", "Configure Activities Toolbar", "", Nothing)
+        J("A6", "File", "Configure Activities Toolbar", "", Sub() m_Activities.Configure())
         J("A7", "System", "System Setup", "System Setup", Nothing)
         J("A8", "System", "Users and Security", "", Nothing)
         J("A9", "System", "Account Manager Password", "", Sub() Call New AccountManagerPassword With {.PropertiesObj = m_Props}.Show())
-        J("A10", "Help", "About", "", Nothing)
+        J("A10", "Help", "About", "", Sub() Dialog(New About, Sub(f) f.SetProperties(m_Props, m_Lic), Sub(f) f.SetCompany(m_Company), Sub(f) f.SetVersion(Application.ProductVersion), Sub(f) f.SetCompileDate(IO.File.GetLastWriteTime(Application.ExecutablePath).ToShortDateString), Sub(f) f.ShowDialog()))
         J("A11", "Help", "Check for Updates", "Download Updates", Sub() CheckForUpdates())
-        J("A12", "System", "Back Up Company", "", Sub() Call New BackupSchedule With {.ConnectionObject = Conn, .Server = m_Company.Server, .Database = m_Company.Database}.ShowForm())
+        J("A12", "System", "Back Up Company", "", Sub() Dialog(Of IBackupOnServer)(New BackupOnServer, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.SetCompanyObject(m_Company), Sub(f) f.ShowDialog()))
+        J("A12s", "System", "Back-up Schedule", "", Sub() Call New BackupSchedule With {.ConnectionObject = Conn, .Server = m_Company.Server, .Database = m_Company.Database}.ShowForm())
         J("A13", "System", "View Database Tables", "", Sub() ShowChild(New frmViewDatabaseTables With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props)))
+        J("A13r", "System", "Repair Database", "", Sub() Call New SQLRepair With {.Server = m_Company.Server, .Database = m_Company.Database, .User = m_Company.User, .Password = m_Company.Password, .Protocol = m_Company.Protocol, .WindowsAuthenticate = m_Company.WindowsAuthenticate}.Show())
         J("A14", "System", "Next Invoice Number", "", Sub() Call New NextNumber().ShowForm(Conn, "Next Invoice Number", "Invoice", 8))
-        J("A15", "System", "Monthly Maintenance", "", Nothing)
+        J("A15", "System", "Monthly Maintenance", "", Sub() Call New MonthlyMaintenance With {.ConnectionObject = Conn, .PropertiesObject = m_Props, .LogonDate = LogonDate}.ShowForm())
+        J("A15s", "Help", "Send Data to Support", "", Sub() Call New SendSupport().ShowForm(m_Props, m_Lic.Customer))
         J("A16", "Help", "Enter License", "", Sub() EnterLicense(Conn, m_Lic))
         J("B1", "Lists", "Customer Codes", "Enter Sort Codes", Nothing)
         J("B2", "Lists", "Import Zip Codes", "", Sub() ImportZipCodes())
@@ -91,7 +98,7 @@ Public Class frmMDI
         J("B14", "Lists", "Payroll Codes", "", Nothing)
         J("C1", "Customers", "Customer Entry", "Enter Customers", Nothing)
         J("C2", "Customers", "Search Customers", "", Sub() PickCustomer())
-        J("C3", "Customers", "Merge Customers", "Merge Customer", Nothing)
+        J("C3", "Customers", "Merge Customers", "Merge Customer", Sub() MergeCustomers())
         J("C4", "Customers", "Customer Work Space", "", Nothing)
         J("C5", "Customers", "Customer History", "", Nothing)
         J("C6", "Customers", "Transfer History", "", Sub() Dialog(New HistoryTransfer, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
@@ -103,14 +110,14 @@ Public Class frmMDI
         J("C12", "Customers", "Lead Generation Mailing", "", Sub() Dialog(New LeadGenSend, Sub(f) f.Init(Conn, ILeadGenSend.FormTypeEnum.EmailAndMerge), Sub(f) f.ShowForm()))
         J("C13", "Customers", "Warranty Work Orders", "", Sub() WarrantyWorkOrders())
         J("D1", "Dispatch", "Dispatch Entry", "Dispatch Entry", Nothing)
-        J("D2", "Dispatch", "Dispatch Schedule", "", Nothing)
+        J("D2", "Dispatch", "Dispatch Schedule", "", Sub() Schedule().ShowForm(False, False))
         J("D3", "Dispatch", "Dispatch Board", "Electronic Dispatch Board", Nothing)
         J("D4", "Dispatch", "Update Dispatch Status", "", Nothing)
         J("D5", "Dispatch", "Mobile Messages", "", Sub() Dialog(New EDBViewMsg, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.ShowDialog()))
         J("D6", "Dispatch", "Map", "Enable Maps", Sub() CType(LoadMapObject(), MapPointForm).ShowForm())
         J("D7", "Dispatch", "Optimize Route", "", Sub() Info("The route assistant starts from a dispatch in Dispatch Entry (its job and address)."))
-        J("D8", "Dispatch", "Print Dispatch Tickets", "", Nothing)
-        J("D9", "Dispatch", "Agreement Sub-Tasks", "", Nothing)
+        J("D8", "Dispatch", "Print Dispatch Tickets", "", Sub() PrintDispatchTicket())
+        J("D9", "Dispatch", "Agreement Sub-Tasks", "", Sub() Info("An agreement task's sub-tasks are shown from the agreement (Service Agreements)."))
         J("D10", "Dispatch", "Jobs", "", Sub() Info("Jobs are kept by JobRecord and closed by JobClose from the invoices and dispatches that name them."))
         J("D11", "Dispatch", "Online Scheduling Sync", "", Sub() Info("FizzProcess sends customers and visits to the online scheduling service from dispatching."))
         J("E1", "Sales", "Sales Invoicing", "Sales Invoicing", Nothing)
@@ -123,7 +130,7 @@ Public Class frmMDI
         J("E8", "Sales", "Design Printed Forms", "", Sub() Dialog(New CustomForms, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.SetLicense(m_Lic), Sub(f) f.ShowForm()))
         J("E9", "Sales", "Point of Sale Setup", "", Sub() Call New POSSetupForm().ShowForm(m_Props))
         J("F1", "Agreements", "Service Agreements", "Enter Service Agreements", Nothing)
-        J("F2", "Agreements", "Post Agreement Schedules", "", Nothing)
+        J("F2", "Agreements", "Post Agreement Schedules", "", Sub() Dialog(New PostSAForm With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
         J("F3", "Agreements", "Post Monthly Invoices", "Post Monthly Invoices", Nothing)
         J("F4", "Agreements", "Agreement Reserve Back-load", "", Sub() Dialog(New AgreementReserveBackload With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("F5", "Agreements", "Order Agreement Parts", "", Sub() OrderParts(Function(f) f.OrderAgreementParts()))
@@ -132,11 +139,11 @@ Public Class frmMDI
                                                                                                      w.SetProperties(m_Props) : w.SetLicenseObject(m_Lic) : w.ShowForm() : w.SetParentWindow(h)
                                                                                                      Return w
                                                                                                  End Function))
-        J("G2", "Receivables", "Make Deposit", "", Nothing)
+        J("G2", "Receivables", "Make Deposit", "", Sub() Dialog(New ReceivablesDeposit With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("G3", "Receivables", "Cancel Payment or Credit", "Cancel Payments/Credits", Sub() CancelPayment(PickCustomer()))
         J("G4", "Receivables", "Print Statements", "", Nothing)
-        J("G5", "Receivables", "Display Statement", "", Nothing)
-        J("G6", "Receivables", "Collection Call", "", Nothing)
+        J("G5", "Receivables", "Display Statement", "", Sub() ShowChild(New frmReceivablesDispStatement With {.LogonName = LogonName, .LogonDate = LogonDate, .CustNo = PickCustomer()}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.Initialize(), Sub(f) f.LoadCustomer()))
+        J("G6", "Receivables", "Collection Call", "", Sub() Info("Collection calls are recorded from the customer work space (Customer Work Space)."))
         J("G7", "Receivables", "Memorized Transactions", "", Nothing)
         J("H1", "Purchasing", "Purchase Orders and Bills", "Enter Bills", Sub() Child("Purchase Orders and Bills", "Save|Clear|Delete|Print|Email|Save and Receive Items|Save and Create Bill|Print Barcodes|Scan Barcodes|History|Help|Exit", Function(h)
                                                                                                                  Dim w As New PurchaseOrderForm With {.CurrentUser = LogonName, .LogonDate = LogonDate}
@@ -160,8 +167,8 @@ Public Class frmMDI
         J("I2", "Inventory", "Adjust Inventory", "", Sub() Dialog(New InventoryAdjustment With {.LogonName = LogonName, .SelectedDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
         J("I3", "Inventory", "Warehouse Transfer", "", Sub() Dialog(New InventoryWarehouseTransfer With {.SelectedDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("I4", "Inventory", "Job Transfer", "", Sub() Dialog(New clsInventoryJobTransfer, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
-        J("I5", "Inventory", "Quantities by Warehouse", "", Nothing)
-        J("I6", "Inventory", "Serial Numbers", "", Nothing)
+        J("I5", "Inventory", "Quantities by Warehouse", "", Sub() QuantitiesByWarehouse(InventorySearch(True)))
+        J("I6", "Inventory", "Serial Numbers", "", Sub() Info("Serial numbers are picked for the serialised part on an invoice line (Sales Invoicing)."))
         J("I7", "Inventory", "Import Flat Rate Price Book", "", Sub() Dialog(New ImportCallahanRoachFRP With {.LogonName = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("I8", "Inventory", "Item Labels", "", Sub() Dialog(New LabelConfigure, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("I9", "Inventory", "Export to Mobile Devices", "", Sub() Dialog(New ExportMobileInventory, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
@@ -193,7 +200,7 @@ Public Class frmMDI
         J("L1", "Posting", "Post to QuickBooks", "", Sub() Dialog(New frmQuickBooksPost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.ShowDialog()))
         J("L2", "Posting", "Add QuickBooks Account", "", Sub() Dialog(New QBWizAddQBAcct, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("L3", "Posting", "Post to Peachtree", "", Sub() Dialog(New frmPeachtreePost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.InitializeForm(), Sub(f) f.ShowDialog()))
-        J("L4", "Posting", "Integration Log", "", Nothing)
+        J("L4", "Posting", "Integration Log", "", Sub() Dialog(New frmIntegrationLogDisplay, Sub(f) f.SetConnection(Conn), Sub(f) f.ShowDialog()))
         J("M1", "Reports", "Saved Report Filters", "", Nothing)
         J("M2", "Reports", "Balance Sheet", "", Sub() Report(New ReportBalanceSheet))
         J("M3", "Reports", "Sales Report", "", Sub() Report(New ReportSales With {.ReportType = ReportSales.eSalesReportType.eSalesReportNormal}))
@@ -400,7 +407,14 @@ Public Class frmMDI
     End Function
 
     Private Sub tb_ToolClick(ByVal sender As Object, ByVal e As ToolClickEventArgs) Handles tb.ToolClick
-        RunCommand(e.Tool.Key)
+        If e.Tool.Key = ActivitiesToolbar.CONFIGURE_ID Then RunCommand("A6") Else RunCommand(e.Tool.Key)
+    End Sub
+
+    ''' <summary>Until the user configures it, every activity is pinned to the Standard toolbar.</summary>
+    Private Sub m_Activities_CreateDefaults() Handles m_Activities.CreateDefaults
+        For Each objItem As ActivitiesToolbar.ActivityItem In m_Activities.Items
+            objItem.DisplayOnMain = True
+        Next
     End Sub
 
     Private Sub m_Dashboard_Drilldown(ByVal szDrillDown As String) Handles m_Dashboard.Drilldown
@@ -476,12 +490,44 @@ Public Class frmMDI
         MsgBox(szText, MsgBoxStyle.Information)
     End Sub
 
-    ''' <summary>The customer search; the customer chosen ("" when cancelled).</summary>
-    Private Function PickCustomer() As String
+    ''' <summary>The customer search; the customer (and location) chosen ("" when cancelled).</summary>
+    Private Function PickCustomer(Optional ByRef szLocNo As String = "") As String
         Dim objSearch As New CustSearch
         If Not objSearch.Show(Conn, m_Props) Then Return ""
+        szLocNo = objSearch.LocationNumber
         Return objSearch.CustomerNumber
     End Function
+
+    Private Sub MergeCustomers()
+        Dim szLocNo As String = ""
+        Dim szCustNo As String = PickCustomer(szLocNo)
+        If szCustNo = "" Then Exit Sub
+        Dialog(New MergeCustomer With {.CurrentUser = LogonName}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetSourceCustomerLocation(szCustNo, szLocNo), Sub(f) f.ShowDialog())
+    End Sub
+
+    Private Function Schedule() As DispatchScheduleForm
+        Dim objSchedule As New DispatchScheduleForm With {.LogonName = LogonName, .LogonDate = LogonDate}
+        objSchedule.SetPropertiesObject(m_Props)
+        objSchedule.SetQuickBooksObject(m_QB)
+        objSchedule.SetPeachtreeObject(m_PT)
+        Return objSchedule
+    End Function
+
+    ''' <summary>A dispatch picked on the schedule (search mode) is printed as its ticket.</summary>
+    Private Sub PrintDispatchTicket()
+        Dim objSchedule As DispatchScheduleForm = Schedule()
+        If Not objSchedule.ShowForm(True, True) OrElse objSchedule.SelectedDispatch = "" Then Exit Sub
+        Dim objPrint As New PrintDispatchTickets
+        objPrint.SetProperties(m_Props)
+        objPrint.SetQuickBooksObject(m_QB)
+        objPrint.SetPeachtreeObject(m_PT)
+        objPrint.PrintDispatch(objSchedule.SelectedDispatch)
+    End Sub
+
+    Private Sub QuantitiesByWarehouse(ByVal objItem As SolveTia.Models.InventoryItemModel)
+        If objItem Is Nothing Then Exit Sub
+        Dialog(New frmInvViewQuan, Sub(f) f.SetConnection(Conn), Sub(f) f.Part = objItem.Name, Sub(f) f.ShowDialog())
+    End Sub
 
     Private Sub CustomerDocuments(ByVal szCustNo As String)
         If szCustNo = "" Then Exit Sub
