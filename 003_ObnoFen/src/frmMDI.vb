@@ -69,8 +69,8 @@ Public Class frmMDI
         J("A4", "File", "Welcome", "", Sub() SwitchCompany(ChooseCompany(New OpenFirstTime().ShowForm())))
         J("A5", "File", "Home", "", Sub() ShowDashboard())
         J("A6", "File", "Configure Activities Toolbar", "", Sub() m_Activities.Configure())
-        J("A7", "System", "System Setup", "System Setup", Nothing)
-        J("A8", "System", "Users and Security", "", Nothing)
+        J("A7", "System", "System Setup", "System Setup", Sub() Dialog(New SystemSetup, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetLicense(m_Lic), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
+        L("A8", "System", "Users and Security", "", FormSetupLists.ListTypeEnum.Users)
         J("A9", "System", "Account Manager Password", "", Sub() Call New AccountManagerPassword With {.PropertiesObj = m_Props}.Show())
         J("A10", "Help", "About", "", Sub() Dialog(New About, Sub(f) f.SetProperties(m_Props, m_Lic), Sub(f) f.SetCompany(m_Company), Sub(f) f.SetVersion(Application.ProductVersion), Sub(f) f.SetCompileDate(IO.File.GetLastWriteTime(Application.ExecutablePath).ToShortDateString), Sub(f) f.ShowDialog()))
         J("A11", "Help", "Check for Updates", "Download Updates", Sub() CheckForUpdates())
@@ -78,29 +78,49 @@ Public Class frmMDI
         J("A12s", "System", "Back-up Schedule", "", Sub() Call New BackupSchedule With {.ConnectionObject = Conn, .Server = m_Company.Server, .Database = m_Company.Database}.ShowForm())
         J("A13", "System", "View Database Tables", "", Sub() ShowChild(New frmViewDatabaseTables With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props)))
         J("A13r", "System", "Repair Database", "", Sub() Call New SQLRepair With {.Server = m_Company.Server, .Database = m_Company.Database, .User = m_Company.User, .Password = m_Company.Password, .Protocol = m_Company.Protocol, .WindowsAuthenticate = m_Company.WindowsAuthenticate}.Show())
+        J("A13c", "System", "Update Database Structure", "", Sub() Dialog(New ConvertDatabase, Sub(f) f.SetConnection(Conn), Sub(f) f.SetVersion(New SetupWizard().Version), Sub(f) Info(If(f.Convert(), "The database is up to date.", f.ErrorDescription()))))
         J("A14", "System", "Next Invoice Number", "", Sub() Call New NextNumber().ShowForm(Conn, "Next Invoice Number", "Invoice", 8))
         J("A15", "System", "Monthly Maintenance", "", Sub() Call New MonthlyMaintenance With {.ConnectionObject = Conn, .PropertiesObject = m_Props, .LogonDate = LogonDate}.ShowForm())
         J("A15s", "Help", "Send Data to Support", "", Sub() Call New SendSupport().ShowForm(m_Props, m_Lic.Customer))
         J("A16", "Help", "Enter License", "", Sub() EnterLicense(Conn, m_Lic))
-        J("B1", "Lists", "Customer Codes", "Enter Sort Codes", Nothing)
-        J("B2", "Lists", "Import Zip Codes", "", Sub() ImportZipCodes())
+        L("B1", "Lists", "Sort Codes", "Enter Sort Codes", FormSetupLists.ListTypeEnum.SortCodes)
+        L("B1c", "Lists", "Credit Ratings", "Enter Credit Ratings", FormSetupLists.ListTypeEnum.CreditRating)
+        L("B1l", "Lists", "Labor Rates", "Enter Customer Labor Rates", FormSetupLists.ListTypeEnum.LaborRates)
+        L("B1a", "Lists", "Collection Action Codes", "", FormSetupLists.ListTypeEnum.CollectionActionCodes)
+        L("B1h", "Lists", "History Codes", "", FormSetupLists.ListTypeEnum.HistoryCodes)
+        L("B2", "Lists", "Zip Codes", "", FormSetupLists.ListTypeEnum.ZipCodes)
+        J("B2i", "Lists", "Import Zip Codes", "", Sub() ImportZipCodes())
         J("B3", "Lists", "Custom Customer Fields", "Define Custom Customer Fields", Sub() Call New CustomDefine With {.ConnectionObject = Conn, .TableName = "Customer"}.ShowForm())
-        J("B4", "Lists", "Dispatch Codes", "Enter Dispatch Types", Nothing)
-        J("B5", "Lists", "Dispatch Boards", "", Nothing)
-        J("B6", "Lists", "Inventory Codes", "", Nothing)
-        J("B7", "Lists", "Billing Codes", "", Nothing)
-        J("B8", "Lists", "Tasks and Tools", "", Nothing)
-        J("B9", "Lists", "Chart of Accounts and Departments", "", Nothing)
-        J("B10", "Lists", "Terms", "Setup Terms", Nothing)
-        J("B11", "Lists", "Sales Tax Codes", "Enter Tax Codes", Nothing)
-        J("B12", "Lists", "Payment Methods and Sales Sort Codes", "Enter Sales Sort Codes", Nothing)
-        J("B13", "Lists", "Employees", "Enter Employees", Nothing)
-        J("B14", "Lists", "Payroll Codes", "", Nothing)
+        L("B4", "Lists", "Status Codes", "", FormSetupLists.ListTypeEnum.StatusCodes)
+        L("B4t", "Lists", "Dispatch Types", "Enter Dispatch Types", FormSetupLists.ListTypeEnum.DispatchType)
+        L("B4p", "Lists", "Priorities", "", FormSetupLists.ListTypeEnum.Priorities)
+        L("B4n", "Lists", "Non-Technician Board Columns", "", FormSetupLists.ListTypeEnum.NonTechDispatchColumn)
+        L("B4s", "Lists", "Service Requests", "", FormSetupLists.ListTypeEnum.ServiceRequests)
+        L("B4r", "Lists", "Reasons Quotes Are Rejected", "", FormSetupLists.ListTypeEnum.ReasonQuoteRejected)
+        L("B5", "Lists", "Dispatch Boards", "", FormSetupLists.ListTypeEnum.DispatchBoards)
+        L("B6", "Lists", "Inventory Categories", "", FormSetupLists.ListTypeEnum.Categories)
+        L("B6p", "Lists", "Price Books", "", FormSetupLists.ListTypeEnum.PriceBooks)
+        L("B6w", "Lists", "Warehouses", "", FormSetupLists.ListTypeEnum.Warehouse)
+        L("B6m", "Lists", "Markup Codes", "", FormSetupLists.ListTypeEnum.FormInvMarkupCodes)
+        L("B6s", "Lists", "Shipping Methods", "", FormSetupLists.ListTypeEnum.ShippingMethod)
+        L("B6j", "Lists", "Job Classes", "", FormSetupLists.ListTypeEnum.JobClass)
+        L("B7", "Lists", "Billing Codes", "", FormSetupLists.ListTypeEnum.BillingCodes)
+        L("B8", "Lists", "Master Tasks", "", FormSetupLists.ListTypeEnum.MasterTasks)
+        L("B8t", "Lists", "Tools", "", FormSetupLists.ListTypeEnum.Tools)
+        L("B9", "Lists", "Chart of Accounts", "", FormSetupLists.ListTypeEnum.ChartOfAccounts)
+        L("B9d", "Lists", "Departments", "", FormSetupLists.ListTypeEnum.Departments)
+        L("B10", "Lists", "Terms", "Setup Terms", FormSetupLists.ListTypeEnum.Terms)
+        L("B11", "Lists", "Sales Tax Codes", "Enter Tax Codes", FormSetupLists.ListTypeEnum.TaxCodes)
+        L("B12", "Lists", "Payment Methods", "", FormSetupLists.ListTypeEnum.PayMethods)
+        L("B12s", "Lists", "Sales Sort Codes", "Enter Sales Sort Codes", FormSetupLists.ListTypeEnum.SalesSortCodes)
+        L("B13", "Lists", "Employees", "Enter Employees", FormSetupLists.ListTypeEnum.Employee)
+        L("B14", "Lists", "Workers' Comp Codes", "", FormSetupLists.ListTypeEnum.WorkmansCompCodes)
+        L("B14c", "Lists", "Employee Commission Codes", "", FormSetupLists.ListTypeEnum.EmployeeCommissionCode)
         J("C1", "Customers", "Customer Entry", "Enter Customers", Nothing)
         J("C2", "Customers", "Search Customers", "", Sub() PickCustomer())
         J("C3", "Customers", "Merge Customers", "Merge Customer", Sub() MergeCustomers())
         J("C4", "Customers", "Customer Work Space", "", Nothing)
-        J("C5", "Customers", "Customer History", "", Nothing)
+        J("C5", "Customers", "Customer History", "", Sub() Info("A customer's service history is kept and shown in Customer Entry and the customer work space."))
         J("C6", "Customers", "Transfer History", "", Sub() Dialog(New HistoryTransfer, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
         J("C7", "Customers", "Customer Equipment", "", Sub() ShowChild(New frmEquipmentEntry, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetDefaultCustomer(PickCustomer())))
         J("C8", "Customers", "Attached Documents", "Attach Documents", Sub() CustomerDocuments(PickCustomer()))
@@ -120,18 +140,21 @@ Public Class frmMDI
         J("D9", "Dispatch", "Agreement Sub-Tasks", "", Sub() Info("An agreement task's sub-tasks are shown from the agreement (Service Agreements)."))
         J("D10", "Dispatch", "Jobs", "", Sub() Info("Jobs are kept by JobRecord and closed by JobClose from the invoices and dispatches that name them."))
         J("D11", "Dispatch", "Online Scheduling Sync", "", Sub() Info("FizzProcess sends customers and visits to the online scheduling service from dispatching."))
-        J("E1", "Sales", "Sales Invoicing", "Sales Invoicing", Nothing)
-        J("E2", "Sales", "Invoice Templates", "", Nothing)
+        J("E1", "Sales", "Sales Invoicing", "Sales Invoicing", Sub() Invoicing(SalesInvoicing.FormTypeEnum.Invoice))
+        J("E1q", "Sales", "Quotes", "Enter Quotes", Sub() Invoicing(SalesInvoicing.FormTypeEnum.Quote))
+        J("E1c", "Sales", "Credit Memos", "Enter Credit Memos", Sub() Invoicing(SalesInvoicing.FormTypeEnum.CreditMemo))
+        J("E1p", "Sales", "Point of Sale", "Sales Invoicing", Sub() Invoicing(SalesInvoicing.FormTypeEnum.POS))
+        J("E2", "Sales", "Invoice Templates", "", Sub() Dialog(New SalesTemplate, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.TemplateSearch()))
         J("E3", "Sales", "Tender", "", Sub() Info("The tender screen takes the payment of the invoice open in Sales Invoicing."))
-        J("E4", "Sales", "Charge Credit Card", "", Nothing)
-        J("E5", "Sales", "Cancel Card Payment", "", Nothing)
-        J("E6", "Sales", "Print / E-mail Invoices", "", Nothing)
-        J("E7", "Sales", "Import Mobile Invoices", "", Nothing)
+        J("E4", "Sales", "Charge Credit Card", "", Sub() ChargeCard(PickCustomer()))
+        J("E5", "Sales", "Cancel Card Payment", "", Sub() Info("A card payment is cancelled from Cancel Payment or Credit (its card void)."))
+        J("E6", "Sales", "Print / E-mail Invoice", "", Sub() PrintInvoice())
+        J("E7", "Sales", "Import Mobile Invoices", "", Sub() Info("Invoices and payments taken on the mobile devices are imported as they arrive with their dispatch."))
         J("E8", "Sales", "Design Printed Forms", "", Sub() Dialog(New CustomForms, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.SetLicense(m_Lic), Sub(f) f.ShowForm()))
         J("E9", "Sales", "Point of Sale Setup", "", Sub() Call New POSSetupForm().ShowForm(m_Props))
-        J("F1", "Agreements", "Service Agreements", "Enter Service Agreements", Nothing)
+        J("F1", "Agreements", "Service Agreements", "Enter Service Agreements", Sub() ShowChild(New frmAgreement With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetLicense(m_Lic), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT)))
         J("F2", "Agreements", "Post Agreement Schedules", "", Sub() Dialog(New PostSAForm With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
-        J("F3", "Agreements", "Post Monthly Invoices", "Post Monthly Invoices", Nothing)
+        J("F3", "Agreements", "Post Monthly Invoices", "Post Monthly Invoices", Sub() frmPostMonthlyInvoices.ShowForm(Me, m_Props, LogonDate, LogonName, m_Lic, m_QB, m_PT))
         J("F4", "Agreements", "Agreement Reserve Back-load", "", Sub() Dialog(New AgreementReserveBackload With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("F5", "Agreements", "Order Agreement Parts", "", Sub() OrderParts(Function(f) f.OrderAgreementParts()))
         J("G1", "Receivables", "Receive Payments", "Enter Payments", Sub() Child("Receive Payments", "Save|Clear|Auto Apply|Help|Exit", Function(h)
@@ -144,7 +167,12 @@ Public Class frmMDI
         J("G4", "Receivables", "Print Statements", "", Nothing)
         J("G5", "Receivables", "Display Statement", "", Sub() ShowChild(New frmReceivablesDispStatement With {.LogonName = LogonName, .LogonDate = LogonDate, .CustNo = PickCustomer()}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.Initialize(), Sub(f) f.LoadCustomer()))
         J("G6", "Receivables", "Collection Call", "", Sub() Info("Collection calls are recorded from the customer work space (Customer Work Space)."))
-        J("G7", "Receivables", "Memorized Transactions", "", Nothing)
+        J("G7", "Receivables", "Memorized Transactions", "", Sub() Child("Memorized Transactions", "", Function(h)
+                                                                                                   Dim w As New MemorizedTransactionView With {.CurrentUser = LogonName, .LogonDate = LogonDate}
+                                                                                                   w.SetConnectionObject(Conn) : w.SetProperties(m_Props) : w.SetLicenseObject(m_Lic) : w.SetQuickBooksObject(m_QB) : w.SetPeachtreeObject(m_PT)
+                                                                                                   w.ShowForm() : w.SetParentWindow(h)
+                                                                                                   Return w
+                                                                                               End Function))
         J("H1", "Purchasing", "Purchase Orders and Bills", "Enter Bills", Sub() Child("Purchase Orders and Bills", "Save|Clear|Delete|Print|Email|Save and Receive Items|Save and Create Bill|Print Barcodes|Scan Barcodes|History|Help|Exit", Function(h)
                                                                                                                  Dim w As New PurchaseOrderForm With {.CurrentUser = LogonName, .LogonDate = LogonDate}
                                                                                                                  w.SetConnection(Conn) : w.SetProperties(m_Props) : w.SetQuickBooksObject(m_QB) : w.SetPeachtreeObject(m_PT)
@@ -163,7 +191,7 @@ Public Class frmMDI
         J("H6", "Purchasing", "Parts on Order", "", Sub() Dialog(New PartsOnOrder, Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowDialog(Conn, m_Props, LogonName, "", "")))
         J("H7", "Purchasing", "Vendors", "", Sub() Info("Vendors are kept by VendorRecord; their entry screen is not part of this program."))
         J("H8", "Purchasing", "Pay Bills", "", Sub() Dialog(New PayablesPayBills With {.CurrentUser = LogonName, .LogonDate = LogonDate, .PayToDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
-        J("I1", "Inventory", "Inventory Items", "", Nothing)
+        J("I1", "Inventory", "Inventory Items", "", Sub() ShowChild(New frmInventoryEntry With {.LogonName = LogonName}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.AddNew()))
         J("I2", "Inventory", "Adjust Inventory", "", Sub() Dialog(New InventoryAdjustment With {.LogonName = LogonName, .SelectedDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
         J("I3", "Inventory", "Warehouse Transfer", "", Sub() Dialog(New InventoryWarehouseTransfer With {.SelectedDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("I4", "Inventory", "Job Transfer", "", Sub() Dialog(New clsInventoryJobTransfer, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
@@ -179,7 +207,7 @@ Public Class frmMDI
                                                                                   w.SetConnectionObject(Conn) : w.SetProperties(m_Props) : w.ShowForm() : w.SetParentWindow(h)
                                                                                   Return w
                                                                               End Function))
-        J("J3", "Ledger", "Journal Entry", "Enter Journal Transactions", Nothing)
+        J("J3", "Ledger", "Journal Entry", "Enter Journal Transactions", Sub() Dialog(New LedgerJournalEntry With {.CurrentUser = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("J4", "Ledger", "Print Checks", "Print Checks", Nothing)
         J("J5", "Ledger", "Reconcile Account", "Reconcile Account", Sub() Dialog(New LedgerReconcile With {.CurrentUser = LogonName, .StatementDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("J6", "Ledger", "Open Accounting Period", "Select Open Accounting Period", Sub() Call New LedgerOpenPeriod().ShowDialog(Conn, m_Props, LogonName))
@@ -196,12 +224,12 @@ Public Class frmMDI
         J("K7", "Payroll", "W-2 Electronic Filing", "", Sub() Info("The W-2 electronic filing file is written from the payroll year's records."))
         J("K8", "Payroll", "Print 1099 Forms", "", Nothing)
         J("K9", "Payroll", "Download Tax Formulas", "", Sub() Info("Download: " & New PayrollDownloadFormulas With {.ConnectionObject = Conn}.DownloadFormulas().ToString))
-        J("K10", "Payroll", "Payroll Items to Accounting", "", Nothing)
+        J("K10", "Payroll", "Payroll Items to Accounting", "", Sub() Info("Payroll items are matched to the accounting package's in System Setup (integration)."))
         J("L1", "Posting", "Post to QuickBooks", "", Sub() Dialog(New frmQuickBooksPost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.ShowDialog()))
         J("L2", "Posting", "Add QuickBooks Account", "", Sub() Dialog(New QBWizAddQBAcct, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("L3", "Posting", "Post to Peachtree", "", Sub() Dialog(New frmPeachtreePost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.InitializeForm(), Sub(f) f.ShowDialog()))
         J("L4", "Posting", "Integration Log", "", Sub() Dialog(New frmIntegrationLogDisplay, Sub(f) f.SetConnection(Conn), Sub(f) f.ShowDialog()))
-        J("M1", "Reports", "Saved Report Filters", "", Nothing)
+        J("M1", "Reports", "Saved Report Filters", "", Sub() Info("Each report's filters are saved and recalled in its filter window."))
         J("M2", "Reports", "Balance Sheet", "", Sub() Report(New ReportBalanceSheet))
         J("M3", "Reports", "Sales Report", "", Sub() Report(New ReportSales With {.ReportType = ReportSales.eSalesReportType.eSalesReportNormal}))
         J("M4", "Reports", "Receivables Aging", "", Sub() Report(New ReportRecAging))
@@ -243,6 +271,15 @@ Public Class frmMDI
         J("ID_APAgingDetail", "", "Payables Aging Detail", "", Sub() Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.APAgingDetail}))
         J("ID_ServiceAgreementReport", "", "Service Agreement Report", "", Sub() Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.ServiceAgreementReport}))
         J("Manage dESCO Account", "", "Manage Account", "", Sub() Info("The vendor-account screens (008_ValvaRio) are WPF windows, which don't run under Mono."))
+    End Sub
+
+    ''' <summary>A lookup list (FormSetupLists) as a job.</summary>
+    Private Sub L(ByVal szID As String, ByVal szGroup As String, ByVal szCaption As String, ByVal szPrivilege As String, ByVal eList As FormSetupLists.ListTypeEnum)
+        J(szID, szGroup, szCaption, szPrivilege, Sub()
+                                                      Dim objLists As New FormSetupLists With {.LogonName = LogonName}
+                                                      objLists.SetLicense(m_Lic) : objLists.SetCompany(m_Company) : objLists.SetQBObject(m_QB) : objLists.SetPTObject(m_PT)
+                                                      objLists.Show(Conn, m_Props, eList)
+                                                  End Sub)
     End Sub
 
     Private Sub J(ByVal szID As String, ByVal szGroup As String, ByVal szCaption As String, ByVal szPrivilege As String, ByVal Run As Action)
@@ -592,6 +629,35 @@ Public Class frmMDI
         Dim objAHS As New AmericanHomeShield With {.ConnectionObject = Conn, .PropertiesObject = m_Props, .LogonName = LogonName, .LogonDate = LogonDate}
         If Not (objAHS.GetEmails() AndAlso objAHS.ProcessEmails()) Then Info(objAHS.ErrorMessage)
         objAHS.Close()
+    End Sub
+
+    ''' <summary>A card charge for a customer: the card (entered or swiped), the amount, then the gateway's answer.</summary>
+    Private Sub ChargeCard(ByVal szCustNo As String)
+        If szCustNo = "" Then Exit Sub
+        Dim objCard As New SalesCreditCard With {.CustNo = szCustNo}
+        objCard.SetConnection(Conn) : objCard.SetProperties(m_Props)
+        If Not objCard.ShowDialog() Then Exit Sub
+        Dim frm As New InputForm
+        frm.Setup("Amount to charge:", "")
+        If Not frm.Show() Then Exit Sub
+        Dim objCharge As New CreditCardCharge With {.NameOnCard = objCard.NameOnCard, .CardNumber = objCard.CardNumber, .ExpireDate = objCard.ExpireDate,
+            .Track2Data = objCard.Track2Data, .SecurityCode = objCard.SecurityCode, .BillingZip = objCard.BillingZip, .Amount = Val(frm.Text)}
+        objCharge.SetProperties(m_Props)
+        Info(If(objCharge.ChargeCreditCard(), "Approved: " & objCharge.AuthorizationCode, "Not charged: " & objCharge.ErrorDescription()))
+    End Sub
+
+    Private Sub Invoicing(ByVal eType As SalesInvoicing.FormTypeEnum)
+        ShowChild(New frmSalesInvoicing With {.LogonName = LogonName, .LogonDate = LogonDate, .FormType = eType}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetLicense(m_Lic), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT))
+    End Sub
+
+    ''' <summary>An invoice, asked for by its number, printed (or e-mailed from the print window).</summary>
+    Private Sub PrintInvoice()
+        Dim frm As New InputForm
+        frm.Setup("Invoice number:", "")
+        If Not frm.Show() Then Exit Sub
+        Dim objPrint As New InvoicePrintEmail With {.LogonName = LogonName, .LogonDate = LogonDate}
+        objPrint.SetProperties(m_Props) : objPrint.SetLicense(m_Lic) : objPrint.SetQuickBooksObject(m_QB) : objPrint.SetPeachtreeObject(m_PT)
+        objPrint.PrintInvoice(frm.Text)
     End Sub
 
     Private Sub ImportZipCodes()
