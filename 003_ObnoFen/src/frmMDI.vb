@@ -438,7 +438,11 @@ Public Class frmMDI
         If objJob.Run Is Nothing Then
             MsgBox(objJob.Caption & ": this job's class is not in this build yet.", MsgBoxStyle.Information)
         ElseIf objJob.Privilege = "" OrElse CheckPrivilege(Conn, LogonName, objJob.Privilege) Then
-            objJob.Run()
+            Try
+                objJob.Run()
+            Catch ex As Exception
+                MsgBox(objJob.Caption & ": " & ex.Message, MsgBoxStyle.Exclamation)
+            End Try
         End If
         Return True
     End Function
