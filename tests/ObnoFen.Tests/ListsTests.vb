@@ -437,4 +437,69 @@ Public Class ListsTests
         Assert.True(sec.CheckPrivilege("Enter Customers", True))
         Assert.False(sec.CheckPrivilege("Enter Dispatch Types", True))
     End Sub
+    <Fact>
+    Public Sub InvoiceEmailedArrivesAtTheMailServer()
+        ' A mail server of the test's own: it takes one message and keeps what it was sent.
+        Dim listener As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, System.Net.IPEndPoint).Port
+        Dim received As String = ""
+        Dim server As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub() received = TakeOneMail(listener))
+
+        ' The company's mail server, as System Setup keeps it.
+        Dim props As New SolveTia.ESCProperties With {.ConnectionObject = m_Co.Conn}
+        props.Load()
+        props.set_ValueStr(SolveTia.ESCPropertiesBase.eProperties.propSMTPServer, "127.0.0.1")
+        props.set_ValueStr(SolveTia.ESCPropertiesBase.eProperties.propSMTPPort, CStr(port))
+        props.set_ValueStr(SolveTia.ESCPropertiesBase.eProperties.propSMTPServerUser, "")
+        props.Save()
+        SolveTia.ESCBase.ESCBase.Properties.SMTPSlAddr = "billing@zenta.example"
+
+        Dim job As New ObnoFen.InvoicePrintEmail
+        job.SetProperties(m_Co.Props)
+        job.LogonName = "ADMIN"
+        Dim messages As New List(Of String)
+        Dim answer As Timer = AnswerMessages(messages)
+        WhenShown("frmEmailSend", Sub(f) Click(f, "btnSend"))
+        job.EmailInvoice("0001001", "mark.johnson@example.com")
+        answer.Stop()
+        Assert.True(messages.Count = 0, String.Join(" | ", messages))
+        Assert.True(server.Wait(10000))
+        listener.Stop()
+        Assert.Contains("Subject: Invoice 0001001", received)
+        Assert.Contains("RCPT TO:<mark.johnson@example.com>", received)
+        Assert.Contains("Invoice 0001001.pdf", received)
+    End Sub
+
+    ''' <summary>Speaks SMTP to one client for one message and returns all it was sent.</summary>
+    Private Shared Function TakeOneMail(ByVal listener As System.Net.Sockets.TcpListener) As String
+        Using client As System.Net.Sockets.TcpClient = listener.AcceptTcpClient()
+            Dim stream As System.Net.Sockets.NetworkStream = client.GetStream()
+            Dim reader As New IO.StreamReader(stream, System.Text.Encoding.ASCII)
+            Dim writer As New IO.StreamWriter(stream, System.Text.Encoding.ASCII) With {.NewLine = vbCrLf, .AutoFlush = True}
+            Dim log As New System.Text.StringBuilder
+            writer.WriteLine("220 localhost ESMTP")
+            Do
+                Dim line As String = reader.ReadLine()
+                If line Is Nothing Then Exit Do
+                log.AppendLine(line)
+                Select Case line.Split(" "c)(0).ToUpperInvariant()
+                    Case "EHLO", "HELO" : writer.WriteLine("250 localhost")
+                    Case "DATA"
+                        writer.WriteLine("354 End data with <CR><LF>.<CR><LF>")
+                        Do
+                            line = reader.ReadLine()
+                            If line Is Nothing OrElse line = "." Then Exit Do
+                            log.AppendLine(line)
+                        Loop
+                        writer.WriteLine("250 OK queued")
+                    Case "QUIT"
+                        writer.WriteLine("221 Bye")
+                        Exit Do
+                    Case Else : writer.WriteLine("250 OK")
+                End Select
+            Loop
+            Return log.ToString()
+        End Using
+    End Function
 End Class
