@@ -325,6 +325,14 @@ Partial Public Class frmDashboard
 
     End Sub
 
+    ''' <summary>
+    ''' A disposed dashboard builds no panels: the timer still armed would run their queries on the
+    ''' company's closed connection.
+    ''' </summary>
+    Private Sub frmDashboard_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        m_TimerOpen.Stop()
+    End Sub
+
     ''' -----------------------------------------------------------------------------
     ''' <summary>
     ''' load the webview and navigate to the dashboard page

@@ -858,19 +858,19 @@ ClearDisplay:
     '=========================================================
     '      Event procedures that respond to lbl_Clicks
     '=========================================================
-    Private Sub lblPayment_0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPayment_0.Click, lblType_0.Click
+    Private Sub lblPayment_0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPayment_0.Click
         ClickPayment(0)
     End Sub
 
-    Private Sub lblPayment_1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPayment_1.Click, lblType_1.Click
+    Private Sub lblPayment_1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPayment_1.Click
         ClickPayment(1)
     End Sub
 
-    Private Sub lblPayment_2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPayment_2.Click, lblType_2.Click
+    Private Sub lblPayment_2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPayment_2.Click
         ClickPayment(2)
     End Sub
 
-    Private Sub lblPayment_3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPayment_3.Click, lblType_3.Click
+    Private Sub lblPayment_3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPayment_3.Click
         ClickPayment(3)
     End Sub
 
