@@ -22,7 +22,9 @@ Public Class StartTests
             Assert.Equal("ADMIN", co.User)
             Assert.Equal(TestDatabase, Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", "Database", ""))
 
-            Using frm As New ObnoFen.frmMDI
+            ' The dashboard's panels report what they can't reach (the vendor's update service) in message boxes.
+            Dim seen As New List(Of String)
+            Using answer As IDisposable = SalesUI.Messages(seen), frm As New ObnoFen.frmMDI
                 frm.SetCompany(co)
                 frm.Show()
                 Application.DoEvents()
