@@ -387,6 +387,8 @@ Public Class frmMDI
     End Sub
 
     Private Sub ShowDashboard()
+        ' Queued from Shown: the window may have closed before it runs.
+        If IsDisposed Then Exit Sub
         If m_Dashboard Is Nothing Then
             m_Dashboard = New DashboardForm
         Else
