@@ -438,6 +438,30 @@ Public Class ListsTests
         Assert.False(sec.CheckPrivilege("Enter Dispatch Types", True))
     End Sub
     <Fact>
+    Public Sub TermsListAddsATermThroughItsDialog()
+        Dim lists As New ObnoFen.FormSetupLists
+        lists.LogonName = "ADMIN"
+        lists.SetLicense(New ObnoFen.LansaZo)
+        lists.SetCompany(m_Co.Company)
+        ' The list window takes the name of its list.
+        WhenShown("Terms", Sub(f)
+                                       WhenShown("frmTerms", Sub(t)
+                                                                 Ctl(Of TextBox)(t, "txtTerm").Text = "Net 15"
+                                                                 Ctl(Of TextBox)(t, "txtNetDue").Text = "15"
+                                                                 Click(t, "btnOK")
+                                                             End Sub)
+                                       Dim tb As Object = f.GetType().GetField("_tb", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                                       tb.GetType().GetMethod("RaiseToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tb, New Object() {tb.Tools("Add New")})
+                                       f.Close()
+                                   End Sub)
+        lists.Show(m_Co.Conn, m_Co.Props, ObnoFen.FormSetupLists.ListTypeEnum.Terms)
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT NetDue FROM Terms WHERE Term = 'Net 15'", m_Co.Conn)
+        Assert.False(rs.EOF)
+        Assert.Equal(15, CInt(rs.Fields("NetDue").Value))
+        rs.Close()
+    End Sub
+    <Fact>
     Public Sub InvoiceEmailedArrivesAtTheMailServer()
         ' A mail server of the test's own: it takes one message and keeps what it was sent.
         Dim listener As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
