@@ -518,6 +518,17 @@ Public Class JournalEntry
         Return Lookup("SELECT [PeriodID] FROM [FinPeriod] WHERE [DateBegin] <= " & ConvertADODate(m_Conn, TranDate.Date) & " AND [DateEnd] >= " & ConvertADODate(m_Conn, TranDate.Date))
     End Function
 
+    ''' <summary>
+    ''' After a payroll check is written: a declining-balance pay item's remaining limit (EmployeePay.LimitPerEmp)
+    ''' goes down by what the check pays on it.
+    ''' </summary>
+    Public Sub UpdateDecliningBalances(ByVal Check As PayrollCalculateCheck)
+        For Each e As PayrollEarning In Check.Earnings
+            ExecuteParams(m_Conn, "UPDATE [EmployeePay] SET [LimitPerEmp] = [LimitPerEmp] - ? WHERE [EmpNo] = ? AND [PayItemID] = ? AND [PayItemID] IN (SELECT [ItemID] FROM [PRPayItem] WHERE [LimitType] = ?)",
+                          Math.Abs(e.Amount), Check.EmployeeNumber, e.PayItemID, CInt(PRLimitType.DecliningBalance))
+        Next
+    End Sub
+
     Public Function BeginDateFromPeriodID(Period As String) As Date Implements IJournalEntry.BeginDateFromPeriodID
         Dim s As String = Lookup("SELECT [DateBegin] FROM [FinPeriod] WHERE [PeriodID] = '" & SQLStr(Period) & "'")
         Return IIf(IsDate(s), CDate(s), Date.MinValue)

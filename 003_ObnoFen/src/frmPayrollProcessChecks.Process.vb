@@ -31,10 +31,8 @@ Partial Friend Class frmPayrollProcessChecks
         Do While Not rs.EOF
             calc.PayrollCheck = New SolveTia.Models.PayrollCheckModel
             calc.EmpNo = rs.Fields("EmpNo").Value
-            If calc.ProcessTimesheets() Then
-                calc.AddAdditionsDeductions()
-                If calc.AddTaxes() AndAlso calc.ApplyTaxes() AndAlso calc.PayrollCheck.GrossAmount <> 0 Then AddCheck(ToCheck(calc.PayrollCheck))
-            End If
+            ' ProcessTimesheets adds the wages, additions, deductions and taxes and works the check out.
+            If calc.ProcessTimesheets() AndAlso calc.PayrollCheck.GrossAmount <> 0 Then AddCheck(ToCheck(calc.PayrollCheck))
             rs.MoveNext()
         Loop
         rs.Close()
@@ -54,13 +52,14 @@ Partial Friend Class frmPayrollProcessChecks
         c.EmployeeAddress = m.EmployeeAddress
         c.PayPeriodType = CInt(m.PayPeriodType)
         For Each e As SolveTia.Models.PayrollEarningModel In m.Earnings
-            Dim pe As New PayrollEarning With {.PayItemID = e.PayItemID, .PayItemName = e.PayItemName, .Quantity = e.Quantity, .Rate = e.Rate, .Amount = e.Amount,
-                                               .AccountID = e.AccountID, .CompanyAccountID = e.CompanyAccountID, .VendorID = e.VendorID, .SalaryPercentage = e.SalaryPercentage}
+            Dim pe As New PayrollEarning(e.Quantity, e.Rate, e.PayItemID, e.PayItemName, e.JobID, e.JobClassID, e.DeptID, e.AccountID, e.PayItemType, e.PayType, e.PayTypeSub, e.PayAddDedType,
+                                         e.Limit, e.Current, e.CompanyAccountID, e.VendorID, e.WorkCompID, e.WorkCompRate, e.ReportingType, e.ExcludeWrite) With {.SalaryPercentage = e.SalaryPercentage, .Amount = e.Amount}
+            pe.TimeEntryIDList = e.TimeEntryIDList
             c.AddEarning(pe)
         Next
         For Each t As SolveTia.Models.PayrollTaxModel In m.Taxes
-            Dim pt As New PayrollTax With {.PayItemID = t.PayItemID, .PayItemName = t.PayItemName, .Amount = t.Amount, .AccountID = t.AccountID, .CompanyAccountID = t.CompanyAccountID,
-                                           .VendorID = t.VendorID, .JobID = t.JobID, .DeptID = t.DeptID}
+            Dim pt As New PayrollTax With {.PayItemID = t.PayItemID, .PayItemName = t.PayItemName, .Amount = t.Amount, .Taxable = t.Taxable, .ReportingType = t.ReportingType, .AccountID = t.AccountID,
+                                           .CompanyAccountID = t.CompanyAccountID, .VendorID = t.VendorID, .JobID = t.JobID & "", .DeptID = t.DeptID & ""}
             c.AddTax(pt)
         Next
         Return c

@@ -155,6 +155,19 @@ namespace SolveTia.Models
             PRRTAdvanceEIC = 990
         }
 
+        public PayrollEarningModel() { }
+
+        /// <summary>A check's line as the payroll run adds it: Amount starts at 0 and is worked out by PayrollCheck.Calculate.</summary>
+        public PayrollEarningModel(double quantity, double rate, string payItemID, string payItemName, string jobID, string jobClassID, string deptID, string accountID,
+            PRItemType itemType, PRPayType payType, PRPayTypeSub payTypeSub, PRAdditionDeductionType addDedType, double limit, double current, string companyAccountID,
+            string vendorID, string workCompID, double workCompRate, PRReportingType reportingType, bool excludeWrite = false)
+        {
+            _Quantity = (decimal)quantity; _Rate = (decimal)rate; _PayItemID = payItemID; _PayItemName = payItemName; _JobID = jobID; _JobClassID = jobClassID;
+            _DeptID = deptID; _AccountID = accountID; _PayItemType = itemType; _PayType = payType; _PayTypeSub = payTypeSub; _PayAddDedType = addDedType;
+            _Limit = (decimal)limit; _Current = (decimal)current; _CompanyAccountID = companyAccountID; _VendorID = vendorID; _WorkCompID = workCompID;
+            _WorkCompRate = (decimal)workCompRate; _ReportingType = reportingType; _ExcludeWrite = excludeWrite;
+        }
+
         private string _AccountID;
         public string AccountID { get { return _AccountID; } set { _AccountID = value; NotifyPropertyChanged("AccountID"); } }
         private bool _Active;
@@ -167,6 +180,16 @@ namespace SolveTia.Models
         public string CompanyAccountID { get { return _CompanyAccountID; } set { _CompanyAccountID = value; NotifyPropertyChanged("CompanyAccountID"); } }
         private bool _CompanyPaid;
         public bool CompanyPaid { get { return _CompanyPaid; } set { _CompanyPaid = value; NotifyPropertyChanged("CompanyPaid"); } }
+        private decimal _Current;
+        public decimal Current { get { return _Current; } set { _Current = value; NotifyPropertyChanged("Current"); } }
+        private string _DeptID;
+        public string DeptID { get { return _DeptID; } set { _DeptID = value; NotifyPropertyChanged("DeptID"); } }
+        private bool _ExcludeWrite;
+        public bool ExcludeWrite { get { return _ExcludeWrite; } set { _ExcludeWrite = value; NotifyPropertyChanged("ExcludeWrite"); } }
+        private string _JobClassID;
+        public string JobClassID { get { return _JobClassID; } set { _JobClassID = value; NotifyPropertyChanged("JobClassID"); } }
+        private string _JobID;
+        public string JobID { get { return _JobID; } set { _JobID = value; NotifyPropertyChanged("JobID"); } }
         private bool _IsSelected;
         public bool IsSelected { get { return _IsSelected; } set { _IsSelected = value; NotifyPropertyChanged("IsSelected"); } }
         private decimal _Limit;
@@ -199,5 +222,9 @@ namespace SolveTia.Models
         public List<string> TimeEntryIDList { get { return _TimeEntryIDList; } set { _TimeEntryIDList = value; NotifyPropertyChanged("TimeEntryIDList"); } }
         private string _VendorID;
         public string VendorID { get { return _VendorID; } set { _VendorID = value; NotifyPropertyChanged("VendorID"); } }
+        private string _WorkCompID;
+        public string WorkCompID { get { return _WorkCompID; } set { _WorkCompID = value; NotifyPropertyChanged("WorkCompID"); } }
+        private decimal _WorkCompRate;
+        public decimal WorkCompRate { get { return _WorkCompRate; } set { _WorkCompRate = value; NotifyPropertyChanged("WorkCompRate"); } }
     }
 }
