@@ -669,7 +669,7 @@ Partial Public Class frmSalesInvoicing
     End Sub
 
     Private Sub HeaderChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkOnHold.CheckedChanged, dteDate.Validated,
-            cbSortCode.Validated, tbPO.TextChanged, tbShipName.TextChanged, tbShipAddr1.Validating, tbShipAddr2.Validating, tbShipCSZ.Validating, tbJob.Validating
+            cbSortCode.Validated, cbForm.Validated, tbPO.TextChanged, tbPO.Validating, tbShipName.TextChanged, tbShipName.Validating, tbShipAddr1.Validating, tbShipAddr2.Validating, tbShipCSZ.Validating, tbJob.Validating
         If m_Filling OrElse m_Prop Is Nothing Then Return
         ReadHeaderFields()
         m_Modified = True
