@@ -66,7 +66,7 @@ Partial Public Class frmInventoryEntry
       AddHandler tbPartNumber.Validating, AddressOf tbPartNumber_Validating
    End Sub
 
-   Private Sub cbPartType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbPartType.SelectedIndexChanged
+   Private Sub cbPartType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbPartType.SelectedIndexChanged, cbPartType.SelectedValueChanged
 
       ' Selection changes made while the form is initializing are ignored.
       If m_bInitializing Then Exit Sub

@@ -77,4 +77,20 @@ Partial Public Class frmInventoryEntry
         e.KeyChar = Char.ToUpper(e.KeyChar)
     End Sub
 
+    ''' <summary>A subcategory chosen without a category brings its category with it.</summary>
+    Private Sub cbSubCategory_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbSubCategory.SelectedIndexChanged
+        If m_bInitializing OrElse Len(cbSubCategory.Value) = 0 OrElse Len(cbCategory.Value) > 0 Then Exit Sub
+        Dim szCat As Object = ScalarParams(m_objProperties.ConnectionObject, "", "SELECT [Cat] FROM [InvSCat] WHERE [SubCat] = ?", cbSubCategory.Value)
+        If Len(szCat & "") > 0 Then cbCategory.Value = szCat & ""
+    End Sub
+
+    ''' <summary>A history code, income account or price book typed must be one of the list.</summary>
+    Private Sub List_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cbHistoryCode.Validating, cbIncomeAccount.Validating, cbPriceBook.Validating
+        Dim cb As ctlADOFillCombo = sender
+        If cb.Text.Trim.Length > 0 AndAlso Len(cb.Value) = 0 Then
+            ShowMessageBox("'" & cb.Text & "' is not in the list.", MsgBoxStyle.Exclamation, "Inventory")
+            e.Cancel = True
+        End If
+    End Sub
+
 End Class
