@@ -116,10 +116,10 @@ Public Class frmMDI
         L("B13", "Lists", "Employees", "Enter Employees", FormSetupLists.ListTypeEnum.Employee)
         L("B14", "Lists", "Workers' Comp Codes", "", FormSetupLists.ListTypeEnum.WorkmansCompCodes)
         L("B14c", "Lists", "Employee Commission Codes", "", FormSetupLists.ListTypeEnum.EmployeeCommissionCode)
-        J("C1", "Customers", "Customer Entry", "Enter Customers", Nothing)
+        J("C1", "Customers", "Customer Entry", "Enter Customers", Sub() ShowChild(New frmCustomerEntry With {.CurrentUser = LogonName}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetLicense(m_Lic), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT)))
         J("C2", "Customers", "Search Customers", "", Sub() PickCustomer())
         J("C3", "Customers", "Merge Customers", "Merge Customer", Sub() MergeCustomers())
-        J("C4", "Customers", "Customer Work Space", "", Nothing)
+        J("C4", "Customers", "Customer Work Space", "", Sub() WorkSpace())
         J("C5", "Customers", "Customer History", "", Sub() Info("A customer's service history is kept and shown in Customer Entry and the customer work space."))
         J("C6", "Customers", "Transfer History", "", Sub() Dialog(New HistoryTransfer, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
         J("C7", "Customers", "Customer Equipment", "", Sub() ShowChild(New frmEquipmentEntry, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetDefaultCustomer(PickCustomer())))
@@ -129,10 +129,10 @@ Public Class frmMDI
         J("C11", "Customers", "Prospects", "", Sub() Info("Prospects are kept by ProspectRecord; their list screen is not part of this program."))
         J("C12", "Customers", "Lead Generation Mailing", "", Sub() Dialog(New LeadGenSend, Sub(f) f.Init(Conn, ILeadGenSend.FormTypeEnum.EmailAndMerge), Sub(f) f.ShowForm()))
         J("C13", "Customers", "Warranty Work Orders", "", Sub() WarrantyWorkOrders())
-        J("D1", "Dispatch", "Dispatch Entry", "Dispatch Entry", Nothing)
+        J("D1", "Dispatch", "Dispatch Entry", "Dispatch Entry", Sub() ShowChild(New frmDispatchEntry With {.LogonName = LogonName, .LogonDate = LogonDate, .License = m_Lic}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.SetMapPointObject(LoadMapObject())))
         J("D2", "Dispatch", "Dispatch Schedule", "", Sub() Schedule().ShowForm(False, False))
-        J("D3", "Dispatch", "Dispatch Board", "Electronic Dispatch Board", Nothing)
-        J("D4", "Dispatch", "Update Dispatch Status", "", Nothing)
+        J("D3", "Dispatch", "Dispatch Board", "Electronic Dispatch Board", Sub() DispatchBoard())
+        J("D4", "Dispatch", "Update Dispatch Status", "", Sub() Info("A technician's status on a call is changed on the dispatch board or in Dispatch Entry."))
         J("D5", "Dispatch", "Mobile Messages", "", Sub() Dialog(New EDBViewMsg, Sub(f) f.SetConnectionObject(Conn), Sub(f) f.ShowDialog()))
         J("D6", "Dispatch", "Map", "Enable Maps", Sub() CType(LoadMapObject(), MapPointForm).ShowForm())
         J("D7", "Dispatch", "Optimize Route", "", Sub() Info("The route assistant starts from a dispatch in Dispatch Entry (its job and address)."))
@@ -648,6 +648,25 @@ Public Class frmMDI
             .Track2Data = objCard.Track2Data, .SecurityCode = objCard.SecurityCode, .BillingZip = objCard.BillingZip, .Amount = Val(frm.Text)}
         objCharge.SetProperties(m_Props)
         Info(If(objCharge.ChargeCreditCard(), "Approved: " & objCharge.AuthorizationCode, "Not charged: " & objCharge.ErrorDescription()))
+    End Sub
+
+    ''' <summary>The customer work space in a window of the main window.</summary>
+    Private Sub WorkSpace()
+        Dim host As New Form With {.Text = "Customer Work Space", .MdiParent = Me, .WindowState = FormWindowState.Maximized}
+        host.Show()
+        Dim objWorkSpace As New Qualification With {.LogonName = LogonName, .LogonDate = LogonDate}
+        objWorkSpace.SetPropertiesObject(m_Props) : objWorkSpace.SetQuickBooksObject(m_QB) : objWorkSpace.SetPeachtreeObject(m_PT)
+        objWorkSpace.SetParentWindow(host)
+        objWorkSpace.Show()
+    End Sub
+
+    ''' <summary>The electronic dispatch board, a window of the main window (it refreshes itself while it is the active one).</summary>
+    Private Sub DispatchBoard()
+        Dim objBoard As New DispatchBoardForm With {.LogonName = LogonName, .LogonDate = LogonDate, .LicenseObject = m_Lic, .MapPointObject = LoadMapObject()}
+        objBoard.SetProperties(m_Props) : objBoard.SetQuickbooksObject(m_QB) : objBoard.SetPeachtreeObject(m_PT)
+        objBoard.InitializeForm()
+        objBoard.Form.MdiParent = Me
+        objBoard.Show()
     End Sub
 
     Private Sub Invoicing(ByVal eType As SalesInvoicing.FormTypeEnum)
