@@ -15,7 +15,9 @@ Public Class StartTests
         Dim conn As New SolveTia.DatabaseConnection
         conn.Open(net.ConnectionString("", True))
         conn.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
-        Dim szLast As String = Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", "Database", "")
+        ' The company remembered by this user's program stays as it was.
+        Dim names() As String = {"Server", "Database", "Protocol", "WindowsAuthenticate"}
+        Dim last() As Object = Array.ConvertAll(names, Function(n) Registry.GetValue("HKEY_CURRENT_USER\Software\ESC", n, Nothing))
         Try
             Dim co As ObnoFen.WelnoRix = ObnoFen.modMain.OpenSampleCompany(TestDatabase)
             Assert.True(co IsNot Nothing, ObnoFen.modMain.LastError)
@@ -43,7 +45,11 @@ Public Class StartTests
             End Using
             Assert.False(co.Opened)
         Finally
-            Registry.SetValue("HKEY_CURRENT_USER\Software\ESC", "Database", If(szLast, ""))
+            Using key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\ESC")
+                For i As Integer = 0 To names.Length - 1
+                    If last(i) Is Nothing Then key.DeleteValue(names(i), False) Else key.SetValue(names(i), last(i))
+                Next
+            End Using
             conn.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
             conn.Close()
         End Try
