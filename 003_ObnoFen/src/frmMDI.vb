@@ -201,30 +201,34 @@ Public Class frmMDI
         J("I8", "Inventory", "Item Labels", "", Sub() Dialog(New LabelConfigure, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("I9", "Inventory", "Export to Mobile Devices", "", Sub() Dialog(New ExportMobileInventory, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
         J("I10", "Inventory", "Import Text Files", "", Nothing)
-        J("J1", "Ledger", "Account Register", "View Account Register", Nothing)
+        J("J1", "Ledger", "Account Register", "View Account Register", Sub() Child("Account Register", "", Function(h)
+                                                                                                          Dim w As New LedgerRegister With {.CurrentUser = LogonName, .LogonDate = LogonDate}
+                                                                                                          w.SetConnectionObject(Conn) : w.SetProperties(m_Props) : w.ShowForm() : w.SetParentWindow(h)
+                                                                                                          Return w
+                                                                                                      End Function))
         J("J2", "Ledger", "General Journal", "", Sub() Child("General Journal", "", Function(h)
                                                                                   Dim w As New LedgerJournalView With {.CurrentUser = LogonName, .LogonDate = LogonDate}
                                                                                   w.SetConnectionObject(Conn) : w.SetProperties(m_Props) : w.ShowForm() : w.SetParentWindow(h)
                                                                                   Return w
                                                                               End Function))
         J("J3", "Ledger", "Journal Entry", "Enter Journal Transactions", Sub() Dialog(New LedgerJournalEntry With {.CurrentUser = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
-        J("J4", "Ledger", "Print Checks", "Print Checks", Nothing)
+        J("J4", "Ledger", "Print Checks", "Print Checks", Sub() Dialog(New LedgerPrintMultiChecks With {.CurrentUser = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("J5", "Ledger", "Reconcile Account", "Reconcile Account", Sub() Dialog(New LedgerReconcile With {.CurrentUser = LogonName, .StatementDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("J6", "Ledger", "Open Accounting Period", "Select Open Accounting Period", Sub() Call New LedgerOpenPeriod().ShowDialog(Conn, m_Props, LogonName))
         J("J7", "Ledger", "Close Fiscal Year", "Close Fiscal Year", Sub() Call New LedgerCloseFiscalYear().ShowDialog(Conn, m_Props, LogonName))
         J("J8", "Ledger", "Budgets", "Enter Budgets", Sub() Call New LedgerBudget().ShowDialog(Conn, LogonName))
         J("J9", "Ledger", "Pay Sales Tax", "Pay Tax", Sub() Dialog(New LedgerPaySalesTax With {.CurrentUser = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("J10", "Ledger", "Cash Flow Accounts", "", Sub() Info("The cash-flow accounts (CashFlowAccounts) are set in the cash-flow report."))
-        J("K1", "Payroll", "Time Entry", "Time Entry", Sub() Call New PayrollTimeEntryForm().AddNew(m_Props, LogonName))
-        J("K2", "Payroll", "Time Entry from Dispatches", "Time Entry", Sub() Dialog(New PayrollTimeEntryFlow With {.StartDate = LogonDate.AddDays(-6), .EndDate = LogonDate}, Sub(f) f.SetConnection(Conn, LogonName), Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
-        J("K3", "Payroll", "Timesheets", "Time Sheets", Sub() Call New PayrollTimesheetForm().ShowDialog(Conn, m_Props, LogonName))
-        J("K4", "Payroll", "Process Payroll", "View Payroll Transactions", Nothing)
-        J("K5", "Payroll", "Print Pay Stubs", "Print Payroll Check Stubs", Nothing)
-        J("K6", "Payroll", "Direct Deposit Files", "", Sub() Info("Direct-deposit (ACH and prenote) files are written by payroll processing."))
-        J("K7", "Payroll", "W-2 Electronic Filing", "", Sub() Info("The W-2 electronic filing file is written from the payroll year's records."))
-        J("K8", "Payroll", "Print 1099 Forms", "", Nothing)
-        J("K9", "Payroll", "Download Tax Formulas", "", Sub() Info("Download: " & New PayrollDownloadFormulas With {.ConnectionObject = Conn}.DownloadFormulas().ToString))
-        J("K10", "Payroll", "Payroll Items to Accounting", "", Sub() Info("Payroll items are matched to the accounting package's in System Setup (integration)."))
+        P("K1", "Time Entry", "Time Entry", Sub() Call New PayrollTimeEntryForm().AddNew(m_Props, LogonName))
+        P("K2", "Time Entry from Dispatches", "Time Entry", Sub() Dialog(New PayrollTimeEntryFlow With {.StartDate = LogonDate.AddDays(-6), .EndDate = LogonDate}, Sub(f) f.SetConnection(Conn, LogonName), Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
+        P("K3", "Timesheets", "Time Sheets", Sub() Call New PayrollTimesheetForm().ShowDialog(Conn, m_Props, LogonName))
+        P("K4", "Process Payroll", "View Payroll Transactions", Sub() Dialog(New PayrollProcessAllChecks With {.CurrentUser = LogonName, .LoginID = m_Lic.Customer}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.Process()))
+        P("K5", "Print Pay Stubs", "Print Payroll Check Stubs", Sub() Dialog(New LedgerPrintPayrollStubs With {.CurrentUser = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
+        P("K6", "Direct Deposit Files", "", Sub() Info("Direct-deposit (ACH and prenote) files are written by payroll processing."))
+        P("K7", "W-2 Electronic Filing", "", Sub() Info("The W-2 electronic filing file is written from the payroll year's records."))
+        P("K8", "Print 1099 Forms", "", Nothing)
+        P("K9", "Download Tax Formulas", "", Sub() Info("Download: " & New PayrollDownloadFormulas With {.ConnectionObject = Conn}.DownloadFormulas().ToString))
+        P("K10", "Payroll Items to Accounting", "", Sub() Info("Payroll items are matched to the accounting package's in System Setup (integration)."))
         J("L1", "Posting", "Post to QuickBooks", "", Sub() Dialog(New frmQuickBooksPost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickbooksObject(m_QB), Sub(f) f.ShowDialog()))
         J("L2", "Posting", "Add QuickBooks Account", "", Sub() Dialog(New QBWizAddQBAcct, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("L3", "Posting", "Post to Peachtree", "", Sub() Dialog(New frmPeachtreePost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.InitializeForm(), Sub(f) f.ShowDialog()))
@@ -280,6 +284,22 @@ Public Class frmMDI
                                                       objLists.SetLicense(m_Lic) : objLists.SetCompany(m_Company) : objLists.SetQBObject(m_QB) : objLists.SetPTObject(m_PT)
                                                       objLists.Show(Conn, m_Props, eList)
                                                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A payroll job: payroll needs the licence's payroll feature, then ESC Accounting as the accounting
+    ''' package, checked in that order as the employee entry checks them; without them the job stops there.
+    ''' </summary>
+    Private Sub P(ByVal szID As String, ByVal szCaption As String, ByVal szPrivilege As String, ByVal Run As Action)
+        J(szID, "Payroll", szCaption, szPrivilege, If(Run Is Nothing, Nothing, Sub()
+                                                                                  If Not m_Lic.FeaturePayroll Then
+                                                                                      MsgBox("Payroll is not part of this license.", MsgBoxStyle.Exclamation, szCaption)
+                                                                                  ElseIf m_Props.Value(ESCPropertiesBase.eProperties.propAcctPackageInt) <> ESCProperties.eAcctPackage.ESCAccounting Then
+                                                                                      MsgBox("Your Accounting setup does not support this option", MsgBoxStyle.Exclamation, szCaption)
+                                                                                  Else
+                                                                                      Run()
+                                                                                  End If
+                                                                              End Sub))
     End Sub
 
     Private Sub J(ByVal szID As String, ByVal szGroup As String, ByVal szCaption As String, ByVal szPrivilege As String, ByVal Run As Action)

@@ -333,4 +333,51 @@ Public Class PurchasingTests
         Assert.Equal("Filters used in the shop", rs.Fields("TransDesc").Value)
         rs.Close()
     End Sub
+
+    ''' <summary>The main window on the test company, not shown: closing it would close the company.</summary>
+    Private Function MainWindow() As ObnoFen.frmMDI
+        Dim frm As New ObnoFen.frmMDI
+        frm.SetCompany(m_Co.Sample.Company)
+        Return frm
+    End Function
+
+    ''' <summary>The account register (command J1): the checking account's period shows a posted entry as a payment.</summary>
+    <Fact>
+    Public Sub AccountRegisterCommandShowsAPostedEntry()
+        Dim entry As New ObnoFen.LedgerJournalEntry With {.CurrentUser = "ADMIN", .LogonDate = #3/25/2024#}
+        entry.SetConnection(m_Co.Conn)
+        entry.SetProperties(m_Co.Props)
+        EnterJournal("Register check", 40, 40)
+        entry.ShowDialog()
+        Assert.NotEqual("", entry.LastSavedTransaction)
+
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        Using frm As ObnoFen.frmMDI = MainWindow()
+            Assert.True(frm.RunCommand("J1"))
+            ' The register is parented into the window the command opened for it.
+            Dim host As Form = frm.MdiChildren.Single(Function(f) f.Text = "Account Register")
+            Dim reg As ObnoFen.frmLedgerRegister = host.Controls.OfType(Of Panel)().Single().Controls.OfType(Of ObnoFen.frmLedgerRegister)().Single()
+            CType(reg.TB.Tools("Period"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).Value = "202403"
+            CType(reg.TB.Tools("Account"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).Value = ItemAccount("100000")
+            Dim row As C1.Win.C1FlexGrid.Row = Enumerable.Range(1, reg.fgJournal.Rows.Count - 1).Select(Function(i) reg.fgJournal.Rows(i)).Single(Function(r) CStr(r("TransDesc")) = "Register check")
+            Assert.Equal(40.0, CDbl(row("Payment")))
+            Assert.Equal(entry.LastSavedTransaction, CStr(row("TransID")))
+        End Using
+        answer.Stop()
+        Assert.Empty(seen)
+    End Sub
+
+    ''' <summary>Process payroll (command K4): the sample company's licence has no payroll, so the job stops at the licence check.</summary>
+    <Fact>
+    Public Sub ProcessPayrollCommandStopsAtTheLicence()
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        Using frm As ObnoFen.frmMDI = MainWindow()
+            Assert.True(frm.RunCommand("K4"))
+        End Using
+        answer.Stop()
+        Assert.Equal({"Payroll is not part of this license."}, seen)
+        Assert.Null(ObnoFen.PublicForms.frmProcessChecks)
+    End Sub
 End Class
