@@ -478,10 +478,10 @@ Public Class JournalEntry
     End Function
 
     ''' <summary>
-    ''' The category of an account (its COA type); eAccountCatError when the account is unknown.
+    ''' The category of an account (COA.ID, the AcctCat it belongs to); eAccountCatError when the account is unknown.
     ''' </summary>
     Public Function AccountCategory(AccountID As String) As ILedger.AccountCategoryEnum Implements IJournalEntry.AccountCategory
-        Dim szType As String = Lookup("SELECT [Type] FROM [COA] WHERE [AccountID] = '" & SQLStr(AccountID) & "'")
+        Dim szType As String = Lookup("SELECT [ID] FROM [COA] WHERE [AccountID] = '" & SQLStr(AccountID) & "'")
         If szType.Length = 0 OrElse Val(szType) = 0 Then Return ILedger.AccountCategoryEnum.eAccountCatError
         Return CInt(Val(szType))
     End Function

@@ -100,13 +100,16 @@ Public Class SetupWizard
             rs.Close()
 
             Dim names() As String = {"Undeposited Funds", "Accounts Receivable", "Trade Discounts", "Late Charges", "Inventory", "Inventory Cost", "Accounts Payable", "Labor Cost", "Sales"}
-            Dim types() As String = {"A", "A", "E", "I", "A", "E", "L", "E", "I"}
+            Dim types() As String = {"01", "02", "15", "12", "03", "13", "07", "13", "11"}
             Dim boxes() As TextBox = {Accounts.Account0, Accounts.Account1, Accounts.Account2, Accounts.Account3, Accounts.Account4, Accounts.Account5, Accounts.Account6, Accounts.Account7, Accounts.Account8}
-            Dim cats() As String = {"A", "Assets", "L", "Liabilities", "Q", "Equity", "I", "Income", "E", "Expenses"}
+            ' The account categories (ILedger.AccountCategoryEnum: AcctCat.ID "01" to "15") in their groups.
+            Dim cats() As String = {"A", "Cash", "A", "Accounts Receivable", "A", "Inventory", "A", "Other Current Assets", "A", "Fixed Assets", "A", "Other Assets",
+                                    "L", "Accounts Payable", "L", "Other Current Liabilities", "L", "Long Term Liabilities", "L", "Owner's Equity",
+                                    "I", "Sales Income", "I", "Other Income", "E", "Cost of Sales", "E", "Overhead", "E", "Other Expenses"}
             rs.Open("SELECT * FROM [AcctCat]", conn, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
             For i As Integer = 0 To cats.Length - 1 Step 2
                 rs.AddNew()
-                rs.Fields("ID").Value = cats(i)
+                rs.Fields("ID").Value = Format(i \ 2 + 1, "00")
                 rs.Fields("Group").Value = cats(i)
                 rs.Fields("Desc").Value = cats(i + 1)
                 rs.Update()
@@ -119,7 +122,8 @@ Public Class SetupWizard
                     rs.Fields("Account").Value = boxes(i).Text.Trim
                     rs.Fields("AccountID").Value = Guid.NewGuid.ToString
                     rs.Fields("Desc").Value = names(i)
-                    rs.Fields("Type").Value = types(i)
+                    rs.Fields("Type").Value = "S"
+                    rs.Fields("ID").Value = types(i)
                     rs.Fields("Inactive").Value = 0
                     rs.Update()
                 End If
