@@ -213,7 +213,13 @@ Public Class frmMDI
                                                                               End Function))
         J("J3", "Ledger", "Journal Entry", "Enter Journal Transactions", Sub() Dialog(New LedgerJournalEntry With {.CurrentUser = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("J4", "Ledger", "Print Checks", "Print Checks", Sub() Dialog(New LedgerPrintMultiChecks With {.CurrentUser = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
-        J("J5", "Ledger", "Reconcile Account", "Reconcile Account", Sub() Dialog(New LedgerReconcile With {.CurrentUser = LogonName, .StatementDate = LogonDate}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
+        J("J5", "Ledger", "Reconcile Account", "Reconcile Account", Sub()
+                                                                        ' The account, statement date and balances are asked first.
+                                                                        Dim b As frmLedgerReconcileBegin = frmLedgerReconcileBegin.Create(m_Props, LogonName)
+                                                                        b.StatementDate = LogonDate
+                                                                        If b.ShowDialog() = DialogResult.OK Then Dialog(New LedgerReconcile With {.CurrentUser = LogonName, .Account = b.Account, .StatementDate = b.StatementDate, .BeginningBalance = b.BeginningBalance, .EndingBalance = b.EndingBalance}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog())
+                                                                        b.Dispose()
+                                                                    End Sub)
         J("J6", "Ledger", "Open Accounting Period", "Select Open Accounting Period", Sub() Call New LedgerOpenPeriod().ShowDialog(Conn, m_Props, LogonName))
         J("J7", "Ledger", "Close Fiscal Year", "Close Fiscal Year", Sub() Call New LedgerCloseFiscalYear().ShowDialog(Conn, m_Props, LogonName))
         J("J8", "Ledger", "Budgets", "Enter Budgets", Sub() Call New LedgerBudget().ShowDialog(Conn, LogonName))

@@ -291,14 +291,14 @@ Public Class PurchasingTests
     End Function
 
     ''' <summary>Enters debit and credit lines in the journal entry form once LedgerJournalEntry shows it, and saves.</summary>
-    Private Sub EnterJournal(ByVal Description As String, ByVal Debit As Double, ByVal Credit As Double)
+    Private Sub EnterJournal(ByVal Description As String, ByVal Debit As Double, ByVal Credit As Double, Optional ByVal Bank As String = "100000", Optional ByVal TransDate As Date = #3/25/2024#)
         UI.WhenShown("frmLedgerJournalEntry", Sub(f)
                                                   Dim je As ObnoFen.frmLedgerJournalEntry = f
-                                                  je.dtpDate.Value = #3/25/2024#
+                                                  je.dtpDate.Value = TransDate
                                                   je.txtDesc.Text = Description
                                                   EditCell(je, je.fgLines, 1, "Account", "401000")
                                                   EditCell(je, je.fgLines, 1, "Debit", Debit)
-                                                  EditCell(je, je.fgLines, 2, "Account", "100000")
+                                                  EditCell(je, je.fgLines, 2, "Account", Bank)
                                                   EditCell(je, je.fgLines, 2, "Credit", Credit)
                                                   je.btnSave.PerformClick()
                                                   If je.Visible Then je.DialogResult = DialogResult.Cancel
@@ -366,6 +366,72 @@ Public Class PurchasingTests
         End Using
         answer.Stop()
         Assert.Empty(seen)
+    End Sub
+
+    ''' <summary>The general journal (command J2): a posted entry's debit and credit lines in its period.</summary>
+    <Fact>
+    Public Sub GeneralJournalCommandListsAnEntrysLines()
+        Dim entry As New ObnoFen.LedgerJournalEntry With {.CurrentUser = "ADMIN", .LogonDate = #3/25/2024#}
+        entry.SetConnection(m_Co.Conn)
+        entry.SetProperties(m_Co.Props)
+        EnterJournal("Journal list check", 25, 25)
+        entry.ShowDialog()
+
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        Using frm As ObnoFen.frmMDI = MainWindow()
+            Assert.True(frm.RunCommand("J2"))
+            Dim host As Form = frm.MdiChildren.Single(Function(f) f.Text = "General Journal")
+            Dim view As ObnoFen.frmLedgerJournalView = host.Controls.OfType(Of Panel)().Single().Controls.OfType(Of ObnoFen.frmLedgerJournalView)().Single()
+            CType(view.TB.Tools("Period"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).Text = "Period 03/2024"
+            Dim lines = Enumerable.Range(1, view.fgJournal.Rows.Count - 1).Select(Function(i) view.fgJournal.Rows(i)).Where(Function(r) CStr(r("TransID")) = entry.LastSavedTransaction).ToList()
+            Assert.Equal({"100000:0:25", "401000:25:0"}, lines.Select(Function(r) r("Account") & ":" & Val(r("Debit") & "") & ":" & Val(r("Credit") & "")).OrderBy(Function(x) x).ToArray())
+        End Using
+        answer.Stop()
+        Assert.Empty(seen)
+    End Sub
+
+    ''' <summary>
+    ''' Reconcile (command J5): the account and statement are asked first; a statement that shows the
+    ''' entry paid matches the books (the current fiscal year's), and the entry's line is cleared.
+    ''' </summary>
+    <Fact>
+    Public Sub ReconcileCommandClearsTheMarkedLine()
+        ' The sample's fiscal years end; this month gets its period when they have.
+        Dim szPeriod As String = Today.ToString("yyyyMM")
+        If CInt(ObnoFen.modSQLParams.ScalarParams(m_Co.Conn, 0, "SELECT COUNT(*) FROM [FinPeriod] WHERE [PeriodID] = ?", szPeriod)) = 0 Then
+            ObnoFen.modSQLParams.ExecuteParams(m_Co.Conn, "INSERT INTO [FinFiscal] ([FiscalID], [FiscalStart], [Counter], [Name]) VALUES (?, ?, ?, ?)", szPeriod, New Date(Today.Year, Today.Month, 1), 9999, szPeriod)
+            ObnoFen.modSQLParams.ExecuteParams(m_Co.Conn, "INSERT INTO [FinPeriod] ([PeriodID], [FiscalID], [Counter], [DateBegin], [DateEnd]) VALUES (?, ?, 1, ?, ?)", szPeriod, szPeriod, New Date(Today.Year, Today.Month, 1), New Date(Today.Year, Today.Month, 1).AddMonths(1).AddDays(-1))
+        End If
+        Dim entry As New ObnoFen.LedgerJournalEntry With {.CurrentUser = "ADMIN", .LogonDate = Today}
+        entry.SetConnection(m_Co.Conn)
+        entry.SetProperties(m_Co.Props)
+        EnterJournal("Reconcile check", 30, 30, "103000", Today)
+        entry.ShowDialog()
+        Dim bank As String = ItemAccount("103000")
+
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        UI.WhenShown("frmLedgerReconcileBegin", Sub(f)
+                                                     Dim b As ObnoFen.frmLedgerReconcileBegin = f
+                                                     b.cbAccount.Value = bank
+                                                     b.dtpDate.Value = Today
+                                                     b.txtBeginBal.Text = "0.00"
+                                                     b.txtEndingBal.Text = "-30.00"
+                                                     UI.WhenShown("frmLedgerReconcile", Sub(g)
+                                                                                            Dim r As ObnoFen.frmLedgerReconcile = g
+                                                                                            EditCell(r, r.fgJournal, 1, "Cleared", True)
+                                                                                            r.TB.GetType().GetMethod("RaiseToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(r.TB, New Object() {r.TB.Tools("Save")})
+                                                                                            If r.Visible Then r.Close()
+                                                                                        End Sub)
+                                                     b.btnBegin.PerformClick()
+                                                 End Sub)
+        Using frm As ObnoFen.frmMDI = MainWindow()
+            Assert.True(frm.RunCommand("J5"))
+        End Using
+        answer.Stop()
+        Assert.Equal({"Reconciliation is complete."}, seen)
+        Assert.Equal(100, CInt(ObnoFen.modSQLParams.ScalarParams(m_Co.Conn, 0, "SELECT [Cleared] FROM [FinLedger] WHERE [TransID] = ? AND [AccountID] = ?", entry.LastSavedTransaction, bank)))
     End Sub
 
     ''' <summary>Process payroll (command K4): the sample company's licence has no payroll, so the job stops at the licence check.</summary>
