@@ -519,7 +519,7 @@ namespace ADODB
         public dynamic Value
         {
             get { return rs.Current()[col]; }
-            set { rs.SetValue(col, value); }
+            set { rs.SetValue(col, value is Field f ? f.Value : value); } // a Field given as a value: its Value, COM's default property
         }
 
         public object GetChunk(int Length)

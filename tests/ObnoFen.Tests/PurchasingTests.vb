@@ -420,7 +420,7 @@ Public Class PurchasingTests
                                                      b.txtEndingBal.Text = "-30.00"
                                                      UI.WhenShown("frmLedgerReconcile", Sub(g)
                                                                                             Dim r As ObnoFen.frmLedgerReconcile = g
-                                                                                            EditCell(r, r.fgJournal, 1, "Cleared", True)
+                                                                                            EditCell(r, r.fgJournal, Enumerable.Range(1, r.fgJournal.Rows.Count - 1).Single(Function(i) CStr(r.fgJournal.Rows(i)("TransID")) = entry.LastSavedTransaction), "Cleared", True)
                                                                                             r.TB.GetType().GetMethod("RaiseToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(r.TB, New Object() {r.TB.Tools("Save")})
                                                                                             If r.Visible Then r.Close()
                                                                                         End Sub)
@@ -432,6 +432,61 @@ Public Class PurchasingTests
         answer.Stop()
         Assert.Equal({"Reconciliation is complete."}, seen)
         Assert.Equal(100, CInt(ObnoFen.modSQLParams.ScalarParams(m_Co.Conn, 0, "SELECT [Cleared] FROM [FinLedger] WHERE [TransID] = ? AND [AccountID] = ?", entry.LastSavedTransaction, bank)))
+    End Sub
+
+    ''' <summary>Open accounting period (command J6): the period chosen in the list becomes the open one.</summary>
+    <Fact>
+    Public Sub OpenPeriodCommandOpensTheChosenPeriod()
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        UI.WhenShown("frmLedgerOpenPeriod", Sub(f)
+                                                 Dim op As ObnoFen.frmLedgerOpenPeriod = f
+                                                 op.fgPeriods.Row = Enumerable.Range(1, op.fgPeriods.Rows.Count - 1).Single(Function(i) CStr(op.fgPeriods.Rows(i)("Period")) = "01/2024")
+                                                 op.btnOK.PerformClick()
+                                             End Sub)
+        Using frm As ObnoFen.frmMDI = MainWindow()
+            Assert.True(frm.RunCommand("J6"))
+        End Using
+        answer.Stop()
+        Assert.Empty(seen)
+        Assert.Equal("202401", ObnoFen.modAccounting.OpenPeriod(m_Co.Conn))
+    End Sub
+
+    ''' <summary>Close fiscal year (command J7): the next year opens with the closed year's balance of the checking account.</summary>
+    <Fact>
+    Public Sub CloseFiscalYearCommandCarriesTheBalanceForward()
+        Dim entry As New ObnoFen.LedgerJournalEntry With {.CurrentUser = "ADMIN", .LogonDate = #3/25/2024#}
+        entry.SetConnection(m_Co.Conn)
+        entry.SetProperties(m_Co.Props)
+        EnterJournal("Year end check", 15, 15)
+        entry.ShowDialog()
+        Dim checking As String = ItemAccount("100000")
+        Dim closing As Double = CDbl(ObnoFen.modSQLParams.ScalarParams(m_Co.Conn, 0, "SELECT SUM([Amount]) FROM [ViewGeneralJournal] WHERE [AccountID] = ? AND [FiscalID] = '2024' AND [Active] = -1 AND [Voided] = 0", checking))
+
+        ' The question is answered Yes.
+        Dim seen As New List(Of String)
+        Dim answer As New Timer With {.Interval = 50}
+        AddHandler answer.Tick, Sub()
+                                    For Each m As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name.Contains("MessageBox")).ToList()
+                                        seen.Add(MessageText(m))
+                                        Dim yes As Button = m.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                        If yes IsNot Nothing Then yes.PerformClick() Else m.Close()
+                                    Next
+                                End Sub
+        answer.Start()
+        UI.WhenShown("frmLedgerCloseFiscalYear", Sub(f)
+                                                      Dim cf As ObnoFen.frmLedgerCloseFiscalYear = f
+                                                      cf.cbFiscal.SelectedIndex = cf.cbFiscal.FindStringExact("2024")
+                                                      cf.txtRetained.Text = "318000"
+                                                      cf.btnClose.PerformClick()
+                                                      If cf.Visible Then cf.Close()
+                                                  End Sub)
+        Using frm As ObnoFen.frmMDI = MainWindow()
+            Assert.True(frm.RunCommand("J7"))
+        End Using
+        answer.Stop()
+        Assert.Equal({"Close fiscal year 2024?", "Fiscal year 2024 is closed."}, seen)
+        Assert.Equal(closing, CDbl(ObnoFen.modSQLParams.ScalarParams(m_Co.Conn, 0, "SELECT SUM([Amount]) FROM [FinLedger] WHERE [AccountID] = ? AND [Source] = 0 AND [PeriodID] = '202601'", checking)), 2)
     End Sub
 
     ''' <summary>Process payroll (command K4): the sample company's licence has no payroll, so the job stops at the licence check.</summary>
