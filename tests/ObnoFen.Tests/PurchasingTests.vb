@@ -489,6 +489,30 @@ Public Class PurchasingTests
         Assert.Equal(closing, CDbl(ObnoFen.modSQLParams.ScalarParams(m_Co.Conn, 0, "SELECT SUM([Amount]) FROM [FinLedger] WHERE [AccountID] = ? AND [Source] = 0 AND [PeriodID] = '202601'", checking)), 2)
     End Sub
 
+    ''' <summary>Budgets (command J8): a month's budget for an income account is saved as the ledger's budget line (income credited).</summary>
+    <Fact>
+    Public Sub BudgetCommandSavesAMonthsBudget()
+        Dim seen As New List(Of String)
+        Dim answer As Timer = CollectMessages(seen)
+        Dim firstPeriod As String = ""
+        UI.WhenShown("frmLedgerBudget", Sub(f)
+                                             Dim bf As ObnoFen.frmLedgerBudget = f
+                                             bf.cbFiscal.SelectedIndex = bf.cbFiscal.FindStringExact("2024")
+                                             Dim row As Integer = Enumerable.Range(1, bf.fgBudget.Rows.Count - 1).Single(Function(i) CStr(bf.fgBudget(i, 0)) = "301000 Service Sales")
+                                             firstPeriod = CStr(bf.fgBudget(0, 1))
+                                             bf.fgBudget(row, 1) = 10000
+                                             bf.btnSave.PerformClick()
+                                             bf.Close()
+                                         End Sub)
+        Using frm As ObnoFen.frmMDI = MainWindow()
+            Assert.True(frm.RunCommand("J8"))
+        End Using
+        answer.Stop()
+        Assert.Equal({"The budget is saved."}, seen)
+        Assert.Equal("202401", firstPeriod)
+        Assert.Equal(-10000.0, CDbl(ObnoFen.modSQLParams.ScalarParams(m_Co.Conn, 0, "SELECT [Amount] FROM [FinLedger] WHERE [AccountID] = ? AND [Source] = 50 AND [PeriodID] = '202401'", ItemAccount("301000"))))
+    End Sub
+
     ''' <summary>Process payroll (command K4): the sample company's licence has no payroll, so the job stops at the licence check.</summary>
     <Fact>
     Public Sub ProcessPayrollCommandStopsAtTheLicence()
