@@ -435,6 +435,7 @@ Partial Public Class DispatchBoards
                     vsAssigned.Maximum = Math.Max(0, m_objDispatch.MaxScroll)
                     hsAssigned.Maximum = Math.Max(0, m_objDispatch.MaxHorzScroll)
                     vsUnassigned.Maximum = Math.Max(0, m_objUnassign.MaxScroll)
+                    hsUnassigned.Maximum = Math.Max(0, m_objUnassign.MaxHorzScroll)
                 Case Else
                     vsAssigned.Maximum = 0
                     hsAssigned.Maximum = 0
@@ -590,7 +591,7 @@ Partial Public Class DispatchBoards
         If SchType = eSchType.eTypeDispath Then DrawBitmap(e.Graphics, m_objUnassign.HeaderPersBitmap)
     End Sub
 
-    Private Sub Board_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles pAssigned.Resize, pUnassigned.Resize
+    Private Sub Board_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles pAssigned.Resize, pUnassigned.Resize, pnlRight.Resize
         If m_Initialized Then
             SetScrollRanges()
             RedrawBoard()

@@ -387,6 +387,8 @@ Public Class frmMDI
     End Sub
 
     Private Sub ShowDashboard()
+        ' Queued by Shown: a main window closed meanwhile shows no dashboard on its closed company.
+        If IsDisposed OrElse Not Visible OrElse m_Company Is Nothing OrElse Not m_Company.Opened Then Exit Sub
         If m_Dashboard Is Nothing Then
             m_Dashboard = New DashboardForm
         Else
