@@ -45,9 +45,9 @@ Partial Public Class frmAgreement
 
     ''' <summary>Labels and the type are kept without the spaces typed around them.</summary>
     Private Sub Text_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles tbType.Validating, tbUsageLabel.Validating, tbUsageLabel2.Validating, tbNotes.Validating
-        Dim tb As TextBoxBase = sender
-        If sender IsNot tbNotes AndAlso tb.Text <> tb.Text.Trim Then tb.Text = tb.Text.Trim
-        If sender Is tbNotes Then tb.Text = tb.Text.TrimEnd
+        Dim c As Control = sender
+        Dim szText As String = If(sender Is tbNotes, c.Text.TrimEnd, c.Text.Trim)
+        If c.Text <> szText Then c.Text = szText
     End Sub
 
     ''' <summary>The usage allowed and the overage charge cannot be negative; opening balances can.</summary>
