@@ -173,6 +173,24 @@ Public Class ListsTests
         preview.Close()
     End Sub
     <Fact>
+    Public Sub SalesTaxReportPreviewHoldsTheInvoiceTax()
+        Dim rpt As New ObnoFen.ReportSalesTax
+        rpt.SetProperties(m_Co.Props)
+        rpt.LogonName = "ADMIN"
+        ' The report opens on the logon month: the sample invoice's.
+        rpt.LogonDate = #1/20/2024#
+        WhenShown("ReportInterfaceForm", Sub(f) Click(f, "btnPreview"))
+        rpt.ShowForm()
+
+        Dim preview As Form = Application.OpenForms.Cast(Of Form)().Single(Function(x) x.Name = "frmC1ReportPreviewNew")
+        Dim search As C1.Win.C1Preview.C1PreviewTextSearchPanel = Ctl(Of C1.Win.C1Preview.C1PrintPreviewControl)(preview, "objPrintPreview").PreviewTextSearchPanel
+        search.Visible = True
+        search.Controls.OfType(Of TextBox)().Single().Text = "3.71"
+        search.Controls.OfType(Of Button)().Single().PerformClick()
+        Assert.Equal("Page 1", search.Controls.OfType(Of Label)().Single().Text)
+        preview.Close()
+    End Sub
+    <Fact>
     Public Sub BackupIsMadeAndRestoredThroughTheBackupJob()
         Const Db As String = "obnofen_lists_backup"
         Dim sample As New ObnoFen.clsCreateSampleDatabase With {.Server = m_Co.Sample.Server, .DatabaseName = Db, .XMLFilename = m_Co.Sample.XMLFilename}
