@@ -215,6 +215,10 @@ Partial Public Class frmDispatchEntry
         m_cbStatusEditor.FillNameValue(ctlADOFillCombo.FillTypeEnum.StatusCodes, "", "", False)
         m_cbTechEditor.FillNameValue(ctlADOFillCombo.FillTypeEnum.Tech, "", "", False)
         m_cbWarehouseEditor.FillNameValue(ctlADOFillCombo.FillTypeEnum.Warehouse, "", "", False)
+        ctlBalances.LogonDate = m_dtLogon
+        ctlBalances.SetQuickbooksObject(m_objQB)
+        ctlBalances.SetPeachtreeObject(m_objPT)
+        ctlBalances.SetProperties(m_objProperties)
         With ctlEquipmentGrid
             .SetProperties(m_objProperties)
             .LogonName = m_szLogonName
@@ -227,7 +231,10 @@ Partial Public Class frmDispatchEntry
 
         If m_szDispatchLoad.Length > 0 Then
             tbDispatch.Text = m_szDispatchLoad
-            FillFields(m_szDispatchLoad)
+            If FillFields(m_szDispatchLoad) Then
+                FillAddress()
+                FillLocation()
+            End If
         ElseIf Not String.IsNullOrEmpty(m_szCustomerLoad) Then
             NewDispatch(m_szCustomerLoad, m_szLocationLoad)
         End If
@@ -302,7 +309,7 @@ Partial Public Class frmDispatchEntry
         For Each cb As ctlADOFillCombo In New ctlADOFillCombo() {cbType, cbPriority, cbSalesSort, cbComplaint1, cbComplaint2, cbComplaint3, cbComplaint4}
             cb.Value = ""
         Next
-        For Each lbl As Label In New Label() {lblCompTime1, lblCompTime2, lblCompTime3, lblCompTime4}
+        For Each lbl As Label In New Label() {lblCompTime1, lblCompTime2, lblCompTime3, lblCompTime4, lblLocAddr, lblBillAddr, lblTerms, lblCredit}
             lbl.Text = ""
         Next
         m_szLocName = "" : m_szLocAdd1 = "" : m_szLocAdd2 = "" : m_szLocCity = "" : m_szLocState = "" : m_szLocZip = ""
@@ -330,6 +337,7 @@ Partial Public Class frmDispatchEntry
         With m_objDispatch
             .Customer = txtCustomer.Value
             .Location = cbLocation.Value
+            lblLocAddr.Text = AddressText(.Location, IAddressDisplay.AddressType.E_Addr_Location)
             If .Location.Length = 0 OrElse Not .FillLocation() Then Return
             m_szLocName = .Address.LocName
             m_szLocAdd1 = .Address.Add1
@@ -355,9 +363,27 @@ Partial Public Class frmDispatchEntry
             .BillLocation = If(String.IsNullOrEmpty(cbBillLocation.Value), cbLocation.Value, cbBillLocation.Value)
             If .BillLocation.Length > 0 Then .FillBillLocation()
             m_bRequirePO = .RequirePO
+            lblBillAddr.Text = AddressText(.BillLocation, If(.BillLocation = BILLMASTER, IAddressDisplay.AddressType.E_Addr_Billing, IAddressDisplay.AddressType.E_Addr_Location))
+            lblTerms.Text = .CustomerTerms
         End With
+        ' The customer's credit rating in its colour, and the customer's balances.
+        Dim objCustomer As CustomerRecord = CustomerRecord.Load(m_objProperties, txtCustomer.Value)
+        Dim objCredit As New CreditRating
+        objCredit.SetProperties(m_objProperties)
+        lblCredit.Text = If(objCustomer Is Nothing, "", objCustomer.CreditRate)
+        lblCredit.BackColor = If(lblCredit.Text.Length > 0 AndAlso objCredit.Load(lblCredit.Text), ColorTranslator.FromWin32(objCredit.Color), SystemColors.ControlLight)
+        lblCredit.ForeColor = If(Brightness(lblCredit.BackColor) < 130, Color.White, Color.Black)
         ctlBalances.Visible = Not String.IsNullOrEmpty(txtCustomer.Value)
+        ctlBalances.SetCustomer(txtCustomer.Value)
+        ctlBalances.FillBalances()
     End Sub
+
+    ''' <summary>An address of the customer as AddressDisplay writes it.</summary>
+    Private Function AddressText(ByVal szLocNo As String, ByVal eType As IAddressDisplay.AddressType) As String
+        Dim objAddress As New AddressDisplay
+        objAddress.SetProperties(m_objProperties)
+        Return objAddress.AddressString(txtCustomer.Value, szLocNo, eType)
+    End Function
 
     Private Sub LoadAgreements()
         cbAgreement.FillNameValue(ctlADOFillCombo.FillTypeEnum.Agreements, txtCustomer.Value, cbLocation.Value, False)
