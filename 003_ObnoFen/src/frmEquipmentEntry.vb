@@ -63,4 +63,27 @@ Public Class frmEquipmentEntry
   Private Sub frmEquipmentEntry_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     ctlEquipment.SaveState()
   End Sub
+
+  ''' <summary>The chosen location's equipment is shown.</summary>
+  Private Sub cbLocation_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbLocation.SelectedIndexChanged
+    ctlEquipment.LoadCustomer(CStr(tbCustomer.Value), cbLocation.Value)
+  End Sub
+
+  ''' <summary>The toolbar works the location's equipment grid; what it adds or modifies is saved at once.</summary>
+  Private Sub tb_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles tb.ToolClick
+    Select Case e.Tool.Key
+      Case "Add New" : ctlEquipment.tsbAdd.PerformClick()
+      Case "Modify" : ctlEquipment.tsbEdit.PerformClick()
+      Case "Delete" : ctlEquipment.tsbDelete.PerformClick()
+      Case "Clear"
+        tbCustomer.Value = ""
+        cbLocation.ClearNameValue()
+        ctlEquipment.ClearGrid()
+      Case "Help" : ShowHelp(Me.Text)
+    End Select
+  End Sub
+
+  Private Sub ctlEquipment_Changed() Handles ctlEquipment.Changed
+    ctlEquipment.Equipment.Save()
+  End Sub
 End Class
