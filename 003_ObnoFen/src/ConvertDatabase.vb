@@ -989,10 +989,9 @@ Public Class ConvertDatabase
         Dim rs As New SolveTia.Recordset
         rs.Open("SELECT * FROM UserLed ORDER BY User, Privilege", m_Conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         Dim dt As New DataTable
-        Dim myAdapter As New OleDb.OleDbDataAdapter
         ' UserLed is copied into memory. Rows that AddSecurityOption inserts below do not appear
         ' in this view.
-        myAdapter.Fill(dt, rs.BaseRecordset)
+        dt = rs.Dataview.Table ' the recordset hands its rows over itself
         Dim dv As New DataView(dt)
 
         rs.Close()
@@ -1266,8 +1265,7 @@ Public Class ConvertDatabase
         rs.Open(Sql, m_Conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         Dim dt As New DataTable
         Try
-            Dim myAdapter As New OleDb.OleDbDataAdapter
-            myAdapter.Fill(dt, rs.BaseRecordset)
+            dt = rs.Dataview.Table ' the recordset hands its rows over itself
         Catch ex As Exception
             rs.Close()
             ' If the rows cannot be copied into the DataTable, no flags are set.
