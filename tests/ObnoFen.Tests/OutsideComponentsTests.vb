@@ -179,4 +179,56 @@ Public Class OutsideComponentsTests
         Assert.Equal("Success", events.Last())
         Assert.DoesNotContain(events, Function(e) e.StartsWith("Error: "))
     End Sub
+    <Fact>
+    Public Sub MisspeltWordInTheScheduleNotesIsChangedByTheSpellCheckTool()
+        Dim fill As New ObnoFen.ServAgrInvFill With {.Notes = "Filters changed and coil cleand.", .Periods = 4, .BeginInvoicing = New Date(2027, 3, 1).ToShortDateString()}
+        fill.SetProperties(m_Co.Props)
+        Dim messages As New List(Of String)
+        Dim answer As Timer = AnswerMessages(messages)
+        WhenShown("frmServAgrInvFill", Sub(f)
+                                           ' The spell dialog asks about "cleand"; the user picks "cleaned" and changes it.
+                                           WhenShown("", Sub(d)
+                                                             Dim suggestions As ListBox = d.Controls.OfType(Of ListBox)().Single()
+                                                             suggestions.SelectedItem = "cleaned"
+                                                             d.Controls.OfType(Of Button)().Single(Function(b) b.Text = "&Change").PerformClick()
+                                                         End Sub)
+                                           Tool(f, "Spell Check").PerformClick()
+                                           Click(f, "cmdOK")
+                                       End Sub)
+        Assert.True(fill.ShowForm())
+        answer.Stop()
+        Assert.Equal({"Spelling: The spelling check is complete."}, messages)
+        Assert.Equal("Filters changed and coil cleaned.", fill.Notes)
+        Assert.Equal(New Date(2027, 3, 1).ToShortDateString(), fill.BeginInvoicing)
+        fill.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DocumentWithABoldWordIsSavedAsRTFAndLoadedBack()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "obnofen-stubtests-report.rtf")
+        Dim host As New Form
+        Dim wp As New ObnoFen.ctlWordProcessor With {.Dock = DockStyle.Fill}
+        host.Controls.Add(wp)
+        Shown(host)
+        Dim tx As TXTextControl.TextControl = Ctl(Of TXTextControl.TextControl)(wp, "txWrite")
+        tx.Text = "Compressor replaced under warranty."
+        tx.Selection.Start = 0
+        tx.Selection.Length = 10
+        Tool(wp, "Bold").PerformClick()
+        Assert.True(wp.SaveDocument(file), wp.ErrorDescription)
+        Assert.StartsWith("{\rtf1", IO.File.ReadAllText(file))
+
+        Dim again As New ObnoFen.ctlWordProcessor With {.Dock = DockStyle.Fill}
+        host.Controls.Add(again)
+        Assert.True(again.LoadDocument(file), again.ErrorDescription)
+        tx = Ctl(Of TXTextControl.TextControl)(again, "txWrite")
+        Assert.Equal("Compressor replaced under warranty.", tx.Text.TrimEnd())
+        tx.Selection.Start = 0
+        tx.Selection.Length = 10
+        Assert.True(tx.Selection.Bold)
+        tx.Selection.Start = 12
+        tx.Selection.Length = 8
+        Assert.False(tx.Selection.Bold)
+        host.Dispose()
+    End Sub
 End Class
