@@ -39,8 +39,8 @@ Public Class OutsideComponentsFixture
 End Class
 
 ''' <summary>
-''' The outside components' stand-ins (toolbars, grid, zip, Excel) and 008's conversion window's
-''' logic, each as 003's own classes use them.
+''' The outside components' stand-ins (toolbars, grid, zip, Excel, spell checker, word processor) and
+''' the conversion window's logic, each as 003's own classes use them.
 ''' </summary>
 <Collection("Company statics")>
 Public Class OutsideComponentsTests
