@@ -449,7 +449,7 @@ Public Class JournalEntry
     Private Function Lookup(ByVal Sql As String) As String
         Dim rs As New SolveTia.Recordset
         rs.Open(Sql, m_Conn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-        Lookup = IIf(rs.EOF, "", rs.Fields(0).Value & "")
+        Lookup = If(rs.EOF, "", rs.Fields(0).Value & "")
         rs.Close()
     End Function
 
@@ -478,10 +478,10 @@ Public Class JournalEntry
     End Function
 
     ''' <summary>
-    ''' The category of an account (its COA type); eAccountCatError when the account is unknown.
+    ''' The category of an account (COA.ID, the AcctCat it belongs to); eAccountCatError when the account is unknown.
     ''' </summary>
     Public Function AccountCategory(AccountID As String) As ILedger.AccountCategoryEnum Implements IJournalEntry.AccountCategory
-        Dim szType As String = Lookup("SELECT [Type] FROM [COA] WHERE [AccountID] = '" & SQLStr(AccountID) & "'")
+        Dim szType As String = Lookup("SELECT [ID] FROM [COA] WHERE [AccountID] = '" & SQLStr(AccountID) & "'")
         If szType.Length = 0 OrElse Val(szType) = 0 Then Return ILedger.AccountCategoryEnum.eAccountCatError
         Return CInt(Val(szType))
     End Function
