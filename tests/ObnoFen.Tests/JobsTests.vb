@@ -62,6 +62,20 @@ Public Class JobsCompanyFixture
         Return Application.OpenForms.OfType(Of T)().Concat(hosted).Last()
     End Function
 
+    ''' <summary>Picks the customer of that last name in the customer search once a command shows it.</summary>
+    Public Shared Sub WhenCustomerSearched(ByVal LastName As String, ByVal CustNo As String)
+        WhenShown("frmCustSearch", Sub(dlg)
+                                       dlg.Controls.Find("tbLastName", True)(0).Text = LastName
+                                       Dim lst As ObnoFen.VirtualDataList.VirtualDataList = dlg.Controls.Find("lstCust", True)(0)
+                                       Dim tEnd As Date = Now.AddSeconds(10)
+                                       Do Until lst.Value("CustNo") = CustNo OrElse Now > tEnd
+                                           Application.DoEvents()
+                                           Threading.Thread.Sleep(20)
+                                       Loop
+                                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg.Controls.Find("picRel", True)(0), New Object() {EventArgs.Empty})
+                                   End Sub)
+    End Sub
+
     ''' <summary>Calls a handler that the form's class T declares.</summary>
     Public Shared Function Handler(Of T)(ByVal Target As Object, ByVal Method As String, ByVal ParamArray Args() As Object) As Object
         Return GetType(T).GetMethod(Method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(Target, Args)
@@ -81,9 +95,12 @@ Public Class JobsTests
         m_Co = Fixture
     End Sub
 
-    ''' <summary>G1 then G2: the sample invoice paid by check in Receive Payments, then deposited.</summary>
+    ''' <summary>
+    ''' G1, G2, G3: the sample invoice paid by check in Receive Payments, the check deposited, then
+    ''' cancelled, which opens the invoice again.
+    ''' </summary>
     <Fact>
-    Public Sub PaymentReceivedIsDeposited()
+    Public Sub PaymentReceivedDepositedAndCancelled()
         m_Co.Run("G1")
         Dim pay As ObnoFen.frmReceivablesPayments = m_Co.Window(Of ObnoFen.frmReceivablesPaymentsInh)()
         JobsCompanyFixture.Handler(Of ObnoFen.frmReceivablesPayments)(pay, "tbCustomer_LoadCustomer", "0000001", "")
@@ -102,5 +119,15 @@ Public Class JobsTests
                                             End Sub)
         Assert.Empty(m_Co.Run("G2"))
         Assert.Equal("D100", m_Co.Scalar("SELECT [DepNo] FROM [RecLed] WHERE [Invoice] = '0001001' AND [CkNo] = '2002'"))
+
+        JobsCompanyFixture.WhenCustomerSearched("Johnson", "0000001")
+        WhenShown("frmReceivableCancel", Sub(f)
+                                             Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = Field(Of Object)(f, "gridCheck")
+                                             grid.Row = 1
+                                             Field(Of Button)(f, "cmdCancelCheck").PerformClick()
+                                             Field(Of Button)(f, "cmdExit").PerformClick()
+                                         End Sub)
+        Assert.Equal({"Warning: Cancel Check 2002 on " & Today.ToShortDateString & vbCrLf & "Are you Sure?"}, m_Co.Run("G3"))
+        Assert.Equal(0.0, CDbl(m_Co.Scalar("SELECT [Paid] FROM [Receivab] WHERE [Invoice] = '0001001'")), 2)
     End Sub
 End Class
