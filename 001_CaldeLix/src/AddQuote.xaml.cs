@@ -571,13 +571,13 @@ namespace CaldeLix
                             ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Inventory;
                             break;
                         case "P": // Part
-                            ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Parts;
+                            ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.History;
                             break;
                         case "B": // Bulk
-                            ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Bulk;
+                            ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Billing;
                             break;
                         default: // Other
-                            ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Other;
+                            ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.None;
                             break;
                     }
 
@@ -612,7 +612,7 @@ namespace CaldeLix
                 SalesLedRecord ledgerLine = new SalesLedRecord();
                 ledgerLine.Description = "Payment Received";
                 ledgerLine.PrintLine = true;
-                ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Parts;
+                ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.History;
                 szRecord.Add(ledgerLine);
             }
 
@@ -623,7 +623,7 @@ namespace CaldeLix
                     SalesLedRecord ledgerLine = new SalesLedRecord();
                     ledgerLine.Description = VelviTix.clsGlobals.State.CurrentMobileQuote.INotes;
                     ledgerLine.PrintLine = true;
-                    ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Bulk;
+                    ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Billing;
                     szRecord.Add(ledgerLine);
                 }
                 else
@@ -641,7 +641,7 @@ namespace CaldeLix
                                 SalesLedRecord ledgerLine = new SalesLedRecord();
                                 ledgerLine.Description = szNote;
                                 ledgerLine.PrintLine = true;
-                                ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Bulk;
+                                ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Billing;
                                 szRecord.Add(ledgerLine);
 
                                 szNote = szWord;
@@ -659,7 +659,7 @@ namespace CaldeLix
                         SalesLedRecord ledgerLine = new SalesLedRecord();
                         ledgerLine.Description = szNote;
                         ledgerLine.PrintLine = true;
-                        ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Bulk;
+                        ledgerLine.ItemType = ObnoFen.InventoryPartEnum.ItemTypeEnum.Billing;
                         szRecord.Add(ledgerLine);
                     }
                 }

@@ -91,7 +91,7 @@ namespace CaldeLix
                             throw new ApplicationException(m_szError);
                         }
                         num = 8;
-                        base.OutputType = modDesignInvoice.DesignOutputType.DesignOutput_Zip;
+                        base.OutputType = modDesignInvoice.DesignOutputType.DesignOutputPageBuild;
                         num = 9;
                         base.LoadForm(ref str);
                         flag = true;

@@ -168,5 +168,39 @@ namespace CaldeLix.Tests
             Assert.Equal(15, back.Price("B"));
             Assert.Equal(0, back.Price("Z"));
         }
+
+        [Fact]
+        public void QuotePrintsOnTheFormExportedToTheDevice()
+        {
+            // The sample company's invoice layout, exported to the device's Forms.xml as the desktop's mobile export does.
+            string layout = (string)XDocument.Load("ZentaVo.xml").Root.Element("Forms").Element("InvData");
+            var forms = new clsMobileFormsDB { Filename = Path.Combine(dir, "Forms.xml") };
+            Assert.True(forms.AddForm(0, "Invoice", 2, "Thank you\rfor your\nbusiness", true, 2, 1, false, false, false, "", "", "", "", layout), forms.ErrorDescription);
+            Assert.True(forms.Save(), forms.ErrorDescription);
+
+            var missing = new clsMobileDesignForm { WorkingFolder = dir, FormName = "Quote" };
+            Assert.False(missing.Load());
+            Assert.Contains("Make sure your device is provisioned", missing.LoadError);
+
+            var form = new clsMobileDesignForm { WorkingFolder = dir, FormName = "Invoice" };
+            Assert.True(form.Load(), form.LoadError);
+            Assert.Equal("Thank you\r\nfor your\r\nbusiness", form.Memo);
+            Assert.Equal("TOTAL", form.TotalDescription);
+            string body = "Body";
+            Assert.True(form.FieldByName(ref body) >= 0);
+
+            // Built as AddQuote's PrintInvoice builds them.
+            var quote = new ObnoFen.SalesRecordBase { Customer = "C1", Invoice = "Q100", FormName = "Invoice", InvoiceDate = DateTime.Today,
+                BillingName = "Smith home", BillingAddress1 = "1 Main St", BillingAddress2 = "", BillingCityStateZip = "Dayton OH 45402" };
+            quote.Add(new ObnoFen.SalesLedRecord { Product = "FLT-100", Description = "Air filter", Quantity = 2, Price = 12.5, Amount = 25, PrintLine = true });
+            quote.AddTotals();
+            Assert.Equal(25, quote.Totals.Total);
+            string pdf = Path.Combine(dir, "Q100.pdf");
+            var dispatch = new ObnoFen.DispatchRecordBase { Parts = new ObnoFen.DispatchPartsBase(), Techs = new ObnoFen.DispatchTechsBase() };
+            dispatch.Techs.Add(new ObnoFen.DispatchTech { Mobile = true, Tech = "T7", TechName = "pat", PromisedDate = "5/1/2024" });
+            var print = new ObnoFen.PrintInvoiceForm { FormObject = form, SalesRecordObject = quote, Dispatch = dispatch, Copies = 1, PDFFilename = pdf, ShowPrinterSelectDialog = false };
+            Assert.True(print.PrintInvoice(), print.ErrorDescription);
+            Assert.StartsWith("%PDF", File.ReadAllText(pdf));
+        }
     }
 }

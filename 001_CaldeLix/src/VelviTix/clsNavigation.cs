@@ -25,15 +25,6 @@ namespace VelviTix
             }
         }
 
-        /// <summary>
-        /// A page whose class is still out of the build (see CaldeLix.csproj: AddQuote waits for the
-        /// desktop program's printing classes, the spell-checked pages for the spell checker).
-        /// </summary>
-        private static Page Late(string szName)
-        {
-            return (Page)Activator.CreateInstance(Type.GetType("CaldeLix." + szName, true));
-        }
-
         private static Page CreatePage(eNagivagtionPage page)
         {
             switch (page)
@@ -65,7 +56,7 @@ namespace VelviTix
                 case eNagivagtionPage.AddEquipment: return new AddEquipment();
                 case eNagivagtionPage.ChangeStatusConfirm: return new ChangeStatusConfirm();
                 case eNagivagtionPage.About: return new About();
-                case eNagivagtionPage.AddQuote: return Late("AddQuote");
+                case eNagivagtionPage.AddQuote: return new AddQuote();
                 case eNagivagtionPage.PrivacyPolicy: return new PrivacyPolicy();
                 case eNagivagtionPage.ChargeCreditCard: return new ChargeCreditCard();
                 case eNagivagtionPage.SelectTech: return new SelectTech();
