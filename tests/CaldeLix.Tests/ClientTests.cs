@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Threading;
 using System.Xml.Linq;
@@ -78,10 +79,14 @@ namespace CaldeLix.Tests
         {
             var d = new MobileDispatch { Dispatch = "1001", Ctr = "1", UnsentNotes = "Replaced filter" };
             d.AddStatusEntry("DONE", DateTime.Now, false);
+            d.Equipment.Add(new EquipmentEntry { Mfg = "Carrier", Model = "X1" });
+            d.Equipment.Add(new EquipmentEntry { Mfg = "Carrier", Model = "X2", Modified = true });
             var store = new MobileDispatches();
             store.Dispatches.Add(d);
             XElement req = XElement.Parse(store.BuildDispatchMobileChangesReqXML("T7", "0001", false));
             Assert.Equal("Replaced filter", (string)req.Element("Dispatches").Element("Dispatch").Element("Notes"));
+            // Only the equipment edited on the device goes with the changes.
+            Assert.Equal(new[] { "X2" }, req.Descendants("Equip").Select(q => (string)q.Element("Model")));
 
             string err = "", notes = "";
             Assert.False(store.ProcessChangesResult("<DispatchMobileChangesResponse><Result>Locked</Result></DispatchMobileChangesResponse>", ref err, ref notes));
@@ -95,6 +100,7 @@ namespace CaldeLix.Tests
             Assert.True(store.ProcessChangesResult(reply, ref err, ref notes), err);
             Assert.Equal("Call the office", notes);
             Assert.True(d.StatusEntries[0].Sent);
+            Assert.False(d.Equipment[1].Modified);
             Assert.Equal("", d.UnsentNotes);
             Assert.Equal("New call", store.FindDispatch("2002", "1").LocName);
             Assert.Empty(XElement.Parse(store.BuildDispatchMobileChangesReqXML("T7", "0001", false)).Element("Dispatches").Elements());
@@ -167,6 +173,51 @@ namespace CaldeLix.Tests
             Assert.Equal("Air filter", back.Desc);
             Assert.Equal(15, back.Price("B"));
             Assert.Equal(0, back.Price("Z"));
+        }
+
+        [Fact]
+        public void QuoteWithATaxedPartACheckAndItsEmailGoesOutAsTheAddQuoteRequest()
+        {
+            var quote = new MobileQuote { CustNo = "C1", LocNo = "1", Invoice = "Q100" };
+            quote.Taxes.Add(new TaxEntry { Rate = 6, Material = true });
+            quote.AddSale(new SaleEntry { Part = "FLT-100", Quan = 2, Price = 12.5, Amount = 25, SalesType = "M", InvType = "I", Taxable = true });
+            quote.AddSale(new SaleEntry { Part = "COIL", Quan = 1, Price = 400, Amount = 400, SalesType = "M", Taxable = true, Accepted = false });
+            quote.CalculateSalesTotals();
+            Assert.Equal(25, quote.SalesTotal, 2);
+            Assert.Equal(1.5, quote.SalesTotalTax, 2);
+            // The check page (PaymentCheck) and the e-mail page (EmailInvoice) write onto the quote.
+            quote.GetCheckPayment().Amount = 20;
+            quote.EmailInvoice = true;
+            quote.InvoiceEmailAddress = "smith@example.com";
+            Assert.Equal(20, quote.PaymentTotal());
+
+            // Sent as AddQuote's Save sends it.
+            var doc = new XDocument();
+            using (var writer = doc.CreateWriter())
+            {
+                var ns = new System.Xml.Serialization.XmlSerializerNamespaces();
+                ns.Add("", "");
+                new System.Xml.Serialization.XmlSerializer(typeof(MobileQuote)).Serialize(writer, quote, ns);
+            }
+            XElement req = XElement.Parse(modMiddleTierServer.MobileAddQuoteRequest("T7", doc.Root, false)).DescendantsAndSelf("escmsg").First();
+            Assert.Equal("MobileAddQuoteRequest", (string)req.Attribute("action"));
+            XElement sent = req.Descendants("MobileQuote").Single();
+            Assert.Equal("smith@example.com", (string)sent.Descendants("InvoiceEmailAddress").Single());
+            Assert.Equal(2, sent.Descendants("SaleEntry").Count());
+            Assert.Contains(sent.Descendants("PaymentEntry"), x => (double)x.Element("Amount") == 20);
+        }
+
+        [Fact]
+        public void CardChargeResultPageGivesTheAuthorization()
+        {
+            var t = new MerchantWareTransaction { Amount = 25 };
+            Assert.False(t.Parse("https://transport.merchantware.net/v4/transportweb.aspx"));
+            Assert.False(t.Parse("https://example.test/result?Status=DECLINED;DUPLICATE"));
+            Assert.Equal("DECLINED;DUPLICATE", t.ErrorDescription);
+            Assert.True(t.Parse("https://example.test/result?Status=APPROVED&AuthCode=A123&RefID=99&CardType=4&ExpDate=0927&Cardholder=PAT"));
+            Assert.Equal("A123", t.AuthCode);
+            Assert.Equal("0927", t.ExpDate);
+            Assert.Equal("PAT", t.CardholderName);
         }
 
         [Fact]
