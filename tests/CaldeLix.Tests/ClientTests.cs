@@ -173,6 +173,15 @@ namespace CaldeLix.Tests
             Assert.Equal("Air filter", back.Desc);
             Assert.Equal(15, back.Price("B"));
             Assert.Equal(0, back.Price("Z"));
+
+            // The part search: every word somewhere in the item, or a vendor's number for the part.
+            var alt = new clsMobileAltPartDB { Filename = Path.Combine(dir, "AltPart.xml") };
+            alt.Load();
+            Assert.True(alt.AddAltPart("FLT-100", "V-77"), alt.ErrorDescription);
+            Assert.Equal(1, back.Fill(50, "filter acme", alt));
+            Assert.Equal(0, back.Fill(50, "filter zenith", alt));
+            Assert.Equal(1, back.Fill(50, "v-77", alt));
+            Assert.True(back.ExactMatchFound);
         }
 
         [Fact]
