@@ -391,6 +391,41 @@ Public Class PurchasingTests
         Assert.Empty(seen)
     End Sub
 
+    ''' <summary>Print checks (command J4): a check written to be printed later is listed under its bank account with its amount.</summary>
+    <Fact>
+    Public Sub PrintChecksCommandListsACheckToPrint()
+        Dim checking As String = ItemAccount("100000")
+        Dim je As New ObnoFen.JournalEntry
+        je.SetConnection(m_Co.Conn)
+        je.SetProperties(m_Co.Props)
+        je.CurrentUser = "ADMIN"
+        je.AddTransaction()
+        je.Source = ObnoFen.ILedger.GLSourceEnum.eSourceChecking
+        je.HeaderTransType = ObnoFen.IJournalEntry.TransTypeEnum.eCashCheck
+        je.HeaderTransDate = #3/26/2024#
+        je.HeaderPeriodID = je.PeriodFromDate(#3/26/2024#)
+        je.HeaderTransDesc = "Filter Supply"
+        je.HeaderActive = False
+        je.AddJournalLine("", checking, -55, "", "", "", ObnoFen.IJournalEntry.CostTypeEnum.eTypeNone, "Filters", 0, ObnoFen.IJournalEntry.ClearedEnum.eClearedOpen, "")
+        je.AddJournalLine("", ItemAccount("401000"), 55, "", "", "", ObnoFen.IJournalEntry.CostTypeEnum.eTypeNone, "Filters", 0, ObnoFen.IJournalEntry.ClearedEnum.eClearedOpen, "")
+        Assert.True(je.UpdateTransaction(), je.ErrorDescription)
+
+        Dim listed As New List(Of String)
+        UI.WhenShown("frmLedgerPrintMultiChecks", Sub(f)
+                                                       Dim pc As ObnoFen.frmLedgerPrintMultiChecks = f
+                                                       pc.cbBankAccount.SelectedIndex = Enumerable.Range(0, pc.cbBankAccount.Items.Count).Single(Function(i) CStr(pc.cbBankAccount.Items(i).Tag) = checking)
+                                                       pc.GetType().GetMethod("cbBankAccount_SelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pc, New Object() {pc.cbBankAccount, EventArgs.Empty})
+                                                       For i As Integer = 1 To pc.fgJournal.Rows.Count - 1
+                                                           listed.Add(pc.fgJournal.Rows(i)("TransDesc") & ":" & pc.fgJournal.Rows(i)("Amount"))
+                                                       Next
+                                                       pc.Close()
+                                                   End Sub)
+        Using frm As ObnoFen.frmMDI = MainWindow()
+            Assert.True(frm.RunCommand("J4"))
+        End Using
+        Assert.Equal({"Filter Supply:55"}, listed)
+    End Sub
+
     ''' <summary>
     ''' Reconcile (command J5): the account and statement are asked first; a statement that shows the
     ''' entry paid matches the books (the current fiscal year's), and the entry's line is cleared.
