@@ -14,6 +14,7 @@ Public Class JobsCompanyFixture
     Public ReadOnly Faults As New List(Of String)
     ''' <summary>The message boxes shown (each answered Yes/OK) since the last command.</summary>
     Public ReadOnly Seen As New List(Of String)
+    Private ReadOnly m_Answer As IDisposable
 
     Public Sub New()
         Dim net As New ObnoFen.NetworkUtils With {.Server = New ObnoFen.NetworkUtils().DefaultServerInstance, .WindowsAuthenticate = True}
@@ -27,7 +28,7 @@ Public Class JobsCompanyFixture
         If Not Sample.OpenSampleDatabase() Then Throw New Exception(Sample.ErrorDescription)
         Conn.Execute("UPDATE [Inven] SET [Type] = 'I', [PartType] = 'Stock', [SalesType] = 'Material' WHERE [Part] IN ('FLTR-1625', 'CAP-355', 'TSTAT-P')")
         AddHandler Application.ThreadException, Sub(o, e) Faults.Add(e.Exception.ToString())
-        SalesUI.Messages(Seen)
+        m_Answer = SalesUI.Messages(Seen)
         MDI.SetCompany(Sample.Company)
         MDI.Show()
         Application.DoEvents()
@@ -82,6 +83,8 @@ Public Class JobsCompanyFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The answering stops with the fixture, so the next classes' tests see their own message boxes.
+        m_Answer.Dispose()
         MDI.Close()
     End Sub
 End Class
