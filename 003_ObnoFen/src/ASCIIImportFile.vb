@@ -198,7 +198,7 @@ Public Class ASCIIImportFile
     ''' is not added. For example, a, "b,c" ,d gives {"a", "b,c", "d"}, and "a," gives {"a"}. When
     ''' bZeroBased is False a leading "" is added, so the fields start at index 1.
     ''' </summary>
-    Private Function ParseCSVLine(s As String, bZeroBased As Boolean) As String()
+    Friend Function ParseCSVLine(s As String, bZeroBased As Boolean) As String()
         'This function parses a line and worries about embedded commas in quoted strings
         'Returns a string array with fields found
         Dim ss As New List(Of String)

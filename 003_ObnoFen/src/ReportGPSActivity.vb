@@ -121,7 +121,7 @@ GB_Show:
                 Field4 = Field4 & "DispDate <= '" & Format(CDate(EndDate), "short date") & "'"
             End If
             If Len(Field4) > 0 Then Field4 = " WHERE " & Field4
-            SQLCr = "SELECT [Location].[Add1], [Location].[Add2], [Location].[City], [Location].[State], [Location].[Zip], [Customer].[LastName], [Customer].[FirstName], [DispTech].[Serviceman], [Employee].[EmpName], [DispTech].[DispDate], [DispTech].[DispTime], [DispTech].[Dispatch], [DispTech].[Status], [DispTech].[TimeOn], [DispTech].[TimeOff], [DispTech].[DateOff] FROM [DispTech] LEFT JOIN [Dispatch] ON [DispTech].[Dispatch] = [Dispatch].[Dispatch] LEFT JOIN [Customer] ON [Customer].[CustNo] = [Dispatch].[CustNo] LEFT JOIN [Location] ON [Location].[LocNo] = [Dispatch].[CustNo] LEFT JOIN [Employee] ON [Employee].[EmpNo] = [DispTech].[ServiceMan]" & Field4
+            SQLCr = "SELECT [Location].[Add1], [Location].[Add2], [Location].[City], [Location].[State], [Location].[Zip], [Customer].[LastName], [Customer].[FirstName], [DispTech].[Serviceman], [Employee].[EmpName], [DispTech].[DispDate], [DispTech].[DispTime], [DispTech].[Dispatch], [DispTech].[Status], [DispTech].[TimeOn], [DispTech].[TimeOff], [DispTech].[DateOff] FROM [DispTech] LEFT JOIN [Dispatch] ON [DispTech].[Dispatch] = [Dispatch].[Dispatch] LEFT JOIN [Customer] ON [Customer].[CustNo] = [Dispatch].[CustNo] LEFT JOIN [Location] ON [Location].[CustNo] = [Dispatch].[CustNo] AND [Location].[LocNo] = [Dispatch].[LocNo] LEFT JOIN [Employee] ON [Employee].[EmpNo] = [DispTech].[ServiceMan]" & Field4
             VirtualObj = New BuildGPSActivityReport
             With VirtualObj
                 .SetConnection(m_objProp.ConnectionObject)

@@ -200,7 +200,7 @@ Public Class frmMDI
         J("I7", "Inventory", "Import Flat Rate Price Book", "", Sub() Dialog(New ImportCallahanRoachFRP With {.LogonName = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("I8", "Inventory", "Item Labels", "", Sub() Dialog(New LabelConfigure, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("I9", "Inventory", "Export to Mobile Devices", "", Sub() Dialog(New ExportMobileInventory, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
-        J("I10", "Inventory", "Import Text Files", "", Nothing)
+        J("I10", "Inventory", "Test a Text File Import", "", Sub() TestImport())
         J("J1", "Ledger", "Account Register", "View Account Register", Nothing)
         J("J2", "Ledger", "General Journal", "", Sub() Child("General Journal", "", Function(h)
                                                                                   Dim w As New LedgerJournalView With {.CurrentUser = LogonName, .LogonDate = LogonDate}
@@ -230,10 +230,13 @@ Public Class frmMDI
         J("L3", "Posting", "Post to Peachtree", "", Sub() Dialog(New frmPeachtreePost With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.InitializeForm(), Sub(f) f.ShowDialog()))
         J("L4", "Posting", "Integration Log", "", Sub() Dialog(New frmIntegrationLogDisplay, Sub(f) f.SetConnection(Conn), Sub(f) f.ShowDialog()))
         J("M1", "Reports", "Saved Report Filters", "", Sub() Info("Each report's filters are saved and recalled in its filter window."))
+        J("M1b", "Reports", "Lead Generation Selection", "", Sub() LeadGenerationOutput())
         J("M2", "Reports", "Balance Sheet", "", Sub() Report(New ReportBalanceSheet))
         J("M3", "Reports", "Sales Report", "", Sub() Report(New ReportSales With {.ReportType = ReportSales.eSalesReportType.eSalesReportNormal}))
+        J("M3b", "Reports", "Sales Tax Liability", "", Sub() Report(New ReportSalesTax))
         J("M4", "Reports", "Receivables Aging", "", Sub() Report(New ReportRecAging))
         J("M5", "Reports", "Technician Hours", "", Sub() Report(New ReportTechHours))
+        J("M5b", "Reports", "GPS Activity", "", Sub() Report(New ReportGPSActivity))
         J("M6", "Reports", "Customer List", "", Sub() Report(New ReportGeneral With {.ReportType = ReportGeneral.ReportsEnum.CustomerList}))
         J("N1", "Documents", "Word Processor", "", Sub() Child("Word Processor", "", Function(h)
                                                                                     Dim w As New WordProcessor With {.CurrentUser = LogonName}
@@ -527,6 +530,29 @@ Public Class frmMDI
         objReport.LogonName = LogonName
         objReport.LogonDate = LogonDate
         objReport.ShowForm()
+    End Sub
+
+    ''' <summary>Lead generation (ReportGeneration) over every customer, then its selected records.</summary>
+    Private Sub LeadGenerationOutput()
+        Dim objSelect As New ReportGeneration
+        objSelect.SetProperties(m_Props)
+        If Not objSelect.SortData() Then Info(objSelect.ErrorDescription()) : Exit Sub
+        Dim objOutput As New ReportGenerationOutput With {.SelectedRecordCount = objSelect.RecordCount, .LogonName = LogonName, .LogonDate = LogonDate}
+        objOutput.SetProperties(m_Props)
+        objOutput.SetQuickBooksObject(m_QB)
+        objOutput.SetPeachtreeObject(m_PT)
+        objOutput.ShowForm()
+    End Sub
+
+    ''' <summary>A trial run of a text-file import definition the user picks.</summary>
+    Private Sub TestImport()
+        Using dlg As New OpenFileDialog With {.Title = "Import definition"}
+            If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            Using frm As New frmASCIIImportTest With {.InterfaceFilename = dlg.FileName}
+                frm.SetProperties(m_Props)
+                frm.ShowDialog(Me)
+            End Using
+        End Using
     End Sub
 
     Private Sub Info(ByVal szText As String)

@@ -96,6 +96,20 @@ Public Module UI
         Ctl(Of Button)(Parent, Name).PerformClick()
     End Sub
 
+    ''' <summary>Searches the open report preview for Text: "Page n" where found, else "Not found".</summary>
+    Public Function PreviewFind(ByVal Text As String) As String
+        Dim preview As Form = Application.OpenForms.Cast(Of Form)().Single(Function(x) x.Name = "frmC1ReportPreviewNew")
+        Dim search As C1.Win.C1Preview.C1PreviewTextSearchPanel = Ctl(Of C1.Win.C1Preview.C1PrintPreviewControl)(preview, "objPrintPreview").PreviewTextSearchPanel
+        search.Visible = True
+        search.Controls.OfType(Of TextBox)().Single().Text = Text
+        search.Controls.OfType(Of Button)().Single().PerformClick()
+        Return search.Controls.OfType(Of Label)().Single().Text
+    End Function
+
+    Public Sub ClosePreview()
+        Application.OpenForms.Cast(Of Form)().Single(Function(x) x.Name = "frmC1ReportPreviewNew").Close()
+    End Sub
+
     ''' <summary>Shows a dialog the way its caller would (not modally, so the test goes on) and returns it.</summary>
     Public Function Shown(Of T As Form)(ByVal f As T) As T
         f.Show()
@@ -159,18 +173,10 @@ Public Class ListsTests
         WhenShown("ReportInterfaceForm", Sub(f) Click(f, "btnPreview"))
         rpt.ShowForm()
 
-        Dim preview As Form = Application.OpenForms.Cast(Of Form)().Single(Function(x) x.Name = "frmC1ReportPreviewNew")
-        Dim search As C1.Win.C1Preview.C1PreviewTextSearchPanel = Ctl(Of C1.Win.C1Preview.C1PrintPreviewControl)(preview, "objPrintPreview").PreviewTextSearchPanel
-        search.Visible = True
-        Dim Find = Function(Text As String) As String
-                       search.Controls.OfType(Of TextBox)().Single().Text = Text
-                       search.Controls.OfType(Of Button)().Single().PerformClick()
-                       Return search.Controls.OfType(Of Label)().Single().Text
-                   End Function
-        Assert.Equal("Page 1", Find("Johnson"))
-        Assert.Equal("Page 1", Find("0001001"))
-        Assert.Equal("Not found", Find("Garcia"))
-        preview.Close()
+        Assert.Equal("Page 1", PreviewFind("Johnson"))
+        Assert.Equal("Page 1", PreviewFind("0001001"))
+        Assert.Equal("Not found", PreviewFind("Garcia"))
+        ClosePreview()
     End Sub
     <Fact>
     Public Sub SalesTaxReportPreviewHoldsTheInvoiceTax()
@@ -182,14 +188,86 @@ Public Class ListsTests
         WhenShown("ReportInterfaceForm", Sub(f) Click(f, "btnPreview"))
         rpt.ShowForm()
 
-        Dim preview As Form = Application.OpenForms.Cast(Of Form)().Single(Function(x) x.Name = "frmC1ReportPreviewNew")
-        Dim search As C1.Win.C1Preview.C1PreviewTextSearchPanel = Ctl(Of C1.Win.C1Preview.C1PrintPreviewControl)(preview, "objPrintPreview").PreviewTextSearchPanel
-        search.Visible = True
-        search.Controls.OfType(Of TextBox)().Single().Text = "3.71"
-        search.Controls.OfType(Of Button)().Single().PerformClick()
-        Assert.Equal("Page 1", search.Controls.OfType(Of Label)().Single().Text)
-        preview.Close()
+        Assert.Equal("Page 1", PreviewFind("3.71"))
+        ClosePreview()
     End Sub
+
+    <Fact>
+    Public Sub GPSActivityReportPlacesPositionsOnTheirDispatch()
+        Dim rs As New SolveTia.Recordset
+        rs.Open("SELECT * FROM MobHist WHERE 1 = 0", m_Co.Conn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        For Each p As Object() In {New Object() {"10:40", 32950000}, New Object() {"11:10", 32970000}}
+            rs.AddNew()
+            rs.Fields("Tech").Value = "101" : rs.Fields("CapDate").Value = #1/15/2024# : rs.Fields("CapTime").Value = p(0)
+            rs.Fields("Latitude").Value = p(1) : rs.Fields("Longitude").Value = -96830000
+            rs.Update()
+        Next
+        rs.Close()
+
+        Dim rpt As New ObnoFen.ReportGPSActivity
+        rpt.SetProperties(m_Co.Props)
+        rpt.LogonName = "ADMIN"
+        rpt.LogonDate = #1/15/2024#
+        WhenShown("ReportInterfaceForm", Sub(f) Click(f, "btnPreview"))
+        rpt.ShowForm()
+        ' Positions are kept in millionths of a degree. Both fall in Bob's time on the sample's
+        ' dispatch 0000101 at its location, 1.4 miles apart.
+        Assert.Equal("Page 1", PreviewFind("0000101"))
+        Assert.Equal("Page 1", PreviewFind("14 Oak Lane"))
+        Assert.Equal("Page 1", PreviewFind("1.4"))
+        ClosePreview()
+    End Sub
+
+    <Fact>
+    Public Sub LeadGenerationListsTheSelectedCustomers()
+        Dim sel As New ObnoFen.ReportGeneration
+        sel.SetProperties(m_Co.Props)
+        Assert.True(sel.SortData(), sel.ErrorDescription())
+        Dim out As New ObnoFen.ReportGenerationOutput With {.SelectedRecordCount = sel.RecordCount}
+        out.SetProperties(m_Co.Props)
+        Dim names As New List(Of String)
+        WhenShown("frmReportGenerationOutput", Sub(f)
+                                                   Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "fg")
+                                                   For r As Integer = 1 To fg.Rows.Count - 1
+                                                       names.Add(CStr(fg(r, 2)))
+                                                   Next
+                                                   Click(f, "cmdExit")
+                                               End Sub)
+        out.ShowForm()
+        ' Each sample customer once, Acme's two locations too, in name order.
+        Assert.Equal({"Acme Dental Office", "Maria Garcia", "Mark Johnson"}, names)
+    End Sub
+
+    <Fact>
+    Public Sub ImportTestLaysEachTextRecordOnAnUnsavedRow()
+        Dim folder As String = IO.Path.Combine(m_Co.WorkFolder, "import")
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "zips.csv"), "Dallas,TX,75201" & vbCrLf & "Plano,,75023" & vbCrLf)
+        Dim def As New ObnoFen.ASCIIImportFile With {.DestinationTable = "ZipCodes", .SourceDir = folder, .SourceFile = "zips.csv"}
+        def.Matches.Add(New ObnoFen.ASCIIImportFile.MatchedField With {.Left = 0, .Right = 2})
+        def.Matches.Add(New ObnoFen.ASCIIImportFile.MatchedField With {.Left = 1, .Right = 0})
+        def.Matches.Add(New ObnoFen.ASCIIImportFile.MatchedField With {.Left = 2, .Right = 1, .DefaultValue = "TX"})
+        Assert.True(def.Save(IO.Path.Combine(folder, "zips.xml")))
+
+        Dim Zips = Function() CInt(m_Co.Conn.Execute("SELECT COUNT(*) FROM ZipCodes").Fields(0).Value)
+        Dim nZips As Integer = Zips()
+        Dim seen As New List(Of String)
+        WhenShown("frmASCIIImportTest", Sub(f)
+                                            Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "fg")
+                                            Dim Row = Function() String.Join(" ", Enumerable.Range(1, fg.Rows.Count - 1).Select(Function(r) fg(r, 0) & "=" & fg(r, 1)))
+                                            seen.Add(Row())
+                                            Click(f, "cmdNext")
+                                            seen.Add(Row())
+                                            Click(f, "cmdExit")
+                                        End Sub)
+        Using frm As New ObnoFen.frmASCIIImportTest With {.InterfaceFilename = IO.Path.Combine(folder, "zips.xml")}
+            frm.SetProperties(m_Co.Props)
+            Assert.Equal(DialogResult.OK, frm.ShowDialog())
+        End Using
+        Assert.Equal({"Zip=75201 City=Dallas State=TX", "Zip=75023 City=Plano State=TX"}, seen)
+        Assert.Equal(nZips, Zips())
+    End Sub
+
     <Fact>
     Public Sub BackupIsMadeAndRestoredThroughTheBackupJob()
         Const Db As String = "obnofen_lists_backup"
