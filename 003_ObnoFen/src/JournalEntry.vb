@@ -449,7 +449,7 @@ Public Class JournalEntry
     Private Function Lookup(ByVal Sql As String) As String
         Dim rs As New SolveTia.Recordset
         rs.Open(Sql, m_Conn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-        Lookup = IIf(rs.EOF, "", rs.Fields(0).Value & "")
+        Lookup = If(rs.EOF, "", rs.Fields(0).Value & "")
         rs.Close()
     End Function
 
@@ -478,10 +478,10 @@ Public Class JournalEntry
     End Function
 
     ''' <summary>
-    ''' The category of an account (its COA type); eAccountCatError when the account is unknown.
+    ''' The category of an account (COA.ID, the AcctCat it belongs to); eAccountCatError when the account is unknown.
     ''' </summary>
     Public Function AccountCategory(AccountID As String) As ILedger.AccountCategoryEnum Implements IJournalEntry.AccountCategory
-        Dim szType As String = Lookup("SELECT [Type] FROM [COA] WHERE [AccountID] = '" & SQLStr(AccountID) & "'")
+        Dim szType As String = Lookup("SELECT [ID] FROM [COA] WHERE [AccountID] = '" & SQLStr(AccountID) & "'")
         If szType.Length = 0 OrElse Val(szType) = 0 Then Return ILedger.AccountCategoryEnum.eAccountCatError
         Return CInt(Val(szType))
     End Function
@@ -517,6 +517,17 @@ Public Class JournalEntry
     Public Function PeriodFromDate(TranDate As Date) As String Implements IJournalEntry.PeriodFromDate
         Return Lookup("SELECT [PeriodID] FROM [FinPeriod] WHERE [DateBegin] <= " & ConvertADODate(m_Conn, TranDate.Date) & " AND [DateEnd] >= " & ConvertADODate(m_Conn, TranDate.Date))
     End Function
+
+    ''' <summary>
+    ''' After a payroll check is written: a declining-balance pay item's remaining limit (EmployeePay.LimitPerEmp)
+    ''' goes down by what the check pays on it.
+    ''' </summary>
+    Public Sub UpdateDecliningBalances(ByVal Check As PayrollCalculateCheck)
+        For Each e As PayrollEarning In Check.Earnings
+            ExecuteParams(m_Conn, "UPDATE [EmployeePay] SET [LimitPerEmp] = [LimitPerEmp] - ? WHERE [EmpNo] = ? AND [PayItemID] = ? AND [PayItemID] IN (SELECT [ItemID] FROM [PRPayItem] WHERE [LimitType] = ?)",
+                          Math.Abs(e.Amount), Check.EmployeeNumber, e.PayItemID, CInt(PRLimitType.DecliningBalance))
+        Next
+    End Sub
 
     Public Function BeginDateFromPeriodID(Period As String) As Date Implements IJournalEntry.BeginDateFromPeriodID
         Dim s As String = Lookup("SELECT [DateBegin] FROM [FinPeriod] WHERE [PeriodID] = '" & SQLStr(Period) & "'")
