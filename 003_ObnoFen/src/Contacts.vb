@@ -8,6 +8,11 @@
     Public Const CONTACT_SLOTS As Integer = 6
     Protected m_Err As String = ""
 
+    ''' <summary>A new list holds its six blank contacts: a new location's contacts are read and written by slot.</summary>
+    Public Sub New()
+        Init()
+    End Sub
+
     ''' <summary>Empties the list and fills it with six blank contacts.</summary>
     Public Overridable Sub Init()
         Clear()

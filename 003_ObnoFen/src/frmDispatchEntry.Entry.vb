@@ -559,6 +559,9 @@ Partial Public Class frmDispatchEntry
         Dim szStatus As String = m_objProperties.Value(ESCPropertiesBase.eProperties.propDefStatus)
         Dim szDate As String = If(IsDate(DateSelected), CDate(DateSelected).ToShortDateString, m_dtLogon.ToShortDateString)
         Dim szTime As String = FormatTime24(TimeSelected)
+        ' The new line (the array's spare last row) carries its promised date and time, which Update compares.
+        Dim iNew As Integer = UBound(TechTable, 1)
+        TechTable(iNew, 12) = szDate : TechTable(iNew, 13) = szTime : TechTable(iNew, 14) = szDate
         If m_objUpdate.Update(TechTable, UBound(TechTable, 1), Tech, FormatPromisedDate(CDate(szDate)), szDate, szTime, szStatus, m_szDefaultDispatcher, tbDispatch.Text, m_dtLogon.ToShortDateString) < 0 Then
             ShowMessageBox(m_objUpdate.ErrorDescription, MsgBoxStyle.Exclamation, "Technician")
             Return

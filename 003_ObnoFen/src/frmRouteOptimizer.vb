@@ -66,12 +66,12 @@ Public Class frmRouteOptimizer
             Dim iCalls As Integer = 0
             Dim dHours As Double = 0
             Dim cmd As New ADODB.Command
-            cmd.ActiveConnection = m_objProperties.ConnectionObject
+            cmd.ActiveConnection = m_objProperties.ConnectionObject.BaseConnection
             cmd.CommandText = "SELECT TPromTime, TechTime FROM DispTech WHERE ServiceMan = ? AND SortDate = ? AND Complete <> 'Y'"
             cmd.Parameters.Append(cmd.CreateParameter("Tech", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 50, szEmpNo))
             cmd.Parameters.Append(cmd.CreateParameter("Date", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, 0, dDate))
             Dim rsCalls As New SolveTia.Recordset
-            rsCalls.Open(cmd, Nothing, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+            rsCalls.Open(cmd, cmd.ActiveConnection, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
             Do While Not rsCalls.EOF
                 Dim dHrs As Double = Val(ObjectToString(rsCalls.Fields("TechTime").Value)) / 60
                 If dHrs <= 0 Then dHrs = 1

@@ -8,7 +8,8 @@ Imports SolveTia.modConversions
 ''' </summary>
 Public Class CustomersCompanyFixture
     Implements IDisposable
-    Public Const TestDatabase As String = "obnofen_customers_test"
+    ''' <summary>Named after this test run as well: the same tests may run from several checkouts at once.</summary>
+    Public Shared ReadOnly TestDatabase As String = "obnofen_customers_test_" & Process.GetCurrentProcess().Id
     Public ReadOnly Sample As New ObnoFen.clsCreateSampleDatabase
     Public ReadOnly Props As SolveTia.ESCProperties
 
@@ -47,5 +48,9 @@ Public Class CustomersCompanyFixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Sample.Company.CloseDatabase()
+        Dim server As New SolveTia.DatabaseConnection
+        server.Open(New ObnoFen.NetworkUtils With {.Server = New ObnoFen.NetworkUtils().DefaultServerInstance, .WindowsAuthenticate = True}.ConnectionString("", True))
+        server.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
+        server.Close()
     End Sub
 End Class

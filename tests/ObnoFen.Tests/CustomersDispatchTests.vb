@@ -470,4 +470,110 @@ Public Class CustomersDispatchTests
         Assert.Equal(".txt", F.Scalar("SELECT [Extension] FROM [DocAttach] WHERE [CustNo] = '0000001' AND [Name] = 'Service contract'"))
     End Sub
 
+
+    <Fact>
+    Public Sub C10_PortalSettingsAreSavedAndALocationGetsAPortalPassword()
+        Dim objSetup As New ObnoFen.FormSetupFrontOffice With {.PropertiesObject = F.Props}
+        WhenShown("frmSetupFrontOffice", Sub(dlg)
+                                             SetText(dlg, "txtPayPalAccount", "billing@sample.test")
+                                             Find(Of Button)(dlg, "btnOK").PerformClick()
+                                         End Sub)
+        objSetup.Show()
+        Assert.False(objSetup.Cancelled)
+        Assert.Equal("billing@sample.test", F.Scalar("SELECT [PayPalAcct] FROM [Setup]"))
+
+        Dim objAccount As New ObnoFen.FrontOfficeAccount
+        objAccount.SetProperties(F.Props)
+        Assert.True(objAccount.Load("0000002", "00001"), objAccount.ErrorMessage)
+        Assert.True(objAccount.CommitAction(ObnoFen.FrontOfficeAccount.eAction.GeneratePassword), objAccount.ErrorMessage)
+        Assert.True(objAccount.Load("0000002", "00001"), objAccount.ErrorMessage)
+        Assert.True(objAccount.IsEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub C11_AProspectIsSavedAndLoaded()
+        Dim objProspect As New ObnoFen.ProspectRecord With {.LastName = "Nguyen", .FirstName = "Lan", .Add1 = "5 Cedar Court", .City = "Addison", .State = "TX", .Zip = "75001", .ReferredBy = "Johnson, Mark"}
+        objProspect.SetProperties(F.Props)
+        Assert.True(objProspect.Save(), Field(Of String)(objProspect, "m_szError"))
+        Dim objLoaded As New ObnoFen.ProspectRecord
+        objLoaded.SetProperties(F.Props)
+        Assert.True(objLoaded.Load(objProspect.Prospect), Field(Of String)(objLoaded, "m_szError"))
+        Assert.Equal("Nguyen", objLoaded.LastName)
+        Assert.Equal("Johnson, Mark", objLoaded.ReferredBy)
+    End Sub
+
+    <Fact>
+    Public Sub D9_AnAgreementTasksSubTasksAreListed()
+        For Each szRow As String In {"'001', 'NO COOL', 'Check refrigerant'", "'002', 'FILTER', 'Replace filter'"}
+            F.Conn.Execute("INSERT INTO [AgrTask] ([CustNo], [LocNo], [AgrmtNo], [MasterTask], [Counter], [Task], [LongDesc]) VALUES ('0000001', '00001', '0000500', 'PM VISIT', " & szRow & ")")
+        Next
+        Dim objView As New ObnoFen.ViewSubTasks With {.CustNo = "0000001", .LocNo = "00001", .AgrmtNo = "0000500", .MasterTask = "PM VISIT"}
+        objView.SetProperties(F.Props)
+        Dim szTasks As New List(Of String)
+        WhenShown("frmViewSubTasks", Sub(dlg)
+                                         Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(dlg, "fg")
+                                         For r As Integer = 1 To fg.Rows.Count - 1
+                                             szTasks.Add(fg(r, "Task") & "|" & fg(r, "ShortTaskingDescription"))
+                                         Next
+                                         Find(Of Button)(dlg, "cmdExit").PerformClick()
+                                     End Sub)
+        objView.ShowForm()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal({"NO COOL|No cooling", "FILTER|"}, szTasks)
+    End Sub
+
+    <Fact>
+    Public Sub D10_AJobIsSavedAndCannotBeClosedWhileItHasAnOpenDispatch()
+        Dim objJob As New ObnoFen.JobRecord With {.JobName = "ACME-REMODEL", .CustNo = "0000002", .Location = "00001", .Start = #1/10/2024#}
+        objJob.SetProperties(F.Props)
+        Assert.True(objJob.Save(), objJob.ErrorDescription)
+        Dim objLoaded As New ObnoFen.JobRecord
+        objLoaded.SetProperties(F.Props)
+        Assert.True(objLoaded.Load("ACME-REMODEL"), objLoaded.ErrorDescription)
+        Assert.Equal("0000002", objLoaded.CustNo)
+
+        ' A call for the job still open: closing the job is refused.
+        F.Conn.Execute("UPDATE [Dispatch] SET [JobNumber] = 'ACME-REMODEL' WHERE [Dispatch] = '0000102'")
+        objLoaded.JobStatus = ObnoFen.modJobEnum.JobStatusEnum.eStatusClosed
+        Assert.False(objLoaded.Save())
+        Assert.Equal("You can't close a job that has active dispatches", objLoaded.ErrorDescription)
+    End Sub
+
+
+    <Fact>
+    Public Sub D7_TheRouteAssistPutsTheLeastLoadedTechnicianOnTheCall()
+        ' The main window hands the dispatch screen its map; the call is 0000102 (Alice Jones, 01/16/2024).
+        Dim objHost As Object = SolveTia.ESCStaticResources.MDIComm
+        Dim host As New ObnoFen.frmMDI
+        Try
+            Dim frm As New ObnoFen.frmDispatchEntry
+            frm.SetProperties(F.Props)
+            frm.LogonName = "ADMIN"
+            frm.LogonDate = #1/16/2024#
+            frm.DispatchLoad = "0000102"
+            frm.Show()
+            Application.DoEvents()
+            Dim szTechs As New List(Of String)
+            WhenShown("frmRouteOptimizer", Sub(dlg)
+                                               Find(Of DateTimePicker)(dlg, "dtpDate").Value = #1/16/2024#
+                                               Dim lv As ListView = Find(Of ListView)(dlg, "lvTechs")
+                                               szTechs.AddRange(lv.Items.Cast(Of ListViewItem)().Select(Function(x) x.Text & " " & x.SubItems(1).Text))
+                                               Find(Of Button)(dlg, "cmdOK").PerformClick()
+                                           End Sub)
+            frm.ToolbarCommand("Optimized Dispatch Into Route")
+            WaitFor(Function() szTechs.Count > 0)
+            Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+            ' Alice, who has the call, is the busiest; the first listed, Bob, is put on the call for that day.
+            Assert.Equal({"Bob Smith 0", "Alice Jones 1"}, {szTechs.First(), szTechs.Last()})
+            Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "fgSchedule")
+            Assert.Equal(3, fg.Rows.Count)
+            Assert.Equal("101", CStr(fg(2, "TechID")))
+            Assert.Equal("01/16/2024", CStr(fg(2, "DatePromised")))
+            frm.Close()
+        Finally
+            host.Dispose()
+            SolveTia.ESCStaticResources.MDIComm = objHost
+        End Try
+    End Sub
+
 End Class
