@@ -576,4 +576,53 @@ Public Class CustomersDispatchTests
         End Try
     End Sub
 
+
+    <Fact>
+    Public Sub D6_ALocationsAddressIsPinnedOnTheMap()
+        Dim objMap As New ObnoFen.MapPointForm
+        objMap.SetProperties(F.Props)
+        objMap.ShowForm()
+        Application.DoEvents()
+        ' The location's stored coordinates (millionths of a degree); a location never geocoded (0, 0) gets no pin.
+        Assert.True(objMap.GotoLatLong("0000002-00002", 33103000, -96671000))
+        Assert.False(objMap.GotoLatLong("0000001-00001", 0, 0))
+        Assert.True(objMap.CheckKeyExists("0000002-00002"))
+        Assert.False(objMap.CheckKeyExists("0000001-00001"))
+        objMap.CloseMap()
+    End Sub
+
+
+    <Fact>
+    Public Sub C12_AMailingIsSetUpFromATemplateAndARangeOfRecords()
+        F.Conn.Execute("INSERT INTO [DocWPTemplate] ([ID], [Name], [Source]) VALUES ('T-RENEW', 'Agreement renewal', 0)")
+        Dim objSend As New ObnoFen.LeadGenSend
+        objSend.Init(F.Conn, ObnoFen.ILeadGenSend.FormTypeEnum.Merging)
+        WhenShown("frmLeadGenSend", Sub(dlg)
+                                        ' A range that runs backwards is refused first.
+                                        Dim cb As ComboBox = Find(Of ComboBox)(dlg, "cbTemplate")
+                                        cb.SelectedIndex = cb.Items.Cast(Of Object)().ToList().FindIndex(Function(x) x.ToString() = "Agreement renewal")
+                                        SetText(dlg, "txtFirst", "5")
+                                        SetText(dlg, "txtLast", "2")
+                                        Find(Of Button)(dlg, "btnPrint").PerformClick()
+                                        SetText(dlg, "txtLast", "9")
+                                        Find(Of Button)(dlg, "btnPrint").PerformClick()
+                                    End Sub)
+        Assert.Equal(ObnoFen.ILeadGenSend.LeadGenSendResultEnum.Printing, objSend.ShowForm())
+        Assert.Equal({"The last record must be after the first record."}, Messages)
+        Assert.Equal("T-RENEW", objSend.TemplateID)
+        Assert.StartsWith("Agreement renewal ", objSend.DocumentName)
+        Assert.Equal(5, objSend.RecordFirst)
+        Assert.Equal(9, objSend.RecordLast)
+        objSend.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub C13_WarrantyWorkOrdersAreRefusedWithoutTheIntegrationLicence()
+        ' As the main window runs the job: the sample company has no licence for the integration.
+        Dim objAHS As New ObnoFen.AmericanHomeShield With {.ConnectionObject = F.Conn, .PropertiesObject = F.Props, .LogonName = "ADMIN", .LogonDate = Today}
+        Assert.False(objAHS.GetEmails())
+        Assert.StartsWith("The American Home Shield integration is not licensed", objAHS.ErrorMessage)
+        objAHS.Close()
+    End Sub
+
 End Class
