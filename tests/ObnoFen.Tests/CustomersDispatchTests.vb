@@ -625,4 +625,34 @@ Public Class CustomersDispatchTests
         objAHS.Close()
     End Sub
 
+
+    <Fact>
+    Public Sub D8_ADispatchTicketIsPrinted()
+        ' As the main window prints the dispatch picked on the schedule: the printer dialog answered OK.
+        Dim objPrint As New ObnoFen.PrintDispatchTickets
+        objPrint.SetProperties(F.Props)
+        WhenShown("DialogForm", Sub(dlg)
+                                    Dim btns As IEnumerable(Of Button) = dlg.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control)())).OfType(Of Button)()
+                                    btns.First(Function(b) b.Text = "OK").PerformClick()
+                                End Sub)
+        Dim bPrinted As Boolean = objPrint.PrintDispatch("0000102")
+        ' The ticket (the sample company's dispatch form, the call, its location, technicians and history) is built; a machine without a printer stops there.
+        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
+            Assert.Equal({"No printers are installed."}, Messages)
+        Else
+            Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+            Assert.True(bPrinted)
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub D11_ACustomerIsNotSentWhileTheSchedulingServiceCannotBeReached()
+        ' The service's address points at this machine, where nothing answers.
+        Dim objFizz As New ObnoFen.FizzProcess
+        objFizz.SetPropertiesObject(F.Props)
+        Assert.True(objFizz.InitializeFizz("http://127.0.0.1:9", "token"))
+        Dim objResult As ObnoFen.FizzProcessResult = objFizz.SendCustomer("0000001", "00001")
+        Assert.Equal("", objResult.CustomerFizzID & "")
+        Assert.NotEqual("", objResult.Result & "")
+    End Sub
 End Class
