@@ -638,7 +638,7 @@ Public Class CustomersDispatchTests
         Dim bPrinted As Boolean = objPrint.PrintDispatch("0000102")
         ' The ticket (the sample company's dispatch form, the call, its location, technicians and history) is built; a machine without a printer stops there.
         If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
-            Assert.Equal({"No printers are installed."}, Messages)
+            Assert.True(Messages.SequenceEqual({"No printers are installed."}), String.Join(" | ", Messages))
         Else
             Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
             Assert.True(bPrinted)
