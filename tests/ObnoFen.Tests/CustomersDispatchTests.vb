@@ -655,4 +655,23 @@ Public Class CustomersDispatchTests
         Assert.Equal("", objResult.CustomerFizzID & "")
         Assert.NotEqual("", objResult.Result & "")
     End Sub
+
+    <Fact>
+    Public Sub TheMainWindowsCommandsOpenTheCustomerAndDispatchWindows()
+        Dim objHost As Object = SolveTia.ESCStaticResources.MDIComm
+        Using frm As New ObnoFen.frmMDI
+            frm.SetCompany(F.Sample.Company)
+            frm.Show()
+            For Each kv As KeyValuePair(Of String, String) In {New KeyValuePair(Of String, String)("C1", "frmCustomerEntry"), New KeyValuePair(Of String, String)("D1", "frmDispatchEntry"), New KeyValuePair(Of String, String)("D3", "frmEDBOriginal")}
+                Assert.True(frm.RunCommand(kv.Key))
+                Application.DoEvents()
+                Assert.Contains(kv.Value, frm.MdiChildren.Where(Function(x) x.Visible).Select(Function(x) x.GetType().Name))
+            Next
+            ' Only the dashboard's and the accounting packages' notices: the vendor's services are not reachable here.
+            Assert.True(Messages.All(Function(m) m.Contains("could not be opened") OrElse m.StartsWith("Error: ConnectFailure")), String.Join(" | ", Messages))
+            frm.Hide()
+        End Using
+        SolveTia.ESCStaticResources.MDIComm = objHost
+        F.Props.Load()
+    End Sub
 End Class
