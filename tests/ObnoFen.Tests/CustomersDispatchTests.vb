@@ -674,4 +674,23 @@ Public Class CustomersDispatchTests
         SolveTia.ESCStaticResources.MDIComm = objHost
         F.Props.Load()
     End Sub
+
+    <Fact>
+    Public Sub C3_AMergeOntoItselfOrOfAMainLocationWithOthersIsRefused()
+        For Each szCase As String() In {New String() {"00002", "0000002", "00002"}, New String() {"00001", "0000001", "00001"}}
+            Dim objMerge As New ObnoFen.MergeCustomer With {.CurrentUser = "ADMIN"}
+            objMerge.SetProperties(F.Props)
+            objMerge.SetSourceCustomerLocation("0000002", szCase(0))
+            WhenShown("frmMergeCustomer", Sub(dlg)
+                                              Dim tbTarget As ObnoFen.ctlAutoFillText = Find(Of ObnoFen.ctlAutoFillText)(dlg, "tbTargetCustomer")
+                                              tbTarget.Value = szCase(1)
+                                              LeaveBox(tbTarget)
+                                              Find(Of ObnoFen.ctlADOFillCombo)(dlg, "cbTargetLocation").Value = szCase(2)
+                                              Find(Of Button)(dlg, "btnOK").PerformClick()
+                                          End Sub)
+            objMerge.ShowDialog()
+        Next
+        Assert.Equal({"You can't merge the customer/location to itself.", "You can't merge from location 00001 if the customer has more than 1 location."}, Messages)
+        Assert.Equal(1, CInt(F.Scalar("SELECT COUNT(*) FROM [Customer] WHERE [CustNo] = '0000002'")))
+    End Sub
 End Class
