@@ -470,4 +470,227 @@ Public Class CustomersDispatchTests
         Assert.Equal(".txt", F.Scalar("SELECT [Extension] FROM [DocAttach] WHERE [CustNo] = '0000001' AND [Name] = 'Service contract'"))
     End Sub
 
+
+    <Fact>
+    Public Sub C10_PortalSettingsAreSavedAndALocationGetsAPortalPassword()
+        Dim objSetup As New ObnoFen.FormSetupFrontOffice With {.PropertiesObject = F.Props}
+        WhenShown("frmSetupFrontOffice", Sub(dlg)
+                                             SetText(dlg, "txtPayPalAccount", "billing@sample.test")
+                                             Find(Of Button)(dlg, "btnOK").PerformClick()
+                                         End Sub)
+        objSetup.Show()
+        Assert.False(objSetup.Cancelled)
+        Assert.Equal("billing@sample.test", F.Scalar("SELECT [PayPalAcct] FROM [Setup]"))
+
+        Dim objAccount As New ObnoFen.FrontOfficeAccount
+        objAccount.SetProperties(F.Props)
+        Assert.True(objAccount.Load("0000002", "00001"), objAccount.ErrorMessage)
+        Assert.True(objAccount.CommitAction(ObnoFen.FrontOfficeAccount.eAction.GeneratePassword), objAccount.ErrorMessage)
+        Assert.True(objAccount.Load("0000002", "00001"), objAccount.ErrorMessage)
+        Assert.True(objAccount.IsEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub C11_AProspectIsSavedAndLoaded()
+        Dim objProspect As New ObnoFen.ProspectRecord With {.LastName = "Nguyen", .FirstName = "Lan", .Add1 = "5 Cedar Court", .City = "Addison", .State = "TX", .Zip = "75001", .ReferredBy = "Johnson, Mark"}
+        objProspect.SetProperties(F.Props)
+        Assert.True(objProspect.Save(), Field(Of String)(objProspect, "m_szError"))
+        Dim objLoaded As New ObnoFen.ProspectRecord
+        objLoaded.SetProperties(F.Props)
+        Assert.True(objLoaded.Load(objProspect.Prospect), Field(Of String)(objLoaded, "m_szError"))
+        Assert.Equal("Nguyen", objLoaded.LastName)
+        Assert.Equal("Johnson, Mark", objLoaded.ReferredBy)
+    End Sub
+
+    <Fact>
+    Public Sub D9_AnAgreementTasksSubTasksAreListed()
+        For Each szRow As String In {"'001', 'NO COOL', 'Check refrigerant'", "'002', 'FILTER', 'Replace filter'"}
+            F.Conn.Execute("INSERT INTO [AgrTask] ([CustNo], [LocNo], [AgrmtNo], [MasterTask], [Counter], [Task], [LongDesc]) VALUES ('0000001', '00001', '0000500', 'PM VISIT', " & szRow & ")")
+        Next
+        Dim objView As New ObnoFen.ViewSubTasks With {.CustNo = "0000001", .LocNo = "00001", .AgrmtNo = "0000500", .MasterTask = "PM VISIT"}
+        objView.SetProperties(F.Props)
+        Dim szTasks As New List(Of String)
+        WhenShown("frmViewSubTasks", Sub(dlg)
+                                         Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(dlg, "fg")
+                                         For r As Integer = 1 To fg.Rows.Count - 1
+                                             szTasks.Add(fg(r, "Task") & "|" & fg(r, "ShortTaskingDescription"))
+                                         Next
+                                         Find(Of Button)(dlg, "cmdExit").PerformClick()
+                                     End Sub)
+        objView.ShowForm()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal({"NO COOL|No cooling", "FILTER|"}, szTasks)
+    End Sub
+
+    <Fact>
+    Public Sub D10_AJobIsSavedAndCannotBeClosedWhileItHasAnOpenDispatch()
+        Dim objJob As New ObnoFen.JobRecord With {.JobName = "ACME-REMODEL", .CustNo = "0000002", .Location = "00001", .Start = #1/10/2024#}
+        objJob.SetProperties(F.Props)
+        Assert.True(objJob.Save(), objJob.ErrorDescription)
+        Dim objLoaded As New ObnoFen.JobRecord
+        objLoaded.SetProperties(F.Props)
+        Assert.True(objLoaded.Load("ACME-REMODEL"), objLoaded.ErrorDescription)
+        Assert.Equal("0000002", objLoaded.CustNo)
+
+        ' A call for the job still open: closing the job is refused.
+        F.Conn.Execute("UPDATE [Dispatch] SET [JobNumber] = 'ACME-REMODEL' WHERE [Dispatch] = '0000102'")
+        objLoaded.JobStatus = ObnoFen.modJobEnum.JobStatusEnum.eStatusClosed
+        Assert.False(objLoaded.Save())
+        Assert.Equal("You can't close a job that has active dispatches", objLoaded.ErrorDescription)
+    End Sub
+
+
+    <Fact>
+    Public Sub D7_TheRouteAssistPutsTheLeastLoadedTechnicianOnTheCall()
+        ' The main window hands the dispatch screen its map; the call is 0000102 (Alice Jones, 01/16/2024).
+        Dim objHost As Object = SolveTia.ESCStaticResources.MDIComm
+        Dim host As New ObnoFen.frmMDI
+        Try
+            Dim frm As New ObnoFen.frmDispatchEntry
+            frm.SetProperties(F.Props)
+            frm.LogonName = "ADMIN"
+            frm.LogonDate = #1/16/2024#
+            frm.DispatchLoad = "0000102"
+            frm.Show()
+            Application.DoEvents()
+            Dim szTechs As New List(Of String)
+            WhenShown("frmRouteOptimizer", Sub(dlg)
+                                               Find(Of DateTimePicker)(dlg, "dtpDate").Value = #1/16/2024#
+                                               Dim lv As ListView = Find(Of ListView)(dlg, "lvTechs")
+                                               szTechs.AddRange(lv.Items.Cast(Of ListViewItem)().Select(Function(x) x.Text & " " & x.SubItems(1).Text))
+                                               Find(Of Button)(dlg, "cmdOK").PerformClick()
+                                           End Sub)
+            frm.ToolbarCommand("Optimized Dispatch Into Route")
+            WaitFor(Function() szTechs.Count > 0)
+            Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+            ' Alice, who has the call, is the busiest; the first listed, Bob, is put on the call for that day.
+            Assert.Equal({"Bob Smith 0", "Alice Jones 1"}, {szTechs.First(), szTechs.Last()})
+            Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "fgSchedule")
+            Assert.Equal(3, fg.Rows.Count)
+            Assert.Equal("101", CStr(fg(2, "TechID")))
+            Assert.Equal("01/16/2024", CStr(fg(2, "DatePromised")))
+            frm.Close()
+        Finally
+            host.Dispose()
+            SolveTia.ESCStaticResources.MDIComm = objHost
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub D6_ALocationsAddressIsPinnedOnTheMap()
+        Dim objMap As New ObnoFen.MapPointForm
+        objMap.SetProperties(F.Props)
+        objMap.ShowForm()
+        Application.DoEvents()
+        ' The location's stored coordinates (millionths of a degree); a location never geocoded (0, 0) gets no pin.
+        Assert.True(objMap.GotoLatLong("0000002-00002", 33103000, -96671000))
+        Assert.False(objMap.GotoLatLong("0000001-00001", 0, 0))
+        Assert.True(objMap.CheckKeyExists("0000002-00002"))
+        Assert.False(objMap.CheckKeyExists("0000001-00001"))
+        objMap.CloseMap()
+    End Sub
+
+
+    <Fact>
+    Public Sub C12_AMailingIsSetUpFromATemplateAndARangeOfRecords()
+        F.Conn.Execute("INSERT INTO [DocWPTemplate] ([ID], [Name], [Source]) VALUES ('T-RENEW', 'Agreement renewal', 0)")
+        Dim objSend As New ObnoFen.LeadGenSend
+        objSend.Init(F.Conn, ObnoFen.ILeadGenSend.FormTypeEnum.Merging)
+        WhenShown("frmLeadGenSend", Sub(dlg)
+                                        ' A range that runs backwards is refused first.
+                                        Dim cb As ComboBox = Find(Of ComboBox)(dlg, "cbTemplate")
+                                        cb.SelectedIndex = cb.Items.Cast(Of Object)().ToList().FindIndex(Function(x) x.ToString() = "Agreement renewal")
+                                        SetText(dlg, "txtFirst", "5")
+                                        SetText(dlg, "txtLast", "2")
+                                        Find(Of Button)(dlg, "btnPrint").PerformClick()
+                                        SetText(dlg, "txtLast", "9")
+                                        Find(Of Button)(dlg, "btnPrint").PerformClick()
+                                    End Sub)
+        Assert.Equal(ObnoFen.ILeadGenSend.LeadGenSendResultEnum.Printing, objSend.ShowForm())
+        Assert.Equal({"The last record must be after the first record."}, Messages)
+        Assert.Equal("T-RENEW", objSend.TemplateID)
+        Assert.StartsWith("Agreement renewal ", objSend.DocumentName)
+        Assert.Equal(5, objSend.RecordFirst)
+        Assert.Equal(9, objSend.RecordLast)
+        objSend.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub C13_WarrantyWorkOrdersAreRefusedWithoutTheIntegrationLicence()
+        ' As the main window runs the job: the sample company has no licence for the integration.
+        Dim objAHS As New ObnoFen.AmericanHomeShield With {.ConnectionObject = F.Conn, .PropertiesObject = F.Props, .LogonName = "ADMIN", .LogonDate = Today}
+        Assert.False(objAHS.GetEmails())
+        Assert.StartsWith("The American Home Shield integration is not licensed", objAHS.ErrorMessage)
+        objAHS.Close()
+    End Sub
+
+
+    <Fact>
+    Public Sub D8_ADispatchTicketIsPrinted()
+        ' As the main window prints the dispatch picked on the schedule: the printer dialog answered OK.
+        Dim objPrint As New ObnoFen.PrintDispatchTickets
+        objPrint.SetProperties(F.Props)
+        WhenShown("DialogForm", Sub(dlg)
+                                    Dim btns As IEnumerable(Of Button) = dlg.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control)())).OfType(Of Button)()
+                                    btns.First(Function(b) b.Text = "OK").PerformClick()
+                                End Sub)
+        Dim bPrinted As Boolean = objPrint.PrintDispatch("0000102")
+        ' The ticket (the sample company's dispatch form, the call, its location, technicians and history) is built; a machine without a printer stops there.
+        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
+            Assert.True(Messages.SequenceEqual({"No printers are installed."}), String.Join(" | ", Messages))
+        Else
+            Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+            Assert.True(bPrinted)
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub D11_ACustomerIsNotSentWhileTheSchedulingServiceCannotBeReached()
+        ' The service's address points at this machine, where nothing answers.
+        Dim objFizz As New ObnoFen.FizzProcess
+        objFizz.SetPropertiesObject(F.Props)
+        Assert.True(objFizz.InitializeFizz("http://127.0.0.1:9", "token"))
+        Dim objResult As ObnoFen.FizzProcessResult = objFizz.SendCustomer("0000001", "00001")
+        Assert.Equal("", objResult.CustomerFizzID & "")
+        Assert.NotEqual("", objResult.Result & "")
+    End Sub
+
+    <Fact>
+    Public Sub TheMainWindowsCommandsOpenTheCustomerAndDispatchWindows()
+        Dim objHost As Object = SolveTia.ESCStaticResources.MDIComm
+        Using frm As New ObnoFen.frmMDI
+            frm.SetCompany(F.Sample.Company)
+            frm.Show()
+            For Each kv As KeyValuePair(Of String, String) In {New KeyValuePair(Of String, String)("C1", "frmCustomerEntry"), New KeyValuePair(Of String, String)("D1", "frmDispatchEntry"), New KeyValuePair(Of String, String)("D3", "frmEDBOriginal")}
+                Assert.True(frm.RunCommand(kv.Key))
+                Application.DoEvents()
+                Assert.Contains(kv.Value, frm.MdiChildren.Where(Function(x) x.Visible).Select(Function(x) x.GetType().Name))
+            Next
+            ' Only the dashboard's and the accounting packages' notices: the vendor's services are not reachable here.
+            Assert.True(Messages.All(Function(m) m.Contains("could not be opened") OrElse m.StartsWith("Error: ConnectFailure")), String.Join(" | ", Messages))
+            frm.Hide()
+        End Using
+        SolveTia.ESCStaticResources.MDIComm = objHost
+        F.Props.Load()
+    End Sub
+
+    <Fact>
+    Public Sub C3_AMergeOntoItselfOrOfAMainLocationWithOthersIsRefused()
+        For Each szCase As String() In {New String() {"00002", "0000002", "00002"}, New String() {"00001", "0000001", "00001"}}
+            Dim objMerge As New ObnoFen.MergeCustomer With {.CurrentUser = "ADMIN"}
+            objMerge.SetProperties(F.Props)
+            objMerge.SetSourceCustomerLocation("0000002", szCase(0))
+            WhenShown("frmMergeCustomer", Sub(dlg)
+                                              Dim tbTarget As ObnoFen.ctlAutoFillText = Find(Of ObnoFen.ctlAutoFillText)(dlg, "tbTargetCustomer")
+                                              tbTarget.Value = szCase(1)
+                                              LeaveBox(tbTarget)
+                                              Find(Of ObnoFen.ctlADOFillCombo)(dlg, "cbTargetLocation").Value = szCase(2)
+                                              Find(Of Button)(dlg, "btnOK").PerformClick()
+                                          End Sub)
+            objMerge.ShowDialog()
+        Next
+        Assert.Equal({"You can't merge the customer/location to itself.", "You can't merge from location 00001 if the customer has more than 1 location."}, Messages)
+        Assert.Equal(1, CInt(F.Scalar("SELECT COUNT(*) FROM [Customer] WHERE [CustNo] = '0000002'")))
+    End Sub
 End Class
