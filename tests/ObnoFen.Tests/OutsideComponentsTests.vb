@@ -231,4 +231,32 @@ Public Class OutsideComponentsTests
         Assert.False(tx.Selection.Bold)
         host.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' The main window's Home command shows the dashboard; a click on its Help tab shows that page and
+    ''' runs the dashboard's tab-change handler, which makes the guide's folder.
+    ''' </summary>
+    <Fact>
+    Public Sub HomeCommandShowsTheDashboardWhoseHelpTabOpensTheGuide()
+        Dim guide As String = ObnoFen.modUtilsBase.ApplicationDataPath() & "\NavHelp\"
+        If IO.Directory.Exists(guide) Then IO.Directory.Delete(guide, True)
+        Dim seen As New List(Of String)
+        Dim answer As Timer = AnswerMessages(seen)
+        Using frm As New ObnoFen.frmMDI
+            frm.SetCompany(m_Co.Sample.Company)
+            frm.Show()
+            Application.DoEvents()
+            Assert.True(Tool(frm, "Home").Visible)
+            Dim dash As ObnoFen.frmDashboard = Field(Of ObnoFen.frmDashboard)(Field(Of Object)(frm, "m_Dashboard"), "m_frmDashboard")
+            Dim help As Control = Field(Of Control)(dash, "UltraTabPageControl6")
+            Assert.False(help.Visible)
+            Tool(dash, "Help").PerformClick()
+            Application.DoEvents()
+            Assert.True(help.Visible, String.Join("|", seen))
+            Assert.True(IO.Directory.Exists(guide))
+            Field(Of Object)(frm, "m_Dashboard").Dispose()
+        End Using
+        Assert.True(m_Co.Sample.Company.Opened)
+        answer.Stop()
+    End Sub
 End Class
