@@ -233,8 +233,9 @@ Public Class OutsideComponentsTests
     End Sub
 
     ''' <summary>
-    ''' The main window's Home command shows the dashboard; a click on its Help tab shows that page and
-    ''' runs the dashboard's tab-change handler, which makes the guide's folder.
+    ''' The main window, once shown, shows its Home tool and the dashboard inside (as Home does); a click
+    ''' on the dashboard's Help tab shows that page and runs its tab-change handler, which makes the
+    ''' guide's folder.
     ''' </summary>
     <Fact>
     Public Sub HomeCommandShowsTheDashboardWhoseHelpTabOpensTheGuide()
