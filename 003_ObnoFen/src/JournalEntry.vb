@@ -449,7 +449,7 @@ Public Class JournalEntry
     Private Function Lookup(ByVal Sql As String) As String
         Dim rs As New SolveTia.Recordset
         rs.Open(Sql, m_Conn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-        Lookup = IIf(rs.EOF, "", rs.Fields(0).Value & "")
+        Lookup = If(rs.EOF, "", rs.Fields(0).Value & "")
         rs.Close()
     End Function
 

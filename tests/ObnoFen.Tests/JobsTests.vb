@@ -26,6 +26,15 @@ Public Class JobsCompanyFixture
         Sample.XMLFilename = IO.Path.Combine(ObnoFen.modUtilsBase.EXEPath(), "ZentaVo.xml")
         If Not Sample.OpenSampleDatabase() Then Throw New Exception(Sample.ErrorDescription)
         Conn.Execute("UPDATE [Inven] SET [Type] = 'I', [PartType] = 'Stock', [SalesType] = 'Material' WHERE [Part] IN ('FLTR-1625', 'CAP-355', 'TSTAT-P')")
+        ' The company keeps its books in the program's own accounting (package 6), as its bills and checks need.
+        Conn.Execute("UPDATE [ActSetup] SET [Package] = 6")
+        Conn.Execute("UPDATE [InvSetup] SET [CostCR] = '121000', [CostDB] = '401000', [PurchCR] = '201000'")
+        Dim v As New ObnoFen.VendorRecord
+        v.SetConnection(Conn)
+        v.Clear()
+        v.Vendor = "100"
+        v.Company = "Filter Supply"
+        If Not v.Save() Then Throw New Exception(v.ErrorDescription)
         AddHandler Application.ThreadException, Sub(o, e) Faults.Add(e.Exception.ToString())
         SalesUI.Messages(Seen)
         MDI.SetCompany(Sample.Company)
@@ -52,7 +61,11 @@ Public Class JobsCompanyFixture
         Assert.True(MDI.RunCommand(ID))
         Application.DoEvents()
         Assert.Equal("", String.Join(vbLf, Faults))
-        ' The dashboard's panels say they can't reach the vendor's service.
+        Return Messages()
+    End Function
+
+    ''' <summary>The messages seen, less the dashboard panels' (they can't reach the vendor's service).</summary>
+    Public Function Messages() As List(Of String)
         Return Seen.Where(Function(m) Not m.StartsWith("Dashboard panel error")).ToList()
     End Function
 
@@ -129,5 +142,51 @@ Public Class JobsTests
                                          End Sub)
         Assert.Equal({"Warning: Cancel Check 2002 on " & Today.ToShortDateString & vbCrLf & "Are you Sure?"}, m_Co.Run("G3"))
         Assert.Equal(0.0, CDbl(m_Co.Scalar("SELECT [Paid] FROM [Receivab] WHERE [Invoice] = '0001001'")), 2)
+    End Sub
+
+    ''' <summary>Types Value into a cell of a grid the way its editor commits it (the form's AfterEdit handler of T).</summary>
+    Private Shared Sub EditCell(Of T)(ByVal frm As Form, ByVal Grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal Row As Integer, ByVal Col As String, ByVal Value As Object)
+        Do While Grid.Rows.Count - If(Grid.AllowAddNew, 1, 0) <= Row
+            Grid.Rows.Add()
+        Loop
+        Grid(Row, Grid.Cols(Col).Index) = Value
+        Dim args As Object = Activator.CreateInstance(GetType(C1.Win.C1FlexGrid.RowColEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, New Object() {Row, Grid.Cols(Col).Index}, Nothing)
+        JobsCompanyFixture.Handler(Of T)(frm, Grid.Name & "_AfterEdit", Grid, args)
+    End Sub
+
+    ''' <summary>H1 then H8: a purchase order of two parts saved with its bill, and the bill paid by check.</summary>
+    <Fact>
+    Public Sub PurchaseOrderBilledAndTheBillPaid()
+        m_Co.Run("H1")
+        Dim ord As ObnoFen.frmPurchaseOrder = m_Co.Window(Of ObnoFen.frmPurchaseOrderInh)()
+        ord.cbVendor.Value = "100"
+        ord.cbVendorLoc.SelectedIndex = 0
+        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Item", "FLTR-1625")
+        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Units", 10)
+        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Price", 3.5)
+        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Item", "CAP-355")
+        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Units", 5)
+        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Price", 9)
+        Assert.Equal("80.00", ord.lblTotal.Text)
+        ' The bill the order makes is shown in the journal entry form to be checked and saved.
+        WhenShown("frmLedgerJournalEntry", Sub(f)
+                                               CType(f, ObnoFen.frmLedgerJournalEntry).btnSave.PerformClick()
+                                               If f.Visible Then f.Close()
+                                           End Sub)
+        m_Co.Seen.Clear()
+        ord.ToolbarCommand("Save and Create Bill")
+        Application.DoEvents()
+        Assert.Equal({"Mark as Billed?: Do you wish to mark the purchase order as billed?"}, m_Co.Messages())
+        Assert.Equal(-80.0, CDbl(m_Co.Scalar("SELECT SUM([Amount]) FROM [FinLedger] WHERE [AccrualVendor] = '100' AND [AccrualType] = ?", CInt(ObnoFen.IJournalEntry.AccrualTypeEnum.eAccountsPayable))), 2)
+
+        WhenShown("PayablesPayBills", Sub(f)
+                                          Dim pay As ObnoFen.PayablesPayBills = f
+                                          pay.cbAccount.Value = m_Co.Scalar("SELECT [AccountID] FROM [COA] WHERE [Account] = '100000'")
+                                          EditCell(Of ObnoFen.PayablesPayBills)(pay, pay.fgBills, 1, "Pay", True)
+                                          pay.btnPay.PerformClick()
+                                          If f.Visible Then f.Close()
+                                      End Sub)
+        Assert.Empty(m_Co.Run("H8"))
+        Assert.Equal(80.0, CDbl(m_Co.Scalar("SELECT [AccrualPaidAmount] FROM [FinLedger] WHERE [AccrualVendor] = '100' AND [AccrualType] = ?", CInt(ObnoFen.IJournalEntry.AccrualTypeEnum.eAccountsPayable))), 2)
     End Sub
 End Class
