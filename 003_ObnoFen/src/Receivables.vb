@@ -333,7 +333,7 @@ Public Class Receivables
     Public Function RecGetDeposit() As String
         Dim rs As New SolveTia.Recordset
         rs.Open("SELECT [Deposit] FROM [DepInfo] WHERE [Date] = " & ConvertADODate(m_Conn, LogonDate.Date), m_Conn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-        RecGetDeposit = IIf(rs.EOF, "", rs.Fields("Deposit").Value & "")
+        RecGetDeposit = If(rs.EOF, "", rs.Fields("Deposit").Value & "")
         rs.Close()
     End Function
 

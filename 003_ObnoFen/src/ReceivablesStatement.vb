@@ -131,7 +131,7 @@ Public Class ReceivablesStatement
         lblBalance.Text = "Balance: " & Format(m_Balance, "#,##0.00")
         If CreditRatingEnabled Then
             Dim rsRate As SolveTia.Recordset = ParamOpen(conn, LockTypeEnum.adLockReadOnly, "SELECT [CreditRate] FROM [Customer] WHERE [CustNo] = ?", Customer)
-            lblCreditRating.Text = IIf(rsRate.EOF, "", "Credit rating: " & rsRate.Fields("CreditRate").Value)
+            lblCreditRating.Text = If(rsRate.EOF, "", "Credit rating: " & rsRate.Fields("CreditRate").Value)
             rsRate.Close()
         End If
     End Sub
@@ -145,7 +145,7 @@ Public Class ReceivablesStatement
     ''' </summary>
     Public Sub Email()
         Dim rs As SolveTia.Recordset = ParamOpen(m_Prop.ConnectionObject, LockTypeEnum.adLockReadOnly, "SELECT [Email] FROM [Location] WHERE [CustNo] = ? AND [Email] > ''", Customer)
-        Dim szEmail As String = IIf(rs.EOF, "", rs.Fields("Email").Value & "")
+        Dim szEmail As String = If(rs.EOF, "", rs.Fields("Email").Value & "")
         rs.Close()
         Send(szEmail)
     End Sub

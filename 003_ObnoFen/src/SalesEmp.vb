@@ -39,7 +39,7 @@ Public Class SalesEmp
 
     Friend Function EmployeeName(ByVal EmpNo As String) As String
         Dim rs As SolveTia.Recordset = ParamOpen(m_objProperties.ConnectionObject, LockTypeEnum.adLockReadOnly, "SELECT [EmpName] FROM [Employee] WHERE [EmpNo] = ?", EmpNo)
-        EmployeeName = IIf(rs.EOF, "", rs.Fields("EmpName").Value & "")
+        EmployeeName = If(rs.EOF, "", rs.Fields("EmpName").Value & "")
         rs.Close()
     End Function
 

@@ -161,8 +161,8 @@ Public Class SalesTemplate
                                 .Quantity = objPartsRecordset.Fields("Quantity").Value
                                 .PrintLine = objPartsRecordset.Fields("PrintLine").Value
                                 .Taxed = objPartsRecordset.Fields("Taxed").Value
-                                .Price = objPartsRecordset.Fields("Price").Value
-                                .Cost = objPartsRecordset.Fields("Cost").Value
+                                .Price = ObjectToDouble(objPartsRecordset.Fields("Price").Value)
+                                .Cost = ObjectToDouble(objPartsRecordset.Fields("Cost").Value)
                                 .Repair = objPartsRecordset.Fields("Repair").Value
                                 .JobClass = objPartsRecordset.Fields("JobClass").Value
                                 .MarkupValue = objPartsRecordset.Fields("MarkupValue").Value

@@ -129,8 +129,9 @@ Public Class JobsTests
                                                 Field(Of CheckBox)(f, "chkPrint").Checked = False
                                                 Field(Of TextBox)(f, "txtDeposit").Text = "D100"
                                                 Field(Of Button)(f, "btnDeposit").PerformClick()
+                                                If f.Visible Then f.Close()
                                             End Sub)
-        Assert.Empty(m_Co.Run("G2"))
+        Assert.Equal(New String() {}, m_Co.Run("G2"))
         Assert.Equal("D100", m_Co.Scalar("SELECT [DepNo] FROM [RecLed] WHERE [Invoice] = '0001001' AND [CkNo] = '2002'"))
 
         JobsCompanyFixture.WhenCustomerSearched("Johnson", "0000001")
@@ -145,7 +146,7 @@ Public Class JobsTests
     End Sub
 
     ''' <summary>Types Value into a cell of a grid the way its editor commits it (the form's AfterEdit handler of T).</summary>
-    Private Shared Sub EditCell(Of T)(ByVal frm As Form, ByVal Grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal Row As Integer, ByVal Col As String, ByVal Value As Object)
+    Private Shared Sub EditGrid(Of T)(ByVal frm As Form, ByVal Grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal Row As Integer, ByVal Col As String, ByVal Value As Object)
         Do While Grid.Rows.Count - If(Grid.AllowAddNew, 1, 0) <= Row
             Grid.Rows.Add()
         Loop
@@ -161,12 +162,12 @@ Public Class JobsTests
         Dim ord As ObnoFen.frmPurchaseOrder = m_Co.Window(Of ObnoFen.frmPurchaseOrderInh)()
         ord.cbVendor.Value = "100"
         ord.cbVendorLoc.SelectedIndex = 0
-        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Item", "FLTR-1625")
-        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Units", 10)
-        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Price", 3.5)
-        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Item", "CAP-355")
-        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Units", 5)
-        EditCell(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Price", 9)
+        EditGrid(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Item", "FLTR-1625")
+        EditGrid(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Units", 10)
+        EditGrid(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 1, "Price", 3.5)
+        EditGrid(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Item", "CAP-355")
+        EditGrid(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Units", 5)
+        EditGrid(Of ObnoFen.frmPurchaseOrder)(ord, ord.fgJournal, 2, "Price", 9)
         Assert.Equal("80.00", ord.lblTotal.Text)
         ' The bill the order makes is shown in the journal entry form to be checked and saved.
         WhenShown("frmLedgerJournalEntry", Sub(f)
@@ -182,11 +183,84 @@ Public Class JobsTests
         WhenShown("PayablesPayBills", Sub(f)
                                           Dim pay As ObnoFen.PayablesPayBills = f
                                           pay.cbAccount.Value = m_Co.Scalar("SELECT [AccountID] FROM [COA] WHERE [Account] = '100000'")
-                                          EditCell(Of ObnoFen.PayablesPayBills)(pay, pay.fgBills, 1, "Pay", True)
+                                          EditGrid(Of ObnoFen.PayablesPayBills)(pay, pay.fgBills, 1, "Pay", True)
                                           pay.btnPay.PerformClick()
                                           If f.Visible Then f.Close()
                                       End Sub)
         Assert.Empty(m_Co.Run("H8"))
         Assert.Equal(80.0, CDbl(m_Co.Scalar("SELECT [AccrualPaidAmount] FROM [FinLedger] WHERE [AccrualVendor] = '100' AND [AccrualType] = ?", CInt(ObnoFen.IJournalEntry.AccrualTypeEnum.eAccountsPayable))), 2)
+    End Sub
+
+    ''' <summary>H5: a part below its minimum is ordered up to its reorder level from its vendor.</summary>
+    <Fact>
+    Public Sub PartBelowItsMinimumIsOrderedFromItsVendor()
+        m_Co.Conn.Execute("UPDATE [Inven] SET [Vendor] = '100' WHERE [Part] = 'TSTAT-P'")
+        m_Co.Conn.Execute("UPDATE [InvQuan] SET [MinQuan] = 0, [ReOrder] = 0")
+        m_Co.Conn.Execute("UPDATE [InvQuan] SET [MinQuan] = 100, [ReOrder] = 120 WHERE [Part] = 'TSTAT-P' AND [WH] = 'MAIN'")
+        Dim onHand As Double = CDbl(m_Co.Scalar("SELECT COALESCE(SUM([Quan] - [QuanOut]), 0) FROM [InvenAct] WHERE [Part] = 'TSTAT-P' AND [WH] = 'MAIN' AND [Type] = 'I'"))
+        WhenShown("frmPurchaseOrderFlow", Sub(f)
+                                              Field(Of Button)(f, "btnOK").PerformClick()
+                                              If f.Visible Then f.Close()
+                                          End Sub)
+        Dim seen As List(Of String) = m_Co.Run("H5")
+        Dim szPO As String = m_Co.Scalar("SELECT MAX([PO]) FROM [POLed] WHERE [Part] = 'TSTAT-P'")
+        Assert.Equal({"Order Parts: Purchase orders written: " & szPO}, seen)
+        Assert.Equal("100", m_Co.Scalar("SELECT [Vendor] FROM [PO] WHERE [PO] = ?", szPO))
+        Assert.Equal(120 - onHand, CDbl(m_Co.Scalar("SELECT [Quan] FROM [POLed] WHERE [PO] = ? AND [Part] = 'TSTAT-P'", szPO)))
+    End Sub
+
+    ''' <summary>E2: an invoice's lines memorised as a template and loaded into the next invoice.</summary>
+    <Fact>
+    Public Sub InvoiceTemplateIsMemorisedAndLoaded()
+        m_Co.Run("E1")
+        Dim inv As ObnoFen.frmSalesInvoicing = m_Co.Window(Of ObnoFen.frmSalesInvoicing)()
+        Invoke(inv, "tbCustomer_LoadCustomer", "0000002", "00001")
+        EditCell(inv, "fgInvoice", 1, "Product", "FLTR-1625")
+        EditCell(inv, "fgInvoice", 1, "Quantity", 4)
+        WhenShown("frmSalesTemplateMemorize", Sub(f)
+                                                  Field(Of ComboBox)(f, "lstNames").Text = "Filters"
+                                                  Field(Of Button)(f, "btnOK").PerformClick()
+                                              End Sub)
+        inv.ToolbarCommand("Memorize Template")
+        Application.DoEvents()
+        inv.Dispose()
+
+        m_Co.Run("E1")
+        inv = m_Co.Window(Of ObnoFen.frmSalesInvoicing)()
+        Invoke(inv, "tbCustomer_LoadCustomer", "0000002", "00001")
+        WhenShown("frmSalesTemplateSearch", Sub(f)
+                                                Field(Of ListBox)(f, "lstNames").SelectedItem = "Filters"
+                                                Field(Of Button)(f, "btnOK").PerformClick()
+                                            End Sub)
+        inv.ToolbarCommand("Load Template")
+        Application.DoEvents()
+        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Field(Of C1.Win.C1FlexGrid.C1FlexGrid)(inv, "fgInvoice")
+        Assert.Equal({"FLTR-1625", "4"}, {CStr(fg(1, "Product")), CStr(fg(1, "Quantity"))})
+        Assert.Empty(m_Co.Messages())
+        inv.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' I4: two thermostats issued to a job, as receiving items for a job hands them to the job
+    ''' transfer (the main window's command shows the same dialog with nothing handed to it).
+    ''' </summary>
+    <Fact>
+    Public Sub StockIssuedToAJobLeavesTheWarehouse()
+        Dim onHand As Double = CDbl(m_Co.Scalar("SELECT COALESCE(SUM([Quan] - [QuanOut]), 0) FROM [InvenAct] WHERE [Part] = 'CAP-355' AND [WH] = 'MAIN'"))
+        Dim nv As New ObnoFen.JournalRelationalNameValue
+        nv.SetConnection(m_Co.Conn, "test")
+        Dim props As New SolveTia.ESCProperties With {.ConnectionObject = m_Co.Conn}
+        props.Load()
+        Dim tr As ObnoFen.IInventoryJobTransfer = New ObnoFen.clsInventoryJobTransfer
+        tr.SetProperties(props)
+        tr.LogonName = "ADMIN"
+        tr.LogonDate = Today
+        tr.Account = nv.IDFromAccount("401000")
+        tr.AddItem("JOB12", "", "MAIN", "", nv.IDFromPart("CAP-355"), 2, "")
+        WhenShown("frmInventoryJobTransfer", Sub(f) Field(Of Button)(f, "btnOK").PerformClick())
+        m_Co.Seen.Clear()
+        Assert.True(tr.ShowForm())
+        Assert.Empty(m_Co.Messages())
+        Assert.Equal(onHand - 2, CDbl(m_Co.Scalar("SELECT COALESCE(SUM([Quan] - [QuanOut]), 0) FROM [InvenAct] WHERE [Part] = 'CAP-355' AND [WH] = 'MAIN'")))
     End Sub
 End Class
