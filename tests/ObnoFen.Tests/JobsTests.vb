@@ -14,6 +14,11 @@ Public Class JobsCompanyFixture
     Public ReadOnly Faults As New List(Of String)
     ''' <summary>The message boxes shown (each answered Yes/OK) since the last command.</summary>
     Public ReadOnly Seen As New List(Of String)
+    Private ReadOnly m_Answer As IDisposable
+
+    Private Sub OnFault(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        Faults.Add(e.Exception.ToString())
+    End Sub
 
     Public Sub New()
         Dim net As New ObnoFen.NetworkUtils With {.Server = New ObnoFen.NetworkUtils().DefaultServerInstance, .WindowsAuthenticate = True}
@@ -35,8 +40,8 @@ Public Class JobsCompanyFixture
         v.Vendor = "100"
         v.Company = "Filter Supply"
         If Not v.Save() Then Throw New Exception(v.ErrorDescription)
-        AddHandler Application.ThreadException, Sub(o, e) Faults.Add(e.Exception.ToString())
-        SalesUI.Messages(Seen)
+        AddHandler Application.ThreadException, AddressOf OnFault
+        m_Answer = SalesUI.Messages(Seen)
         MDI.SetCompany(Sample.Company)
         MDI.Show()
         Application.DoEvents()
@@ -96,6 +101,8 @@ Public Class JobsCompanyFixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         MDI.Close()
+        m_Answer.Dispose()
+        RemoveHandler Application.ThreadException, AddressOf OnFault
     End Sub
 End Class
 
@@ -262,5 +269,34 @@ Public Class JobsTests
         Assert.True(tr.ShowForm())
         Assert.Empty(m_Co.Messages())
         Assert.Equal(onHand - 2, CDbl(m_Co.Scalar("SELECT COALESCE(SUM([Quan] - [QuanOut]), 0) FROM [InvenAct] WHERE [Part] = 'CAP-355' AND [WH] = 'MAIN'")))
+    End Sub
+
+    ''' <summary>G5: the statement of the customer picked shows the sample invoice brought forward.</summary>
+    <Fact>
+    Public Sub StatementOfTheCustomerPickedShowsItsBalance()
+        JobsCompanyFixture.WhenCustomerSearched("Johnson", "0000001")
+        Assert.Empty(m_Co.Run("G5"))
+        Dim frm As ObnoFen.frmReceivablesDispStatement = m_Co.Window(Of ObnoFen.frmReceivablesDispStatement)()
+        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = frm.ctlStatement.fgStatement
+        Assert.Equal({"Balance Forward", "191.21"}, {CStr(fg(1, 1)), CDbl(fg(1, 6)).ToString("0.00")})
+        frm.Close()
+    End Sub
+
+    ''' <summary>I9: the billing items are written to the folder the mobile devices read.</summary>
+    <Fact>
+    Public Sub InventoryIsExportedForTheMobileDevices()
+        ObnoFen.modParamSQL.ParamExecute(m_Co.Conn, "INSERT INTO [Inven] ([Part], [Desc], [Cat], [Mfg], [Model], [EPAType], [Type], [SalesType], [PartType], [BillRate], [NonTaxable], [Inactive]) VALUES ('TRIP', 'Trip charge', '', '', '', '', 'B', 'L', '', 49, -1, 0)")
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "obnofen_jobs_mobile")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        WhenShown("frmExportMobileInventory", Sub(f)
+                                                  Field(Of TextBox)(f, "txtPath").Text = folder
+                                                  Field(Of Button)(f, "cmdOK").PerformClick()
+                                                  If f.Visible Then f.Close()
+                                              End Sub)
+        Assert.Empty(m_Co.Run("I9"))
+        Dim text As String = String.Join(vbLf, IO.Directory.GetFiles(folder, "*", IO.SearchOption.AllDirectories).Select(Function(f) IO.File.ReadAllText(f)))
+        Assert.Contains("TRIP", text)
+        Assert.Contains("Trip charge", text)
     End Sub
 End Class
