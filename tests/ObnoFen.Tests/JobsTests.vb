@@ -299,4 +299,29 @@ Public Class JobsTests
         Assert.Contains("TRIP", text)
         Assert.Contains("Trip charge", text)
     End Sub
+
+    ''' <summary>E3: an invoice paid in cash on the tender screen is saved paid.</summary>
+    <Fact>
+    Public Sub InvoiceTenderedInCashIsSavedPaid()
+        m_Co.Run("E1")
+        Dim inv As ObnoFen.frmSalesInvoicing = m_Co.Window(Of ObnoFen.frmSalesInvoicing)()
+        Invoke(inv, "tbCustomer_LoadCustomer", "0000003", "00001")
+        EditCell(inv, "fgInvoice", 1, "Product", "TSTAT-P")
+        Dim szInvoice As String = inv.Invoice
+        Dim dTotal As Double = CDbl(Field(Of Label)(inv, "lblTotal").Text)
+        WhenShown("frmTender", Sub(f)
+                                   Dim t As ObnoFen.frmTender = f
+                                   t.cboPayMethod.Value = "CASH"
+                                   t.txtTender.Value = dTotal
+                                   JobsCompanyFixture.Handler(Of ObnoFen.frmTender)(t, "tb_ToolClick", t.tb, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(t.tb.Tools("Save")))
+                                   If f.Visible Then f.Close()
+                               End Sub)
+        m_Co.Seen.Clear()
+        inv.ToolbarCommand("Tender")
+        Application.DoEvents()
+        Assert.Empty(m_Co.Messages())
+        Assert.Equal(dTotal, CDbl(m_Co.Scalar("SELECT [Paid] FROM [Receivab] WHERE [Invoice] = ?", szInvoice)), 2)
+        Assert.Equal("CASH", m_Co.Scalar("SELECT [PayMethod] FROM [RecLed] WHERE [Invoice] = ?", szInvoice))
+        inv.Dispose()
+    End Sub
 End Class
