@@ -324,4 +324,20 @@ Public Class JobsTests
         Assert.Equal("CASH", m_Co.Scalar("SELECT [PayMethod] FROM [RecLed] WHERE [Invoice] = ?", szInvoice))
         inv.Dispose()
     End Sub
+
+    ''' <summary>I8: a label sheet layout saved in Item Labels.</summary>
+    <Fact>
+    Public Sub LabelLayoutIsSaved()
+        WhenShown("frmLabelConfigure", Sub(f)
+                                           Field(Of Button)(f, "btnNew").PerformClick()
+                                           Field(Of TextBox)(f, "txtName").Text = "Avery 5160"
+                                           Field(Of NumericUpDown)(f, "nudAcross").Value = 3
+                                           Field(Of NumericUpDown)(f, "nudDown").Value = 10
+                                           Field(Of Button)(f, "btnSave").PerformClick()
+                                           Field(Of Button)(f, "btnClose").PerformClick()
+                                           If f.Visible Then f.Close()
+                                       End Sub)
+        Assert.Empty(m_Co.Run("I8"))
+        Assert.Equal(30, CInt(m_Co.Scalar("SELECT [Across] * [Down] FROM [LabelCFG] WHERE [Name] = 'Avery 5160'")))
+    End Sub
 End Class
