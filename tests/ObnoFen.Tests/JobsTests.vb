@@ -340,4 +340,14 @@ Public Class JobsTests
         Assert.Empty(m_Co.Run("I8"))
         Assert.Equal(30, CInt(m_Co.Scalar("SELECT [Across] * [Down] FROM [LabelCFG] WHERE [Name] = 'Avery 5160'")))
     End Sub
+
+    ''' <summary>F4: reserves are not back-loaded until the reserve accounts are set.</summary>
+    <Fact>
+    Public Sub ReserveBackloadIsRefusedWithoutItsAccounts()
+        WhenShown("frmAgreementReserveBackload", Sub(f)
+                                                     Field(Of Button)(f, "btnCreate").PerformClick()
+                                                     f.Close()
+                                                 End Sub)
+        Assert.Equal({"Agreement Reserves: Set the agreement reserve and reserve income accounts in the system setup first."}, m_Co.Run("F4"))
+    End Sub
 End Class
