@@ -58,6 +58,8 @@ Public Class CustomersDispatchTests
                                  tmr.Stop()
                                  tmr.Dispose()
                                  Action(frm)
+                                 ' A dialog the action did not end is closed, so the test goes on to its checks.
+                                 If frm.Visible Then frm.Close()
                              End Sub
         tmr.Start()
     End Sub
@@ -95,10 +97,30 @@ Public Class CustomersDispatchTests
         SetText(frm, "tbLocZip", "75001")
     End Sub
 
+
+    ''' <summary>Calls a control's protected On… method (what the user's action raises).</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal Method As String, Optional ByVal e As EventArgs = Nothing)
+        c.GetType().GetMethod(Method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {If(e Is Nothing, GetType(EventArgs), e.GetType())}, Nothing).Invoke(c, New Object() {If(e, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>Clicks a tool of a form's toolbar.</summary>
+    Private Shared Sub ClickTool(ByVal tb As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager, ByVal Key As String)
+        tb.GetType().GetMethod("RaiseToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tb, New Object() {tb.Tools(Key)})
+    End Sub
+
+    ''' <summary>Leaves an auto-fill box (its text box validated), as tabbing out does.</summary>
+    Private Shared Sub LeaveBox(ByVal c As ObnoFen.ctlAutoFillText)
+        Raise(c.Controls.Find("tbText", True)(0), "OnValidating", New System.ComponentModel.CancelEventArgs)
+    End Sub
+
+    Private Shared Function Field(Of T)(ByVal frm As Object, ByVal Name As String) As T
+        Return CType(frm.GetType().GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(frm), T)
+    End Function
+
 #End Region
 
     <Fact>
-    Public Sub CustomerWithTwoLocationsIsSavedFoundBySearchAndEdited()
+    Public Sub C1_ACustomerWithTwoLocationsIsSavedReloadedAndEdited()
         Dim frm As ObnoFen.frmCustomerEntry = NewCustomerEntry()
         SetText(frm, "tbLastName", "Smith")
         SetText(frm, "tbFirstName", "Anna")
@@ -119,23 +141,11 @@ Public Class CustomersDispatchTests
         Assert.Equal(2, CInt(F.Scalar("SELECT COUNT(*) FROM [Location] WHERE [CustNo] = '" & szCustNo & "'")))
         Assert.Equal("40 Birch Road", F.Scalar("SELECT [Add1] FROM [Location] WHERE [CustNo] = '" & szCustNo & "' AND [LocNo] = '00002'"))
 
-        ' Found again by the customer search: the last name typed, the customer and its first location picked.
-        Dim search As New ObnoFen.CustSearch
-        WhenShown("frmCustSearch", Sub(dlg)
-                                       SetText(dlg, "tbLastName", "Smi")
-                                       Dim lst As ObnoFen.VirtualDataList.VirtualDataList = Find(Of ObnoFen.VirtualDataList.VirtualDataList)(dlg, "lstCust")
-                                       WaitFor(Function() lst.Value("CustNo") = szCustNo)
-                                       CallOnClick(Find(Of Control)(dlg, "picRel"))
-                                   End Sub)
-        Assert.True(search.Show(F.Conn, F.Props))
-        Assert.Equal(szCustNo, search.CustomerNumber)
-        Assert.Equal("00001", search.LocationNumber)
-
         ' Edited: the second location's name changed and saved.
         frm = New ObnoFen.frmCustomerEntry
         frm.SetProperties(F.Props)
         frm.CurrentUser = "ADMIN"
-        frm.CustomerLoad = search.CustomerNumber
+        frm.CustomerLoad = szCustNo
         frm.LocationLoad = "00002"
         frm.Show()
         Application.DoEvents()
@@ -149,7 +159,7 @@ Public Class CustomersDispatchTests
     End Sub
 
     <Fact>
-    Public Sub CustomerWithoutANameIsRefused()
+    Public Sub C1_ACustomerWithoutANameIsRefused()
         Dim frm As ObnoFen.frmCustomerEntry = NewCustomerEntry()
         FillLocation(frm, "Nobody's home", "1 Nowhere Lane")
         frm.ToolbarCommand("Save")
@@ -171,7 +181,7 @@ Public Class CustomersDispatchTests
     End Sub
 
     <Fact>
-    Public Sub DispatchIsEnteredItsStatusChangedAndItShowsOnTheSchedule()
+    Public Sub D1_ADispatchIsEnteredAndItsTechniciansStatusChanged()
         Dim frm As New ObnoFen.frmDispatchEntry
         frm.SetProperties(F.Props)
         frm.LogonName = "ADMIN"
@@ -207,18 +217,10 @@ Public Class CustomersDispatchTests
         Assert.Equal("On Site", F.Scalar("SELECT [Status] FROM [DispTech] WHERE [Dispatch] = '" & szDispatch & "'"))
         Assert.NotEqual("", ObjectToString(F.Scalar("SELECT [TimeOn] FROM [DispTech] WHERE [Dispatch] = '" & szDispatch & "'")))
 
-        ' The schedule's list of the customer's calls promised today holds it.
-        Dim lst As New ObnoFen.ctlDispatchList
-        lst.SetPropertiesObject(F.Props)
-        lst.CustNo = "0000002"
-        lst.PromiseDateStart = Today
-        lst.PromiseDateEnd = Today
-        lst.LoadDispatches()
-        Assert.Contains(szDispatch, lst.Dispatches().Cast(Of String)())
     End Sub
 
     <Fact>
-    Public Sub TheCustomerWorkSpaceShowsACallersCustomerAndItsCalls()
+    Public Sub C4_TheCustomerWorkSpaceShowsACallersCustomerAndItsCalls()
         Dim host As New Form With {.Size = New Drawing.Size(1000, 700)}
         host.Show()
         Dim ws As New ObnoFen.Qualification
@@ -240,7 +242,7 @@ Public Class CustomersDispatchTests
     End Sub
 
     <Fact>
-    Public Sub TheBoardWindowShowsACallAndChangesItsStatus()
+    Public Sub D3_TheBoardWindowShowsACallAndChangesItsStatus()
         ' A board of the two technicians, set up as the board setup saves it.
         Dim setup As New ObnoFen.DispatchBoardSetup
         setup.SetConnection(F.Conn)
@@ -289,4 +291,406 @@ Public Class CustomersDispatchTests
         frm.Close()
     End Sub
 
+
+    <Fact>
+    Public Sub C2_ACustomerIsFoundByItsPhoneNumber()
+        ' Seven digits typed: the company's area code is put in front and the number formatted when the box is left.
+        Dim search As New ObnoFen.CustSearch
+        WhenShown("frmCustSearch", Sub(dlg)
+                                       Find(Of Control)(dlg, "cbSearch").Text = "Phone"
+                                       Dim tb As TextBox = Find(Of TextBox)(dlg, "tbSearch")
+                                       Raise(tb, "OnEnter")
+                                       tb.Text = "5550101"
+                                       Raise(tb, "OnLeave")
+                                       Dim lst As ObnoFen.VirtualDataList.VirtualDataList = Find(Of ObnoFen.VirtualDataList.VirtualDataList)(dlg, "lstCust")
+                                       WaitFor(Function() lst.Value("CustNo") = "0000001")
+                                       CallOnClick(Find(Of Control)(dlg, "picRel"))
+                                   End Sub)
+        Assert.True(search.Show(F.Conn, F.Props))
+        Assert.Equal("0000001", search.CustomerNumber)
+        Assert.Equal("00001", search.LocationNumber)
+    End Sub
+
+    <Fact>
+    Public Sub C3_ACustomerIsMergedIntoAnotherAsANewLocation()
+        Dim objMerge As New ObnoFen.MergeCustomer With {.CurrentUser = "ADMIN"}
+        objMerge.SetProperties(F.Props)
+        objMerge.SetSourceCustomerLocation("0000003", "00001")
+        WhenShown("frmMergeCustomer", Sub(dlg)
+                                          Dim tbTarget As ObnoFen.ctlAutoFillText = Find(Of ObnoFen.ctlAutoFillText)(dlg, "tbTargetCustomer")
+                                          tbTarget.Value = "0000002"
+                                          LeaveBox(tbTarget)
+                                          Find(Of ObnoFen.ctlADOFillCombo)(dlg, "cbTargetLocation").Value = "Add New"
+                                          Find(Of Button)(dlg, "btnOK").PerformClick()
+                                      End Sub)
+        objMerge.ShowDialog()
+        Assert.Equal({"Merge is complete!"}, Messages)
+        Assert.Equal(0, CInt(F.Scalar("SELECT COUNT(*) FROM [Customer] WHERE [CustNo] = '0000003'")))
+        Assert.Equal("Garcia, Maria", F.Scalar("SELECT [LocName] FROM [Location] WHERE [CustNo] = '0000002' AND [LocNo] = '00003'"))
+    End Sub
+
+    <Fact>
+    Public Sub C5_ANoteAddedToACustomersHistoryIsListed()
+        Dim frm As New ObnoFen.frmCustomerEntry
+        frm.SetProperties(F.Props)
+        frm.CurrentUser = "ADMIN"
+        frm.CustomerLoad = "0000002"
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TabControl)(frm, "tcCustomer").SelectedTab = Find(Of TabPage)(frm, "tabHistory")
+        WhenShown("frmInput", Sub(dlg)
+                                  SetText(dlg, "TextUser", "Filter changed, unit checked")
+                                  Find(Of Button)(dlg, "CommandSave").PerformClick()
+                              End Sub)
+        Dim hist As ObnoFen.ctlHistory = Find(Of ObnoFen.ctlHistory)(frm, "ctlHistory")
+        Find(Of ToolStrip)(hist, "tsHistory").Items("tsbAdd").PerformClick()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal(1, CInt(F.Scalar("SELECT COUNT(*) FROM [HistLed] WHERE [CustNo] = '0000002' AND [Desc] = 'Filter changed, unit checked'")))
+        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(hist, "fgHistory")
+        Assert.Contains("Filter changed, unit checked", Enumerable.Range(1, fg.Rows.Count - 1).Select(Function(r) CStr(fg(r, 4))))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub C6_HistoryIsTransferredToAnotherLocation()
+        Dim objTransfer As New ObnoFen.HistoryTransfer
+        objTransfer.SetConnectionObject(F.Conn)
+        objTransfer.SetPropertiesObject(F.Props)
+        WhenShown("frmHistoryTransfer", Sub(dlg)
+                                            Dim tbFrom As ObnoFen.ctlAutoFillText = Find(Of ObnoFen.ctlAutoFillText)(dlg, "txtFromCustNo")
+                                            tbFrom.Value = "0000001"
+                                            LeaveBox(tbFrom)
+                                            Find(Of ObnoFen.ctlAutoFillText)(dlg, "txtToCustNo").Value = "0000002"
+                                            SetText(dlg, "txtToLocNo", "2")
+                                            Raise(Find(Of TextBox)(dlg, "txtToLocNo"), "OnValidating", New System.ComponentModel.CancelEventArgs)
+                                            Find(Of Button)(dlg, "cmdTransfer").PerformClick()
+                                        End Sub)
+        objTransfer.ShowDialog()
+        Assert.Equal({"History records were transferred from customer 0000001 to 0000002"}, Messages)
+        Assert.Equal("00002", F.Scalar("SELECT [LocNo] FROM [History] WHERE [Invoice] = '0001001' AND [CustNo] = '0000002'"))
+        Assert.Equal(0, CInt(F.Scalar("SELECT COUNT(*) FROM [HistLed] WHERE [CustNo] = '0000001'")))
+    End Sub
+
+    <Fact>
+    Public Sub D2_TheScheduleListsTheCustomersCalls()
+        Dim objSchedule As New ObnoFen.DispatchScheduleForm With {.LogonName = "ADMIN", .LogonDate = #1/16/2024#, .InitialCustomer = "0000002"}
+        objSchedule.SetPropertiesObject(F.Props)
+        objSchedule.ShowForm(False, False)
+        Application.DoEvents()
+        Dim frm As Form = Application.OpenForms.Cast(Of Form)().First(Function(x) x.GetType().Name = "frmDispatchSchedule")
+        Find(Of ComboBox)(frm, "cbStatus").Text = "All Dispatches"
+        ClickTool(Field(Of Infragistics.Win.UltraWinToolbars.UltraToolbarsManager)(frm, "_tb"), "Display")
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Dim lst As ObnoFen.ctlDispatchList = Find(Of ObnoFen.ctlDispatchList)(frm, "ctlDispatchList")
+        Assert.Contains("0000102", lst.Dispatches().Cast(Of String)())
+        Assert.DoesNotContain("0000101", lst.Dispatches().Cast(Of String)())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub D4_ATechniciansCallIsCompleted()
+        ' A call of its own: a copy of the sample's open call 0000102 (tech 102) as 0000199.
+        For Each szTable As String In {"Dispatch", "DispTech"}
+            F.Conn.Execute("CREATE TEMPORARY TABLE [tmp" & szTable & "] AS SELECT * FROM [" & szTable & "] WHERE [Dispatch] = '0000102'")
+            F.Conn.Execute("UPDATE [tmp" & szTable & "] SET [Dispatch] = '0000199'")
+            F.Conn.Execute("INSERT INTO [" & szTable & "] SELECT * FROM [tmp" & szTable & "]")
+            F.Conn.Execute("DROP TEMPORARY TABLE [tmp" & szTable & "]")
+        Next
+        Dim objUpdate As New ObnoFen.DispatchUpdate With {.Dispatcher = "ADMIN", .UserName = "ADMIN", .LogonDate = #1/16/2024#}
+        objUpdate.SetConnection(F.Conn)
+        objUpdate.SetPropertiesObject(F.Props)
+        Dim szLine As String = objUpdate.SaveChanges("0000199", "102", 1, "Dispatched", False, "102", "Complete", 60, False, "01/16/2024")
+        Assert.True(szLine <> "", objUpdate.ErrorDescription)
+        Assert.Equal("Complete", F.Scalar("SELECT [Status] FROM [DispTech] WHERE [Dispatch] = '0000199'"))
+        Assert.Equal("Y", F.Scalar("SELECT [Complete] FROM [DispTech] WHERE [Dispatch] = '0000199'"))
+    End Sub
+
+    <Fact>
+    Public Sub D5_ATechniciansMessageIsShownAndMarkedRead()
+        Call New ObnoFen.MobileMessage().IncomingMobileMsg(F.Conn, "101", ObnoFen.MobileMessage.eMsgType.eMsgTypeText, "Running late, 20 minutes")
+        Dim objView As New ObnoFen.EDBViewMsg
+        objView.SetConnectionObject(F.Conn)
+        Dim szShown As String = ""
+        WhenShown("frmEDBViewMsg", Sub(dlg)
+                                       szShown = Find(Of TextBox)(dlg, "txtMsg").Text
+                                       Find(Of Button)(dlg, "cmdOK").PerformClick()
+                                   End Sub)
+        objView.ShowDialog()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("Running late, 20 minutes", szShown)
+        Assert.Equal(-1, CInt(F.Scalar("SELECT [MsgRead] FROM [MobMsgQue] WHERE [Msg] = 'Running late, 20 minutes'")))
+    End Sub
+
+
+    <Fact>
+    Public Sub C7_EquipmentIsAddedToACustomersLocation()
+        ' Opened as the main window opens it: the customer picked, then the location chosen.
+        Dim frm As New ObnoFen.frmEquipmentEntry
+        frm.SetProperties(F.Props)
+        frm.SetDefaultCustomer("0000002")
+        frm.Show()
+        Application.DoEvents()
+        Find(Of ObnoFen.ctlADOFillCombo)(frm, "cbLocation").Value = "00002"
+        WhenShown("EquipAdd", Sub(dlg)
+                                  Find(Of Control)(dlg, "cbMfg").Text = "Carrier"
+                                  SetText(dlg, "txtModel", "58STA")
+                                  SetText(dlg, "txtSerialNo", "SN-4411")
+                                  Find(Of Button)(dlg, "cmdOK").PerformClick()
+                              End Sub)
+        ClickTool(Field(Of Infragistics.Win.UltraWinToolbars.UltraToolbarsManager)(frm, "_tb"), "Add New")
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("58STA", F.Scalar("SELECT [Model] FROM [Equip] WHERE [CustNo] = '0000002' AND [LocNo] = '00002' AND [Serial] = 'SN-4411'"))
+        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "fgEquipment")
+        Assert.Equal("SN-4411", CStr(fg(fg.Rows.Count - 1, 5)))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub C8_ADocumentAttachedToACustomerIsSavedWithIt()
+        Dim szFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "obnofen_customers_contract.txt")
+        IO.File.WriteAllText(szFile, "Service contract")
+        Dim frm As New ObnoFen.frmCustomerEntry
+        frm.SetProperties(F.Props)
+        frm.CurrentUser = "ADMIN"
+        frm.CustomerLoad = "0000001"
+        frm.Show()
+        Application.DoEvents()
+        WhenShown("frmAddAttachedDocument", Sub(dlg)
+                                                SetText(dlg, "txtName", "Service contract")
+                                                Find(Of Button)(dlg, "cmdOK").PerformClick()
+                                            End Sub)
+        ' On the documents tab, the file dropped on the list.
+        Dim docs As ObnoFen.ctlAttachedDocuments = Find(Of ObnoFen.ctlAttachedDocuments)(frm, "ctlDocs")
+        Find(Of TabControl)(frm, "tcCustomer").SelectedTab = CType(docs.Parent, TabPage)
+        Application.DoEvents()
+        docs.AddAttachedDoc(szFile, False, "")
+        frm.ToolbarCommand("Save")
+        frm.Close()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal(".txt", F.Scalar("SELECT [Extension] FROM [DocAttach] WHERE [CustNo] = '0000001' AND [Name] = 'Service contract'"))
+    End Sub
+
+
+    <Fact>
+    Public Sub C10_PortalSettingsAreSavedAndALocationGetsAPortalPassword()
+        Dim objSetup As New ObnoFen.FormSetupFrontOffice With {.PropertiesObject = F.Props}
+        WhenShown("frmSetupFrontOffice", Sub(dlg)
+                                             SetText(dlg, "txtPayPalAccount", "billing@sample.test")
+                                             Find(Of Button)(dlg, "btnOK").PerformClick()
+                                         End Sub)
+        objSetup.Show()
+        Assert.False(objSetup.Cancelled)
+        Assert.Equal("billing@sample.test", F.Scalar("SELECT [PayPalAcct] FROM [Setup]"))
+
+        Dim objAccount As New ObnoFen.FrontOfficeAccount
+        objAccount.SetProperties(F.Props)
+        Assert.True(objAccount.Load("0000002", "00001"), objAccount.ErrorMessage)
+        Assert.True(objAccount.CommitAction(ObnoFen.FrontOfficeAccount.eAction.GeneratePassword), objAccount.ErrorMessage)
+        Assert.True(objAccount.Load("0000002", "00001"), objAccount.ErrorMessage)
+        Assert.True(objAccount.IsEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub C11_AProspectIsSavedAndLoaded()
+        Dim objProspect As New ObnoFen.ProspectRecord With {.LastName = "Nguyen", .FirstName = "Lan", .Add1 = "5 Cedar Court", .City = "Addison", .State = "TX", .Zip = "75001", .ReferredBy = "Johnson, Mark"}
+        objProspect.SetProperties(F.Props)
+        Assert.True(objProspect.Save(), Field(Of String)(objProspect, "m_szError"))
+        Dim objLoaded As New ObnoFen.ProspectRecord
+        objLoaded.SetProperties(F.Props)
+        Assert.True(objLoaded.Load(objProspect.Prospect), Field(Of String)(objLoaded, "m_szError"))
+        Assert.Equal("Nguyen", objLoaded.LastName)
+        Assert.Equal("Johnson, Mark", objLoaded.ReferredBy)
+    End Sub
+
+    <Fact>
+    Public Sub D9_AnAgreementTasksSubTasksAreListed()
+        For Each szRow As String In {"'001', 'NO COOL', 'Check refrigerant'", "'002', 'FILTER', 'Replace filter'"}
+            F.Conn.Execute("INSERT INTO [AgrTask] ([CustNo], [LocNo], [AgrmtNo], [MasterTask], [Counter], [Task], [LongDesc]) VALUES ('0000001', '00001', '0000500', 'PM VISIT', " & szRow & ")")
+        Next
+        Dim objView As New ObnoFen.ViewSubTasks With {.CustNo = "0000001", .LocNo = "00001", .AgrmtNo = "0000500", .MasterTask = "PM VISIT"}
+        objView.SetProperties(F.Props)
+        Dim szTasks As New List(Of String)
+        WhenShown("frmViewSubTasks", Sub(dlg)
+                                         Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(dlg, "fg")
+                                         For r As Integer = 1 To fg.Rows.Count - 1
+                                             szTasks.Add(fg(r, "Task") & "|" & fg(r, "ShortTaskingDescription"))
+                                         Next
+                                         Find(Of Button)(dlg, "cmdExit").PerformClick()
+                                     End Sub)
+        objView.ShowForm()
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal({"NO COOL|No cooling", "FILTER|"}, szTasks)
+    End Sub
+
+    <Fact>
+    Public Sub D10_AJobIsSavedAndCannotBeClosedWhileItHasAnOpenDispatch()
+        Dim objJob As New ObnoFen.JobRecord With {.JobName = "ACME-REMODEL", .CustNo = "0000002", .Location = "00001", .Start = #1/10/2024#}
+        objJob.SetProperties(F.Props)
+        Assert.True(objJob.Save(), objJob.ErrorDescription)
+        Dim objLoaded As New ObnoFen.JobRecord
+        objLoaded.SetProperties(F.Props)
+        Assert.True(objLoaded.Load("ACME-REMODEL"), objLoaded.ErrorDescription)
+        Assert.Equal("0000002", objLoaded.CustNo)
+
+        ' A call for the job still open: closing the job is refused.
+        F.Conn.Execute("UPDATE [Dispatch] SET [JobNumber] = 'ACME-REMODEL' WHERE [Dispatch] = '0000102'")
+        objLoaded.JobStatus = ObnoFen.modJobEnum.JobStatusEnum.eStatusClosed
+        Assert.False(objLoaded.Save())
+        Assert.Equal("You can't close a job that has active dispatches", objLoaded.ErrorDescription)
+    End Sub
+
+
+    <Fact>
+    Public Sub D7_TheRouteAssistPutsTheLeastLoadedTechnicianOnTheCall()
+        ' The main window hands the dispatch screen its map; the call is 0000102 (Alice Jones, 01/16/2024).
+        Dim objHost As Object = SolveTia.ESCStaticResources.MDIComm
+        Dim host As New ObnoFen.frmMDI
+        Try
+            Dim frm As New ObnoFen.frmDispatchEntry
+            frm.SetProperties(F.Props)
+            frm.LogonName = "ADMIN"
+            frm.LogonDate = #1/16/2024#
+            frm.DispatchLoad = "0000102"
+            frm.Show()
+            Application.DoEvents()
+            Dim szTechs As New List(Of String)
+            WhenShown("frmRouteOptimizer", Sub(dlg)
+                                               Find(Of DateTimePicker)(dlg, "dtpDate").Value = #1/16/2024#
+                                               Dim lv As ListView = Find(Of ListView)(dlg, "lvTechs")
+                                               szTechs.AddRange(lv.Items.Cast(Of ListViewItem)().Select(Function(x) x.Text & " " & x.SubItems(1).Text))
+                                               Find(Of Button)(dlg, "cmdOK").PerformClick()
+                                           End Sub)
+            frm.ToolbarCommand("Optimized Dispatch Into Route")
+            WaitFor(Function() szTechs.Count > 0)
+            Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+            ' Alice, who has the call, is the busiest; the first listed, Bob, is put on the call for that day.
+            Assert.Equal({"Bob Smith 0", "Alice Jones 1"}, {szTechs.First(), szTechs.Last()})
+            Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "fgSchedule")
+            Assert.Equal(3, fg.Rows.Count)
+            Assert.Equal("101", CStr(fg(2, "TechID")))
+            Assert.Equal("01/16/2024", CStr(fg(2, "DatePromised")))
+            frm.Close()
+        Finally
+            host.Dispose()
+            SolveTia.ESCStaticResources.MDIComm = objHost
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub D6_ALocationsAddressIsPinnedOnTheMap()
+        Dim objMap As New ObnoFen.MapPointForm
+        objMap.SetProperties(F.Props)
+        objMap.ShowForm()
+        Application.DoEvents()
+        ' The location's stored coordinates (millionths of a degree); a location never geocoded (0, 0) gets no pin.
+        Assert.True(objMap.GotoLatLong("0000002-00002", 33103000, -96671000))
+        Assert.False(objMap.GotoLatLong("0000001-00001", 0, 0))
+        Assert.True(objMap.CheckKeyExists("0000002-00002"))
+        Assert.False(objMap.CheckKeyExists("0000001-00001"))
+        objMap.CloseMap()
+    End Sub
+
+
+    <Fact>
+    Public Sub C12_AMailingIsSetUpFromATemplateAndARangeOfRecords()
+        F.Conn.Execute("INSERT INTO [DocWPTemplate] ([ID], [Name], [Source]) VALUES ('T-RENEW', 'Agreement renewal', 0)")
+        Dim objSend As New ObnoFen.LeadGenSend
+        objSend.Init(F.Conn, ObnoFen.ILeadGenSend.FormTypeEnum.Merging)
+        WhenShown("frmLeadGenSend", Sub(dlg)
+                                        ' A range that runs backwards is refused first.
+                                        Dim cb As ComboBox = Find(Of ComboBox)(dlg, "cbTemplate")
+                                        cb.SelectedIndex = cb.Items.Cast(Of Object)().ToList().FindIndex(Function(x) x.ToString() = "Agreement renewal")
+                                        SetText(dlg, "txtFirst", "5")
+                                        SetText(dlg, "txtLast", "2")
+                                        Find(Of Button)(dlg, "btnPrint").PerformClick()
+                                        SetText(dlg, "txtLast", "9")
+                                        Find(Of Button)(dlg, "btnPrint").PerformClick()
+                                    End Sub)
+        Assert.Equal(ObnoFen.ILeadGenSend.LeadGenSendResultEnum.Printing, objSend.ShowForm())
+        Assert.Equal({"The last record must be after the first record."}, Messages)
+        Assert.Equal("T-RENEW", objSend.TemplateID)
+        Assert.StartsWith("Agreement renewal ", objSend.DocumentName)
+        Assert.Equal(5, objSend.RecordFirst)
+        Assert.Equal(9, objSend.RecordLast)
+        objSend.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub C13_WarrantyWorkOrdersAreRefusedWithoutTheIntegrationLicence()
+        ' As the main window runs the job: the sample company has no licence for the integration.
+        Dim objAHS As New ObnoFen.AmericanHomeShield With {.ConnectionObject = F.Conn, .PropertiesObject = F.Props, .LogonName = "ADMIN", .LogonDate = Today}
+        Assert.False(objAHS.GetEmails())
+        Assert.StartsWith("The American Home Shield integration is not licensed", objAHS.ErrorMessage)
+        objAHS.Close()
+    End Sub
+
+
+    <Fact>
+    Public Sub D8_ADispatchTicketIsPrinted()
+        ' As the main window prints the dispatch picked on the schedule: the printer dialog answered OK.
+        Dim objPrint As New ObnoFen.PrintDispatchTickets
+        objPrint.SetProperties(F.Props)
+        WhenShown("DialogForm", Sub(dlg)
+                                    Dim btns As IEnumerable(Of Button) = dlg.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control)())).OfType(Of Button)()
+                                    btns.First(Function(b) b.Text = "OK").PerformClick()
+                                End Sub)
+        Dim bPrinted As Boolean = objPrint.PrintDispatch("0000102")
+        ' The ticket (the sample company's dispatch form, the call, its location, technicians and history) is built; a machine without a printer stops there.
+        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
+            Assert.True(Messages.SequenceEqual({"No printers are installed."}), String.Join(" | ", Messages))
+        Else
+            Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+            Assert.True(bPrinted)
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub D11_ACustomerIsNotSentWhileTheSchedulingServiceCannotBeReached()
+        ' The service's address points at this machine, where nothing answers.
+        Dim objFizz As New ObnoFen.FizzProcess
+        objFizz.SetPropertiesObject(F.Props)
+        Assert.True(objFizz.InitializeFizz("http://127.0.0.1:9", "token"))
+        Dim objResult As ObnoFen.FizzProcessResult = objFizz.SendCustomer("0000001", "00001")
+        Assert.Equal("", objResult.CustomerFizzID & "")
+        Assert.NotEqual("", objResult.Result & "")
+    End Sub
+
+    <Fact>
+    Public Sub TheMainWindowsCommandsOpenTheCustomerAndDispatchWindows()
+        Dim objHost As Object = SolveTia.ESCStaticResources.MDIComm
+        Using frm As New ObnoFen.frmMDI
+            frm.SetCompany(F.Sample.Company)
+            frm.Show()
+            For Each kv As KeyValuePair(Of String, String) In {New KeyValuePair(Of String, String)("C1", "frmCustomerEntry"), New KeyValuePair(Of String, String)("D1", "frmDispatchEntry"), New KeyValuePair(Of String, String)("D3", "frmEDBOriginal")}
+                Assert.True(frm.RunCommand(kv.Key))
+                Application.DoEvents()
+                Assert.Contains(kv.Value, frm.MdiChildren.Where(Function(x) x.Visible).Select(Function(x) x.GetType().Name))
+            Next
+            ' Only the dashboard's and the accounting packages' notices: the vendor's services are not reachable here.
+            Assert.True(Messages.All(Function(m) m.Contains("could not be opened") OrElse m.StartsWith("Error: ConnectFailure")), String.Join(" | ", Messages))
+            frm.Hide()
+        End Using
+        SolveTia.ESCStaticResources.MDIComm = objHost
+        F.Props.Load()
+    End Sub
+
+    <Fact>
+    Public Sub C3_AMergeOntoItselfOrOfAMainLocationWithOthersIsRefused()
+        For Each szCase As String() In {New String() {"00002", "0000002", "00002"}, New String() {"00001", "0000001", "00001"}}
+            Dim objMerge As New ObnoFen.MergeCustomer With {.CurrentUser = "ADMIN"}
+            objMerge.SetProperties(F.Props)
+            objMerge.SetSourceCustomerLocation("0000002", szCase(0))
+            WhenShown("frmMergeCustomer", Sub(dlg)
+                                              Dim tbTarget As ObnoFen.ctlAutoFillText = Find(Of ObnoFen.ctlAutoFillText)(dlg, "tbTargetCustomer")
+                                              tbTarget.Value = szCase(1)
+                                              LeaveBox(tbTarget)
+                                              Find(Of ObnoFen.ctlADOFillCombo)(dlg, "cbTargetLocation").Value = szCase(2)
+                                              Find(Of Button)(dlg, "btnOK").PerformClick()
+                                          End Sub)
+            objMerge.ShowDialog()
+        Next
+        Assert.Equal({"You can't merge the customer/location to itself.", "You can't merge from location 00001 if the customer has more than 1 location."}, Messages)
+        Assert.Equal(1, CInt(F.Scalar("SELECT COUNT(*) FROM [Customer] WHERE [CustNo] = '0000002'")))
+    End Sub
 End Class

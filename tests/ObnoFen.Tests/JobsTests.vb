@@ -100,8 +100,9 @@ Public Class JobsCompanyFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        MDI.Close()
+        ' The answering stops with the fixture, so the next classes' tests see their own message boxes.
         m_Answer.Dispose()
+        MDI.Close()
         RemoveHandler Application.ThreadException, AddressOf OnFault
     End Sub
 End Class
