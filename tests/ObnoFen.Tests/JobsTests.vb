@@ -7,7 +7,8 @@ Imports Xunit
 ''' </summary>
 Public Class JobsCompanyFixture
     Implements IDisposable
-    Public Const TestDatabase As String = "obnofen_jobs_test"
+    ''' <summary>One of its own for each test run, as other checkouts run these tests at the same time.</summary>
+    Public ReadOnly TestDatabase As String = "obnofen_jobs_test_" & Process.GetCurrentProcess().Id
     Public ReadOnly Sample As New ObnoFen.clsCreateSampleDatabase
     Public ReadOnly MDI As New ObnoFen.frmMDI
     ''' <summary>Exceptions of the windows' handlers (the program has no handler of its own for them).</summary>
@@ -104,6 +105,10 @@ Public Class JobsCompanyFixture
         m_Answer.Dispose()
         MDI.Close()
         RemoveHandler Application.ThreadException, AddressOf OnFault
+        Dim server As New SolveTia.DatabaseConnection
+        server.Open(New ObnoFen.NetworkUtils With {.Server = Sample.Server, .WindowsAuthenticate = True}.ConnectionString("", True))
+        server.Execute("DROP DATABASE IF EXISTS [" & TestDatabase & "]")
+        server.Close()
     End Sub
 End Class
 
