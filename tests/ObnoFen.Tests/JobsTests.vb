@@ -204,7 +204,7 @@ Public Class JobsTests
         Assert.Equal(80.0, CDbl(m_Co.Scalar("SELECT [AccrualPaidAmount] FROM [FinLedger] WHERE [AccrualVendor] = '100' AND [AccrualType] = ?", CInt(ObnoFen.IJournalEntry.AccrualTypeEnum.eAccountsPayable))), 2)
     End Sub
 
-    ''' <summary>H5: a part below its minimum is ordered up to its reorder level from its vendor.</summary>
+    ''' <summary>H5 then H6: a part below its minimum is ordered up to its reorder level from its vendor and shows on order.</summary>
     <Fact>
     Public Sub PartBelowItsMinimumIsOrderedFromItsVendor()
         m_Co.Conn.Execute("UPDATE [Inven] SET [Vendor] = '100' WHERE [Part] = 'TSTAT-P'")
@@ -220,6 +220,18 @@ Public Class JobsTests
         Assert.Equal({"Order Parts: Purchase orders written: " & szPO}, seen)
         Assert.Equal("100", m_Co.Scalar("SELECT [Vendor] FROM [PO] WHERE [PO] = ?", szPO))
         Assert.Equal(120 - onHand, CDbl(m_Co.Scalar("SELECT [Quan] FROM [POLed] WHERE [PO] = ? AND [Part] = 'TSTAT-P'", szPO)))
+
+        ' H6: the order's line is among the parts on order, still open.
+        Dim lines As New List(Of String)
+        WhenShown("frmPartsOnOrder", Sub(f)
+                                         Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Field(Of Object)(f, "fg")
+                                         For r As Integer = 1 To fg.Rows.Count - 1
+                                             lines.Add(fg(r, "PO") & " " & fg(r, "Part") & " " & fg(r, "POStatus"))
+                                         Next
+                                         f.Close()
+                                     End Sub)
+        Assert.Empty(m_Co.Run("H6"))
+        Assert.Contains(szPO & " TSTAT-P Open", lines)
     End Sub
 
     ''' <summary>E2: an invoice's lines memorised as a template and loaded into the next invoice.</summary>
