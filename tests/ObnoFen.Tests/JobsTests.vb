@@ -368,4 +368,28 @@ Public Class JobsTests
                                                  End Sub)
         Assert.Equal({"Agreement Reserves: Set the agreement reserve and reserve income accounts in the system setup first."}, m_Co.Run("F4"))
     End Sub
+
+    ''' <summary>G7: a memorised card charge is listed in Memorized Transactions.</summary>
+    <Fact>
+    Public Sub MemorisedChargeIsListed()
+        Dim props As New SolveTia.ESCProperties With {.ConnectionObject = m_Co.Conn}
+        props.Load()
+        Dim charge As New ObnoFen.MemorizedCreditCardCharge
+        charge.SetConnectionObject(m_Co.Conn)
+        charge.SetProperties(props)
+        charge.TransactionName = "Monthly maintenance"
+        charge.Customer = "0000002"
+        charge.Location = "00001"
+        charge.NameOnCard = "Acme Dental Office"
+        charge.CardNumber = "4111111111111111"
+        charge.ExpireDate = Today.AddYears(2)
+        charge.Amount = 30
+        charge.PayMethod = "VISA"
+        charge.Save()
+        Assert.Empty(m_Co.Run("G7"))
+        Dim view As ObnoFen.frmMemorizedTransactionView = m_Co.Window(Of ObnoFen.frmMemorizedTransactionViewInh)()
+        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = view.fgTransactions
+        Assert.Contains("Monthly maintenance", Enumerable.Range(1, fg.Rows.Count - 1).Select(Function(r) CStr(fg(r, "Name"))))
+        view.Close()
+    End Sub
 End Class
