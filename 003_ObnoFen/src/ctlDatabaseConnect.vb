@@ -286,7 +286,15 @@ Public Class ctlDatabaseConnect
         ' slow.
         If tbServerName.Items.Count = 0 Then
             BeginWaitCursor()
-            Dim servers As DataTable = SqlDataSourceEnumerator.Instance.GetDataSources()
+            Dim servers As DataTable
+            Try
+                servers = SqlDataSourceEnumerator.Instance.GetDataSources()
+            Catch ex As NotImplementedException
+                ' Mono browses no servers: this machine's database server is the one found.
+                servers = New DataTable
+                servers.Columns.Add("ServerName") : servers.Columns.Add("InstanceName")
+                servers.Rows.Add(m_Network.DefaultServerInstance, DBNull.Value)
+            End Try
             For Each row As DataRow In servers.Rows
                 Dim sServer As String = ""
                 If row("InstanceName") IsNot System.DBNull.Value Then

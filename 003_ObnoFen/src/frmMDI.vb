@@ -164,7 +164,7 @@ Public Class frmMDI
                                                                                                  End Function))
         J("G2", "Receivables", "Make Deposit", "", Sub() Dialog(New ReceivablesDeposit With {.LogonName = LogonName, .LogonDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("G3", "Receivables", "Cancel Payment or Credit", "Cancel Payments/Credits", Sub() CancelPayment(PickCustomer()))
-        J("G4", "Receivables", "Print Statements", "", Nothing)
+        J("G4", "Receivables", "Print Statements", "", Sub() PrintStatements())
         J("G5", "Receivables", "Display Statement", "", Sub() ShowChild(New frmReceivablesDispStatement With {.LogonName = LogonName, .LogonDate = LogonDate, .CustNo = PickCustomer()}, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.Initialize(), Sub(f) f.LoadCustomer()))
         J("G6", "Receivables", "Collection Call", "", Sub() Info("Collection calls are recorded from the customer work space (Customer Work Space)."))
         J("G7", "Receivables", "Memorized Transactions", "", Sub() Child("Memorized Transactions", "", Function(h)
@@ -196,7 +196,7 @@ Public Class frmMDI
         J("I3", "Inventory", "Warehouse Transfer", "", Sub() Dialog(New InventoryWarehouseTransfer With {.SelectedDate = LogonDate}, Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("I4", "Inventory", "Job Transfer", "", Sub() Dialog(New clsInventoryJobTransfer, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
         J("I5", "Inventory", "Quantities by Warehouse", "", Sub() QuantitiesByWarehouse(InventorySearch(True)))
-        J("I6", "Inventory", "Serial Numbers", "", Sub() Info("Serial numbers are picked for the serialised part on an invoice line (Sales Invoicing)."))
+        J("I6", "Inventory", "Serial Numbers", "", Sub() SerialNumbers(InventorySearch(True)))
         J("I7", "Inventory", "Import Flat Rate Price Book", "", Sub() Dialog(New ImportCallahanRoachFRP With {.LogonName = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
         J("I8", "Inventory", "Item Labels", "", Sub() Dialog(New LabelConfigure, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("I9", "Inventory", "Export to Mobile Devices", "", Sub() Dialog(New ExportMobileInventory, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
@@ -570,6 +570,32 @@ Public Class frmMDI
     Private Sub QuantitiesByWarehouse(ByVal objItem As SolveTia.Models.InventoryItemModel)
         If objItem Is Nothing Then Exit Sub
         Dialog(New frmInvViewQuan, Sub(f) f.SetConnection(Conn), Sub(f) f.Part = objItem.Name, Sub(f) f.ShowDialog())
+    End Sub
+
+    ''' <summary>The serial numbers of a part in its warehouse.</summary>
+    Private Sub SerialNumbers(ByVal objItem As SolveTia.Models.InventoryItemModel)
+        If objItem Is Nothing Then Exit Sub
+        Dim objSerial As New InvSerialSelect With {.Part = objItem.Name, .Warehouse = m_Props.Value(ESCPropertiesBase.eProperties.propInvDefWH) & "", .TransactionDate = LogonDate}
+        objSerial.SetProperties(m_Props)
+        objSerial.PrepareList()
+        objSerial.ShowForm()
+    End Sub
+
+    ''' <summary>The statements of the period for the customers of the range chosen that have receivables.</summary>
+    Private Sub PrintStatements()
+        Dim frm As New frmRecPrintStatements With {.LogonDate = LogonDate}
+        frm.SetPropertiesObject(m_Props)
+        If frm.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim rs As SolveTia.Recordset = ParamOpen(Conn, ADODB.LockTypeEnum.adLockReadOnly, "SELECT DISTINCT [CustNo] FROM [Receivab] WHERE [CustNo] >= ? AND [CustNo] <= ? ORDER BY [CustNo]", frm.CustFrom, If(frm.CustTo = "", "~", frm.CustTo))
+        Do While Not rs.EOF
+            Using objStatement As New ReceivablesStatement With {.Customer = rs.Fields("CustNo").Value & "", .LogonName = LogonName, .Period = Mid(frm.Period, 4, 4) & Mid(frm.Period, 1, 2)}
+                objStatement.SetProperties(m_Props)
+                objStatement.Fill()
+                objStatement.Print()
+            End Using
+            rs.MoveNext()
+        Loop
+        rs.Close()
     End Sub
 
     Private Sub CustomerDocuments(ByVal szCustNo As String)
