@@ -45,7 +45,7 @@ Partial Public Class frmAgreement
 
     ''' <summary>Labels and the type are kept without the spaces typed around them.</summary>
     Private Sub Text_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles tbType.Validating, tbUsageLabel.Validating, tbUsageLabel2.Validating, tbNotes.Validating
-        Dim tb As TextBoxBase = sender
+        Dim tb As Object = sender
         If sender IsNot tbNotes AndAlso tb.Text <> tb.Text.Trim Then tb.Text = tb.Text.Trim
         If sender Is tbNotes Then tb.Text = tb.Text.TrimEnd
     End Sub

@@ -33,7 +33,7 @@ Partial Public Class frmDispatchEntry
     End Sub
 
     Private Sub txtCustomer_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txtCustomer.Enter
-        m_szCustomerOnEnter = txtCustomer.Value
+        m_szCustomerOnEnter = txtCustomer.Value & ""
     End Sub
 
     ''' <summary>A customer typed over and left without choosing one shows the dispatch's customer again.</summary>

@@ -118,7 +118,7 @@ Partial Public Class frmSalesInvoicing
         If Not GridReady() Then Exit Sub
         Dim iOthers As Integer = 0
         For c As Integer = 0 To fgInvoice.Cols.Count - 1
-            If fgInvoice.Cols(c).Name <> "Description" AndAlso fgInvoice.Cols(c).Visible Then iOthers += fgInvoice.Cols(c).Width
+            If fgInvoice.Cols(c).Name <> "Description" AndAlso fgInvoice.Cols(c).Visible Then iOthers += fgInvoice.Cols(c).WidthDisplay
         Next
         fgInvoice.Cols("Description").Width = Math.Max(120, fgInvoice.ClientSize.Width - iOthers - 20)
     End Sub
