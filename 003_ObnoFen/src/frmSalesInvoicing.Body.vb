@@ -722,8 +722,6 @@ Partial Public Class frmSalesInvoicing
         fgInvoice.Cols.Count = s_Cols.Length + 1
         fgInvoice.Cols.Fixed = 1
         fgInvoice.Cols(0).Width = 16
-        ' The captions are the header row's cells.
-        If fgInvoice.Rows.Count = 0 Then fgInvoice.Rows.Count = 1
         For i As Integer = 0 To s_Cols.Length - 1
             With fgInvoice.Cols(i + 1)
                 .Name = s_Cols(i)
