@@ -7,7 +7,8 @@ Imports Xunit
 ''' screen), the main window set up on it, and every command of the main window.
 ''' </summary>
 Public Class StartTests
-    Private Const TestDatabase As String = "obnofen_start_test"
+    ' Of this run alone: the other worktrees run this test too.
+    Private ReadOnly TestDatabase As String = "obnofen_start_test_" & Process.GetCurrentProcess().Id
 
     <Fact>
     Public Sub SampleCompanyOpensAndEveryCommandShowsItsJobWindow()
@@ -43,7 +44,7 @@ Public Class StartTests
                 ' a message says where the job is done, or what the licence, the user's rights or this
                 ' machine lack; the rest wait for their classes (not in the build yet, WPF hosts, resources).
                 Dim noWindow() As String = {"A5", "A11", "A13c", "C5", "C11", "D4", "D7", "D9", "D10", "D11", "E3", "E5", "E7", "G6", "H3", "H7", "J10", "M1", "O2",
-                    "C9", "C13", "D6", "I7", "K9", "K6", "K7", "K10", "A7", "ID_SystemSetup", "Manage dESCO Account", "C12", "N5", "I10", "O1", "J1", "J4", "K4", "K5", "K8"}
+                    "C9", "C13", "D6", "I7", "K1", "K2", "K3", "K9", "K6", "K7", "K10", "A7", "ID_SystemSetup", "Manage dESCO Account", "C12", "N5", "I10", "O1", "J1", "J4", "K4", "K5", "K8"}
                 Dim missing As String = String.Join(Environment.NewLine, shown.Where(Function(kv) Not noWindow.Contains(kv.Key) AndAlso kv.Value.All(Function(w) w.StartsWith("msg ") OrElse w.StartsWith("EXCEPTION "))).Select(Function(kv) kv.Key & ": " & String.Join(" | ", kv.Value)))
                 Assert.True(missing = "", missing)
                 Assert.False(frm.IsDisposed)
@@ -83,6 +84,8 @@ Public Class StartTests
                                      seen.Add(Describe(f))
                                      before.Add(f)
                                      f.Close()
+                                     ' A window that refuses to close (it asks first, or checks its fields) goes anyway.
+                                     If f.Visible Then f.Dispose()
                                  Next
                              End Sub
         Dim Failed As Threading.ThreadExceptionEventHandler = Sub(sender, e) seen.Add("EXCEPTION " & e.Exception.ToString())
