@@ -263,7 +263,7 @@ Public Class frmMDI
                                                                                 w.SetParentWindow(h) : w.ShowForm()
                                                                                 Return w
                                                                             End Function))
-        J("O1", "", "Remote Record Requests", "", Nothing)
+        J("O1", "", "Remote Record Requests", "", Sub() Info("Other programs select and update records through XML messages (XmlObjectTransfer); the job has no window."))
         J("O2", "", "Mobile Client Classes", "", Sub() Info("The mobile client uses these classes itself."))
         ' Commands the dashboard and the report links ask for.
         J("ID_OpenCompany", "", "Open Company", "", Sub() RunCommand("A1"))
