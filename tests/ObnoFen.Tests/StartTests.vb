@@ -85,7 +85,11 @@ Public Class StartTests
                                      before.Add(f)
                                      f.Close()
                                      ' A window that refuses to close (it asks first, or checks its fields) goes anyway.
-                                     If f.Visible Then f.Dispose()
+                                     ' (Mono leaves the owner of a modal window disposed so disabled.)
+                                     If f.Visible Then
+                                         f.Dispose()
+                                         frm.Enabled = True
+                                     End If
                                  Next
                              End Sub
         Dim Failed As Threading.ThreadExceptionEventHandler = Sub(sender, e) seen.Add("EXCEPTION " & e.Exception.ToString())
