@@ -204,7 +204,7 @@ Public Class JobsTests
         Assert.Equal(80.0, CDbl(m_Co.Scalar("SELECT [AccrualPaidAmount] FROM [FinLedger] WHERE [AccrualVendor] = '100' AND [AccrualType] = ?", CInt(ObnoFen.IJournalEntry.AccrualTypeEnum.eAccountsPayable))), 2)
     End Sub
 
-    ''' <summary>H5 then H6: a part below its minimum is ordered up to its reorder level from its vendor and shows on order.</summary>
+    ''' <summary>H5, H6 then H4: a part below its minimum is ordered up to its reorder level from its vendor, shows on order and is found by the order search.</summary>
     <Fact>
     Public Sub PartBelowItsMinimumIsOrderedFromItsVendor()
         m_Co.Conn.Execute("UPDATE [Inven] SET [Vendor] = '100' WHERE [Part] = 'TSTAT-P'")
@@ -232,6 +232,19 @@ Public Class JobsTests
                                      End Sub)
         Assert.Empty(m_Co.Run("H6"))
         Assert.Contains(szPO & " TSTAT-P Open", lines)
+
+        ' H4: the purchase order search lists the order under its vendor.
+        Dim found As New List(Of String)
+        WhenShown("frmPurchaseOrderSearch", Sub(f)
+                                                Field(Of Button)(f, "btnSearch").PerformClick()
+                                                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = Field(Of Object)(f, "gridSearch")
+                                                For r As Integer = 1 To grid.Rows.Count - 1
+                                                    found.Add(grid(r, "Purchase order") & " " & grid(r, "Vendor"))
+                                                Next
+                                                f.Close()
+                                            End Sub)
+        Assert.Empty(m_Co.Run("H4"))
+        Assert.Contains(szPO & " " & m_Co.Scalar("SELECT [Company] FROM [Vendor] WHERE [Vendor] = '100'"), found)
     End Sub
 
     ''' <summary>E2: an invoice's lines memorised as a template and loaded into the next invoice.</summary>
