@@ -7,7 +7,8 @@ Imports Xunit
 ''' screen), the main window set up on it, and a command of the main window.
 ''' </summary>
 Public Class StartTests
-    Private Const TestDatabase As String = "obnofen_start_test"
+    ' Of this run alone: the other worktrees run this test too.
+    Private ReadOnly TestDatabase As String = "obnofen_start_test_" & Process.GetCurrentProcess().Id
 
     <Fact>
     Public Sub SampleCompanyOpensAndACommandShowsItsJobWindow()
