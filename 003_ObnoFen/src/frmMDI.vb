@@ -197,7 +197,7 @@ Public Class frmMDI
         J("I4", "Inventory", "Job Transfer", "", Sub() Dialog(New clsInventoryJobTransfer, Sub(f) f.SetProperties(m_Props), Sub(f) f.SetQuickBooksObject(m_QB), Sub(f) f.SetPeachtreeObject(m_PT), Sub(f) f.ShowForm()))
         J("I5", "Inventory", "Quantities by Warehouse", "", Sub() QuantitiesByWarehouse(InventorySearch(True)))
         J("I6", "Inventory", "Serial Numbers", "", Sub() SerialNumbers(InventorySearch(True)))
-        J("I7", "Inventory", "Import Flat Rate Price Book", "", Sub() Dialog(New ImportCallahanRoachFRP With {.LogonName = LogonName}, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowForm()))
+        J("I7", "Inventory", "Import Flat Rate Price Book", "", Sub() Call New frmFlatRateImport With {.PropertiesObject = m_Props, .LogonName = LogonName}.ShowDialog())
         J("I8", "Inventory", "Item Labels", "", Sub() Dialog(New LabelConfigure, Sub(f) f.SetConnection(Conn), Sub(f) f.SetProperties(m_Props), Sub(f) f.ShowDialog()))
         J("I9", "Inventory", "Export to Mobile Devices", "", Sub() Dialog(New ExportMobileInventory, Sub(f) f.SetPropertiesObject(m_Props), Sub(f) f.ShowDialog()))
         J("I10", "Inventory", "Test a Text File Import", "", Sub() TestImport())
